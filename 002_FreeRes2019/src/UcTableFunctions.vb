@@ -1,0 +1,6 @@
+''' <summary>
+''' Each toolbar button carries its action as a Tag string, set in the designer.
+''' </summary>
+Public Class UcTableFunctions
+
+End Class

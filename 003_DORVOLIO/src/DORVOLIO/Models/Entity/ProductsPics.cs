@@ -1,0 +1,103 @@
+using FreeSql.DataAnnotations;
+using Newtonsoft.Json;
+using System.ComponentModel;
+using DORVOLIO.Models.Dto;
+using System.ComponentModel.DataAnnotations;
+
+namespace DORVOLIO.Models.Entity
+{
+    /// <summary>
+    /// Only members marked JsonProperty are serialized; the two navigation objects are excluded.
+    /// </summary>
+    [JsonObject(MemberSerialization.OptIn)]
+    public class ProductsPics : DataTableBase
+    {
+        int aqy;
+        /// <summary>
+        /// ID
+        /// </summary>
+        [JsonProperty]
+        [Column(IsIdentity = true)]
+        public int ID { get => aqy; set { if (aqy == value) return; aqy = value; OnPropertyChanged(nameof(ID)); } }
+
+        int? aqz;
+        /// <summary>
+        /// 商品ID
+        /// </summary>
+        [JsonProperty]
+        public int? ProductID { get => aqz; set { if (aqz == value) return; aqz = value; OnPropertyChanged(nameof(ProductID)); } }
+
+
+        /// <summary>
+        /// 商品名称
+        /// </summary>
+        [JsonProperty]
+        [Column(IsIgnore = true)]
+        [DisplayName("名称")]
+        public string ProductName { get => ProductsNamePrices?.ProductName ?? ProductsLites?.ProductName ?? ""; set { if (ProductName == value) return; OnPropertyChanged(nameof(ProductName)); } }
+
+        /// <summary>
+        /// The picture value is kept as a string; its format is not set by this model.
+        /// </summary>
+        string ara;
+        /// <summary>
+        /// 图片
+        /// </summary>
+        [JsonProperty]
+        [DisplayName("图片")]
+        public string Pic { get => ara; set { if (ara == value) return; ara = value; OnPropertyChanged(nameof(Pic)); } }
+
+        /// <summary>
+        /// Kept in JSON but not stored as a column, so it exists only while the object is in memory
+        /// or being transferred.
+        /// </summary>
+        bool arb;
+        [JsonProperty]
+        [Column(IsIgnore = true)]
+        public bool Synced { get => arb; set { if (arb == value) return; arb = value; OnPropertyChanged(nameof(Synced)); } }
+        /// <summary>
+        /// Ignored as a column even with StringLength set, so the length limit does not affect the
+        /// table; it still goes into JSON.
+        /// </summary>
+        string arc;
+        [JsonProperty]
+        [Column(IsIgnore = true, StringLength = 128)]
+        public string timestamp { get => arc; set { if (arc == value) return; arc = value; OnPropertyChanged(nameof(timestamp)); } }
+
+        ProductsNameOnly ard;
+        /// <summary>
+        /// 商品集合
+        /// </summary>
+        [Navigate("ProductID")]
+        public virtual ProductsNameOnly ProductsLites {
+            // ProductName uses ProductsNamePrices first, then this, then an empty string when both
+            // are null.
+            get => ard;
+            set {
+                if (Equals(ard, value))
+                    return;
+                ard = value;
+                OnPropertyChanged(nameof(ProductName));
+                OnPropertyChanged(nameof(ProductsLites));
+            }
+        }
+
+        ProductsNamePrice are;
+        /// <summary>
+        /// 商品集合
+        /// </summary>
+        [Navigate("ProductID")]
+        public virtual ProductsNamePrice ProductsNamePrices {
+            // Raising ProductName here keeps the shown name in step when the priced product is
+            // loaded or replaced.
+            get => are;
+            set {
+                if (Equals(are, value))
+                    return;
+                are = value;
+                OnPropertyChanged(nameof(ProductName));
+                OnPropertyChanged(nameof(ProductsNamePrices));
+            }
+        }
+    }
+}
