@@ -1,4 +1,4 @@
-namespace DORVOLIO
+namespace DORVOLIO.Enums
 {
     /// <summary>
     /// Groups that an option can be filed under.

@@ -12,7 +12,7 @@ namespace DORVOLIO.Models.Dto
 	/// </summary>
 	[JsonObject(MemberSerialization.OptIn)]
 	[FreeSql.DataAnnotations.Index("uk_Username", "Username", true)]
-	[FreeSql.DataAnnotations.Table(Name = nameof(Config), DisableSyncStructure = true)]
+	[FreeSql.DataAnnotations.Table(Name = nameof(Entity.Config), DisableSyncStructure = true)]
 	public class ConfigLite : DataTableBase
 	{
 		#region Grid 23

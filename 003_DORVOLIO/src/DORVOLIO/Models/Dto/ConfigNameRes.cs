@@ -8,7 +8,7 @@ namespace DORVOLIO.Models.Dto
     /// <summary>
     /// KEY 配置表
     /// </summary>
-    [Table(Name = nameof(Config), DisableSyncStructure = true)]
+    [Table(Name = nameof(Entity.Config), DisableSyncStructure = true)]
     public class ConfigNameRes : DataTableBase
     {
         /// <summary>

@@ -31,6 +31,10 @@ namespace DORVOLIO.Models.Dto
             return true;
         }
 
+        /// <summary>The short name the DalsaVex models call SetProperty by.</summary>
+        protected bool Set<T>(ref T backingStore, T value, [CallerMemberName] string propertyName = "")
+            => SetProperty(ref backingStore, value, propertyName);
+
         public event PropertyChangedEventHandler PropertyChanged;
         protected void OnPropertyChanged([CallerMemberName] string propertyName = "") =>
             PropertyChanged?.Invoke(this, new PropertyChangedEventArgs(propertyName));

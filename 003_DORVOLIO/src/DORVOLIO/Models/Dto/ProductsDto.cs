@@ -1,5 +1,3 @@
-using DORVOLIO.Common.Enum;
-using DORVOLIO.EnumBaseLib;
 using DORVOLIO.Models.Entity;
 using FreeSql.DataAnnotations;
 using Newtonsoft.Json;

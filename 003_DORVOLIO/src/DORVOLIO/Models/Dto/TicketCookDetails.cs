@@ -1,4 +1,3 @@
-using DORVOLIO.Dto;
 using DORVOLIO.Enums;
 using FreeSql.DataAnnotations;
 using Newtonsoft.Json;

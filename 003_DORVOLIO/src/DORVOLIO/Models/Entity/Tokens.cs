@@ -2,6 +2,7 @@ using FreeSql.DataAnnotations;
 using System;
 using System.ComponentModel;
 using static DORVOLIO.Models.Dto.Enums;
+using DORVOLIO.Models.Dto;
 
 namespace DORVOLIO.Models.Entity
 {
