@@ -37,7 +37,14 @@ namespace FreeSql
         public readonly MappingSchema Schema = new MappingSchema();
         static readonly MappingAttribute[] None = new MappingAttribute[0];
 
-        public Mapping(IFreeSql f) { _f = f; Schema.AddMetadataReader(this); }
+        public Mapping(IFreeSql f)
+        {
+            _f = f;
+            Schema.AddMetadataReader(this);
+            // Inlined date-times as plain text literals, the way FreeSql writes them.
+            Schema.SetValueToSqlConverter(typeof(DateTime), (sb, t, v) =>
+                sb.Append('\'').Append(((DateTime)v).ToString("yyyy-MM-dd HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture)).Append('\''));
+        }
 
         public string TableName(Type t) => t.GetCustomAttribute<TableAttribute>()?.Name ?? t.Name;
         public string Quote(string name) => _f.Type == DataType.SqlServer ? "[" + name + "]" : "`" + name + "`";

@@ -66,7 +66,6 @@ namespace FreeSql
 
         public List<T1> ToList(bool includeNestedMembers = false) => Run(q => Enumerate<T1>(Q.Call("Select", q, Whole())));
         public List<TReturn> ToList<TReturn>(Expression<Func<T1, TReturn>> select) => Run(q => Enumerate<TReturn>(Q.Call("Select", q, Lam(Dto(select)))));
-        public Task<List<T1>> ToListAsync() => Task.Run(() => ToList());
         public T1 First() => Run(q => Q.Exec<T1>("FirstOrDefault", Q.Call("Select", q, Whole())));
         public TMember First<TMember>(Expression<Func<T1, TMember>> select) => Run(q => Q.Exec<TMember>("FirstOrDefault", Q.Call("Select", q, Lam(Dto(select)))));
         public T1 ToOne() => First();
