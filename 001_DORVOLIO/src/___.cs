@@ -6,34 +6,6 @@ using System.Reflection;
 namespace DORVOLIO
 {
     /// <summary>
-    /// 设置属性
-    /// </summary>
-    public class 设置类
-    {
-        /// <summary>
-        /// 功能名称，如：AutoSyncMenu
-        /// </summary>
-        public String Name { get; set; }
-        /// <summary>
-        /// 功能名称
-        /// </summary>
-        public String DisplayName { get; set; }
-        /// <summary>
-        /// 属于什么分组
-        /// </summary>
-        public 设置分组 设置分组 { get; set; }
-        /// <summary>
-        /// 控件类型
-        /// </summary>
-        public 控件 控件 { get; set; }
-        /// <summary>
-        /// 控制在什么平台显示
-        /// </summary>
-        public 平台 平台 { get; set; }
-    }
-
-
-    /// <summary>
     /// Helpers that read option markers from a model's properties through reflection.
     /// </summary>
     public static class AttributeExtensions

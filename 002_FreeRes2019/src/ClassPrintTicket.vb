@@ -95,7 +95,7 @@ Public Class ClassPrintTicket
         If Rservice.IsNumeric(SQL_OrderID) Then No = SQL_OrderID.ToInt
 
         Dim S As New Rservice
-        Return Await S.PrintIt(prntype, No, InvoiceInfo, AddressOf 打印预览,
+        Return (Await S.PrintIt(prntype, No, InvoiceInfo, AddressOf 打印预览,
                                Sub(orderId As Integer)
                                    ClassCategorie.loadcatalogo(orderId.ToString, FormRes.flpCategory)
                                    ClassOrders.RefreshOrdersMenu(orderId.ToString, FormRes.flpOrdersMenu, Nothing, Nothing, False)
@@ -104,6 +104,6 @@ Public Class ClassPrintTicket
                                    FormRes.page2_L_panel_flpOrderDetalis.AutoScrollPosition = New Point(0, 0)
                                End Sub, forceEInvoice,
                                My.Settings.miniFace.ToInt, My.Settings.prnTicketFootNvLogo,
-                               FormRes.DateTimePicker1.Value.Date)
+                               FormRes.DateTimePicker1.Value.Date)).Result
     End Function
 End Class

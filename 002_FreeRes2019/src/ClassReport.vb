@@ -75,7 +75,7 @@ Public Class ClassReport
         Dim rs As New Rservice
         Dim options As New Rservice.ReportOptions With {
             .Status = status,
-            .OrderDate1 = orderDate1,
+            .OrderDateStart = orderDate1,
             .OrderDate2 = orderDate2,
             .IsOrderListOnlyApp = G.isOrderListOnlyApp,
             .IsReportMounth = G.isReportMounth,
@@ -135,7 +135,7 @@ Public Class ClassReport
 
         Dim ctlListall As New List(Of Control)
         Try
-            For Each item As DORVOLIO.Models.Restaurant.Orders_hitory_Details In itemsMaster
+            For Each item As DORVOLIO.Models.Restaurant.Orders_hitory_Details In itemsMaster.Details
                 Dim ucReportDay = New UcReportDay
                 ucReportDay.Width = ToInt(flpApp.Width - 30 * G.dpirate)
                 ucReportDay.InitDayDetalis(i, item)

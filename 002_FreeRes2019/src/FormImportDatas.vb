@@ -69,7 +69,7 @@ Public Class FormImportDatas
         Dim result = MsgBox(String.Format("使用默认连接{0}吗?", ip), MsgBoxStyle.YesNoCancel) 'MsgBoxResult YesNoCancel跟yesno一样false
         Dim con As String = Nothing
         If result = MsgBoxResult.Yes Then
-            con = DalsaVex.BritelixCon(ip, db, uid, pwd)
+            con = Britelix.Res.BritelixCon(ip, db, uid, pwd)
         ElseIf result = MsgBoxResult.No Then
             ip = InputBox("默认localhost回车确认", "IP (默认本机 localhost,可改为ip例如 192.168.1.111)", "localhost")
             db = InputBox("默认回车确认", "数据库 (默认 dalsavextaurant)", "dalsavextaurant")
@@ -77,9 +77,9 @@ Public Class FormImportDatas
             pwd = InputBox("默认回车确认", "密码(留空用默认)", Nothing)
             ' The IP "test" uses a fixed connection and ignores the db, uid and pwd just entered.
             If ip = "test" Then
-                con = DalsaVex.BritelixCon("203.0.113.10", "dalsavextaurant", "demo_odbc_user", Nothing)
+                con = Britelix.Res.BritelixCon("203.0.113.10", "dalsavextaurant", "demo_odbc_user", Nothing)
             Else
-                con = DalsaVex.BritelixCon(ip, db, uid, pwd)
+                con = Britelix.Res.BritelixCon(ip, db, uid, pwd)
             End If
         Else
             con = Nothing
@@ -132,7 +132,7 @@ Public Class FormImportDatas
         ' exported.
         MiniExcel.SaveAs(f, Me.DgvProducts.DataSource, True, "Sheet1", ExcelType.UNKNOWN, Nothing, True)
         MsgBox("导出到桌面成功")
-        Locatefile(f)
+        f.Locatefile()
     End Sub
 
     Async Sub 导入商品资料(Optional 不保留现有列表 As Boolean = False)

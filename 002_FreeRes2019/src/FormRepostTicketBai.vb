@@ -7,6 +7,7 @@ Imports MiniExcelLibs
 Imports MiniExcelLibs.OpenXml
 
 Public Class FormRepostTicketBai
+    Dim service As New Rservice
     Sub New()
 
         ' 此调用是设计器所必需的。
@@ -19,8 +20,8 @@ Public Class FormRepostTicketBai
         ' The range defaults to the first of the current month; DateEnd keeps the picker's
         ' default.
         Me.DateStart.Value = New Date(Now.Year, Now.Month, 1)
-        ClassDGV.InitGV("dgvMounth", False, New Point(), New Size(), ModuleMain.GloValue.dpirate, AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right, 41, 23, 8, True, Me.dgvMounth, True)
-        ClassDGV.InitGV("DgvProducts", False, New Point(), New Size(), ModuleMain.GloValue.dpirate, AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right, 41, 23, 8, True, Me.DgvProducts, True)
+        ClassDGV.InitGV("dgvMounth", False, New Point(), New Size(), G.dpirate, AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right, 41, 23, 8, True, Me.dgvMounth)
+        ClassDGV.InitGV("DgvProducts", False, New Point(), New Size(), G.dpirate, AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right, 41, 23, 8, True, Me.DgvProducts)
 
     End Sub
 

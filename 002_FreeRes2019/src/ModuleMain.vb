@@ -470,7 +470,7 @@ Module ModuleMain
     ''' Async Sub, so callers do not wait for the awaited prints to finish. FacturaID starts as the
     ''' current order id.
     ''' </summary>
-    Public Async Sub BtnClickII(ByVal 按钮功能 As EnumsRes.BtnFunction, ByVal strBtnTag() As String)
+    Public Async Sub BtnClickII(ByVal 按钮功能 As EnumsRes.BtnFunction, ByVal ParamArray strBtnTag() As String)
         Dim svc1 As New Rservice
         Dim FacturaID As String = G.Global_LastOrderID
         Select Case 按钮功能

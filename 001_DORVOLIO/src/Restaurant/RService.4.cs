@@ -2,12 +2,9 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using System.Threading.Tasks;
-using DORVOLIO.Models.Common;
 using DORVOLIO.Models.Entity;
 using DORVOLIO.Models.Dto;
-using DORVOLIO.Handler;
 using DORVOLIO.Models.Restaurant;
-using DORVOLIO.LIBRARY;
 using DORVOLIO.EnumsRes;
 
 
@@ -153,7 +150,7 @@ namespace DORVOLIO.Restaurant
                     // PrintTimes is raised in SQL from its stored value, so each print adds
                     // exactly one.
                     await fsql.Update<ResOrders>(orderID)
-                        .Set(a => a.Status, 6)
+                        .Set(a => a.Status, OrderStatus.打印出单)
                         .Set(a => a.OrderStatus, OrderStatus.打印出单)
                         .Set(a => a.PrintTimes, a => a.PrintTimes + 1)
                         .ExecuteAffrowsAsync();
@@ -163,7 +160,7 @@ namespace DORVOLIO.Restaurant
 
                 case PrintType.打单:
                     await fsql.Update<ResOrders>(orderID)
-                       .Set(a => a.Status, 1)
+                       .Set(a => a.Status, OrderStatus.厨房已做)
                        .Set(a => a.OrderStatus, OrderStatus.厨房已做)
                        .ExecuteAffrowsAsync();
 
@@ -172,7 +169,7 @@ namespace DORVOLIO.Restaurant
 
                 case PrintType.厨打:
                     await fsql.Update<ResOrders>(orderID)
-                       .Set(a => a.Status, 1)
+                       .Set(a => a.Status, OrderStatus.厨房已做)
                        .Set(a => a.OrderStatus, OrderStatus.厨房已做)
                        .ExecuteAffrowsAsync();
 

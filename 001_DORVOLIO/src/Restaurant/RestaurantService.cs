@@ -1,7 +1,5 @@
 using DORVOLIO.EnumsRes;
-using DORVOLIO.ExternalApps.Common.Enums;
 using DORVOLIO.Models.Restaurant;
-using DORVOLIO.TicketBAI.Services;
 using Densen.DataAcces;
 using Densen.DataAcces.NewFolder;
 using FreeSql;

@@ -149,7 +149,7 @@ namespace DORVOLIO.Restaurant
                 var list = LoadReportHistory(out var uUIDs, _reportOptions);
                 return new ResReportFull
                 {
-                    报表类型 = _reportOptions.IsReportHistoryByDay ? 报表类型.按日历史报表 : 报表类型.历史报表,
+                    报表类型 = _reportOptions.IsReportHistoryByDay ? 报表类型.历史报表_按日期分开 : 报表类型.历史报表,
                     ResReport = list,
                     ResReportTotal = new List<ResReportTotal>(1) { ReportTotal(list) },
                     IvaDetalles = 处理IvaDetalles(uUIDs),
@@ -316,7 +316,7 @@ namespace DORVOLIO.Restaurant
         /// </summary>
         public TaskList GetTop1TaskList() => fsql.Select<TaskList>().Where(a => a.Code == null).OrderBy(a => a.ID).First();
         public List<TaskList> GetTaskList() => fsql.Select<TaskList>().Where(a => a.Code == null).OrderBy(a => a.ID).ToList();
-        public long AddTaskList(string OrderID, PrintingQueue format = PrintingQueue.orderPrint, string contents = null) => fsql.Insert(new TaskList() { Task = OrderID, Format = format, Contents = contents }).ExecuteAffrows();
+        public long AddTaskList(string OrderID, 打印队列格式 format = 打印队列格式.orderPrint, string contents = null) => fsql.Insert(new TaskList() { Task = OrderID, Format = format, Contents = contents }).ExecuteAffrows();
         /// <summary>
         /// Only details whose product has SupplierID 100 get labels. A null Quantity counts as 0,
         /// and Convert.ToInt32 rounds a fractional quantity to the nearest integer, with ties going

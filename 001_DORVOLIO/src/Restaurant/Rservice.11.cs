@@ -1,15 +1,8 @@
 using DORVOLIO.API;
-using DORVOLIO.AppCommon;
 using DORVOLIO.EnumsRes;
 using DORVOLIO.Models.Dto;
 using DORVOLIO.Models.Entity;
 using DORVOLIO.Models.Restaurant;
-using DORVOLIO.Restaurant.Extensions;
-using DORVOLIO.Restaurant.Printers;
-using DORVOLIO.Restaurant.Printers.Enums.InvoicePrint;
-using DORVOLIO.Restaurant.Printers.InvoicePrint;
-using DORVOLIO.TicketBAI.Model;
-using DORVOLIO.TicketBAI.Server;
 using Densen.DataAcces;
 using Newtonsoft.Json;
 using System;
@@ -19,12 +12,9 @@ using System.Text;
 using System.IO;
 using System.Linq;
 using System.Runtime.Caching;
-using static DORVOLIO.TicketBAI.Utils.Utils;
 using System.Drawing.Printing;
 using FreeSql.DataAnnotations;
-using DORVOLIO.Restaurant.Extensions.Server;
 using FreeSql;
-using DORVOLIO.Restaurant.Win32;
 
 namespace DORVOLIO.Restaurant
 {
@@ -70,7 +60,7 @@ namespace DORVOLIO.Restaurant
         public Rservice()
         {
             G = GlobalValues.Create();
-            S = GlobalSettings.Create(reinit: ".ctor");
+            S = GlobalSettings.Create(propertyName: ".ctor");
 
         }
         public Rservice(FsqlCloud fsqlCloud, GlobalValues g, GlobalSettings s)
@@ -234,7 +224,7 @@ namespace DORVOLIO.Restaurant
                             Add(ConfigKey.JunkCount_Setting, "", default);
                             v_ = 92; break;
                         case 90:
-                            fsql.Update<ResProducts>().Set(a => a.Tax, GetTaxDbl).Where(a => a.Tax == default).ExecuteAffrows();
+                            fsql.Update<ResProducts>().Set(a => a.Tax, (float)GetTaxDbl).Where(a => a.Tax == default).ExecuteAffrows();
                             v_ = 91; break;
                         case 89:
                             SQL_quiry1(添加默认值("Products", nameof(ResProducts.Tax), GetTaxDbl.ToString()));
@@ -252,7 +242,7 @@ namespace DORVOLIO.Restaurant
                             SQL_quiry1($"alter table configWeb add keyGroup nvarchar(128) NULL Default ''");
                             v_ = 88; break;
                         case 86:
-                            fsql.Update<ResProducts>().Set(a => a.Tax, GetTaxDbl).Where(a => a.Tax == default).ExecuteAffrows();
+                            fsql.Update<ResProducts>().Set(a => a.Tax, (float)GetTaxDbl).Where(a => a.Tax == default).ExecuteAffrows();
                             SQL_quiry1(添加默认值("Products", nameof(ResProducts.Tax), GetTaxDbl.ToString()));
                             v_ = 87; break;
                         case 85:

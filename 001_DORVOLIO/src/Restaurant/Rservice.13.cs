@@ -1,4 +1,3 @@
-using DORVOLIO.Data;
 using DORVOLIO.Models;
 using DORVOLIO.Models.Restaurant;
 using DORVOLIO.Services;

@@ -1,6 +1,5 @@
 using System;
 using DORVOLIO.Models.Entity;
-using DORVOLIO.PagedDataFilter;
 using DORVOLIO.TicketBAI;
 using static DORVOLIO.TicketBAI.FacturasAlta;
 using Newtonsoft.Json;
@@ -9,8 +8,6 @@ using System.Collections.Generic;
 using System.Linq;
 using Newtonsoft.Json.Linq;
 using System.Net;
-using SimpleTPV.WindowsApp;
-using RENBEBEX_Library.Models;
 using System.Security.Cryptography.X509Certificates;
 using System.Security.Policy;
 using System.Security.Cryptography;
@@ -72,7 +69,7 @@ namespace DORVOLIO.Restaurant
                 // An earlier record counts only when its total is positive and the stored tax
                 // response is "Correcto" with error code 0; failed or zero-total attempts fall
                 // through and a new invoice is issued.
-                var invoice = 查询发票(OrderID)?.FirstOrDefault(t => t.TotalPrice > 0 && t.ResponseTbai.estado == "Correcto" && t.ResponseTbai.ErrorCode == 0);
+                var invoice = 查询TicketBAI(OrderID)?.FirstOrDefault(t => t.AmountTotal > 0 && t.ResponseTbai.estado == "Correcto" && t.ResponseTbai.ErrorCode == 0);
                 if (invoice != null)
                 {
                     //已有发票，返回
@@ -130,7 +127,7 @@ namespace DORVOLIO.Restaurant
                 #endregion
 
                 //向服务提交发票数据
-                var responJson = await AltaFactura(activejson);
+                var responJson = await FacturaAlta(activejson);
                 // An empty or null reply deserializes to null and is reported as failure without
                 // saving anything.
                 FacturasRespone fr = JsonConvert.DeserializeObject<FacturasRespone>(responJson);

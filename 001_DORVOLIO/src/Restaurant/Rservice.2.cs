@@ -1,6 +1,5 @@
 using DORVOLIO.API;
 using DORVOLIO.EnumsRes;
-using SimpleTPV.Service;
 using FreeSql;
 using Newtonsoft.Json;
 using System;
@@ -12,7 +11,6 @@ using System.Net.Http;
 using System.Net.Http.Headers;
 using System.Threading.Tasks;
 using DORVOLIO.Models.Entity;
-using DORVOLIO.TicketBAI.FacturasAlta;
 using DORVOLIO.TicketBAI;
 using DORVOLIO.Models.Restaurant;
 
@@ -203,7 +201,7 @@ namespace DORVOLIO.Restaurant
                 {
                     MentionInvoice = order.Mentions,
                     OrderID = order.OrderID,
-                    RequestTbai = data,
+                    RequestTbai = datas,
                     ResponseTbai = result_,
                     IsTicket = datas.sujetoFactura.tipoFactura == TipoFactura.T,
                     TipoFactura = productType.ToString(),

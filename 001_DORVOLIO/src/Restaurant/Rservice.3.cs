@@ -1,7 +1,4 @@
 using FreeSql;
-using DateTimeExtensions;
-using DORVOLIO.Comm;
-using DORVOLIO.Comm.Common;
 using DORVOLIO.Models;
 using DORVOLIO.Models.Dto;
 using DORVOLIO.Models.Entity;
@@ -9,8 +6,6 @@ using System;
 using System.Collections.Generic;
 using System.Data.SqlClient;
 using System.Linq;
-using S = DORVOLIO.Restaurant.RController;
-using I = DORVOLIO.Restaurant.Iservice;
 using DORVOLIO.Models.Restaurant;
 using System.Dynamic;
 using DORVOLIO.TicketBAI;

@@ -2,8 +2,6 @@ using DORVOLIO.Enums;
 using DORVOLIO.EnumsRes;
 using DORVOLIO.Models;
 using DORVOLIO.Models.Restaurant;
-using DORVOLIO.Models.TicketBAI;
-using DORVOLIO.SimpleTPV;
 using FreeSql.Internal;
 using Newtonsoft.Json;
 using System;

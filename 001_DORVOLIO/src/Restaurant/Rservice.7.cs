@@ -2,7 +2,6 @@ using Newtonsoft.Json;
 using DORVOLIO.Models;
 using DORVOLIO.Models.Dto;
 using DORVOLIO.Models.Restaurant;
-using DORVOLIO.TicketBAI.Services;
 using System;
 using System.Collections.Concurrent;
 using System.Collections.Generic;
@@ -13,14 +12,10 @@ using System.Linq;
 using System.Linq.Expressions;
 using System.Net.Http;
 using System.Threading.Tasks;
-using static DORVOLIO.Restaurant.Service;
-using DORVOLIO.Models.Restaurant.Data;
-using DORVOLIO.Models.Restaurant.service;
 using FreeSql;
 using static FreeSql.Internal.GlobalFilter;
 using DORVOLIO.Services;
 using DORVOLIO.EnumsRes;
-using DORVOLIO.Services.Tools;
 
 namespace DORVOLIO.Restaurant
 {
@@ -97,7 +92,7 @@ namespace DORVOLIO.Restaurant
         /// <param name="customerID"></param>
         /// <param name="customerName"></param>
         /// <returns>订单号码，是否已有订单</returns>
-        public (int, bool) GenOrderID(int? orderID, string customerID, string customerName)
+        public (int RealOrderID, bool) GenOrderID(int? orderID, string customerID, string customerName = null)
         {
             if (orderID is null || orderID == 0)
             {
@@ -398,7 +393,7 @@ namespace DORVOLIO.Restaurant
             // a kitchen-only run.
             if (!is_print && !cookOnly)
             {
-                commands.AddRange(await this.Printone(SQL_OrderID, PrintType.结账Ticket, somethins, false,
+                commands.AddRange(await this.BuildTicket(SQL_OrderID, PrintType.结账Ticket, somethins, false,
                     打印预览, null,
                     cmdsOnly));
             }

@@ -458,10 +458,10 @@ namespace DORVOLIO.Restaurant
                     // when there is more than one label.
                     PrintCommand labels = new PrintCommand("Label",
                         $"ID:{somethins.OrderID}{(reportData.Count > 1 ? $"[{index}/{reportData.Count}]" : "")}‰" +
-                        $"{rk(item.ProductName)}‰" +
-                        $"{rk(item.Remark)}‰" +
+                        $"{StripPermille(item.ProductName)}‰" +
+                        $"{StripPermille(item.Remark)}‰" +
                         $"{item.Quantity}‰" +
-                        $"{rk(item.UserCode)}");
+                        $"{StripPermille(item.UserCode)}");
                     Result.AddCommand(labels);
                 }
                 return Result;
@@ -477,7 +477,7 @@ namespace DORVOLIO.Restaurant
             else switch (prntype)
             {
                 case DORVOLIO.EnumsRes.PrintType.接单:
-                    Result.AddCommands(await Printone(somethins.OrderID, prntype, somethins, forceEInvoice, 打印预览, printer, cmdsOnly));
+                    Result.AddCommands(await BuildTicket(somethins.OrderID, prntype, somethins, forceEInvoice, 打印预览, printer, cmdsOnly));
                     break;
                 case DORVOLIO.EnumsRes.PrintType.自动页结账:
                     Result.AddCommands(await PrintAuto(somethins.OrderID, ticket_txt, somethins, 打印预览, onRefresh, cmdsOnly));
@@ -503,11 +503,11 @@ namespace DORVOLIO.Restaurant
                     }
                     else
                     {
-                        Result.AddCommands(await Printone(somethins.OrderID, prntype, somethins, forceEInvoice, 打印预览, printer, cmdsOnly));
+                        Result.AddCommands(await BuildTicket(somethins.OrderID, prntype, somethins, forceEInvoice, 打印预览, printer, cmdsOnly));
                     }
                     break;
                 case DORVOLIO.EnumsRes.PrintType.自动线上完成:
-                    Result.AddCommands(await Printone(somethins.OrderID, prntype, somethins, forceEInvoice, 打印预览, printer, cmdsOnly, true));
+                    Result.AddCommands(await BuildTicket(somethins.OrderID, prntype, somethins, forceEInvoice, 打印预览, printer, cmdsOnly, true));
                     // After the online order is printed, an order that FinishOrderID names is also
                     // printed through the auto path.
                     if (FinishOrderID != null) Result.AddCommands(await PrintAuto(FinishOrderID.Value, ticket_txt, somethins, 打印预览, onRefresh, cmdsOnly, true));
@@ -545,7 +545,7 @@ namespace DORVOLIO.Restaurant
             {
                 // With queueing, the test is only queued. An AddTaskList result other than 1 is
                 // shown as "[出错]".
-                var x = AddTaskList(null, EnumsRes.PrintingQueue.打印测试, printerName);
+                var x = AddTaskList(null, EnumsRes.打印队列格式.打印测试, printerName);
                 return "使用打印队列 " + (x == 1 ? "" : "[出错]");
             }
             else

@@ -8,7 +8,6 @@ using System;
 using System.Collections.Generic;
 using System.Data;
 using System.Linq;
-using Databases = DORVOLIO.Models.Databases;
 using DateTime = System.DateTime;
 
 namespace DORVOLIO.Restaurant
@@ -50,12 +49,6 @@ namespace DORVOLIO.Restaurant
         /// <param name="orderID"></param>
         /// <returns></returns>
         public decimal AppOrderDiscount(int orderID) => fsql.Select<ResAppOrders>().Where(a => a.OrderID == orderID).First(a => a.Discount ?? 0).ToDecimal(); 
-
-        public class DeskRes 
-        {
-            public int DeskConut { get; set; }
-            public List<ResCustomersDto> DeskList { get; set; }
-        }
 
         public DeskRes AppDeskInit(MesasOptions _reportOptions)
         {

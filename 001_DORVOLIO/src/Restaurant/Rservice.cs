@@ -1,12 +1,8 @@
 using DORVOLIO.EnumsRes;
 using DORVOLIO.Models.Dto;
 using DORVOLIO.Models.Entity;
-using DORVOLIO.Models.marco;
-using DORVOLIO.Models.Plus;
 using DORVOLIO.Models.Restaurant;
 using DORVOLIO.Services;
-using ESCPOS_NET;
-using ESCPOS_NET.Emitters;
 using FreeSql;
 using Newtonsoft.Json;
 using Newtonsoft.Json.Linq;
@@ -28,9 +24,9 @@ namespace DORVOLIO.Restaurant
 
         public bool 清空非服务中单据()
         {
-            var ids = fsql.Select<ResAppOrders>().Where(a => a.Status != (int)OrderStatus.服务中).ToList(a => a.OrderID);
+            var ids = fsql.Select<ResAppOrders>().Where(a => a.Status != OrderStatus.服务中).ToList(a => a.OrderID);
             var tt1 = fsql.Delete<ResAppOrderDetails>().Where(a => ids.Contains(a.OrderID.Value)).ExecuteAffrows();
-            var tt2 = fsql.Delete<ResAppOrders>().Where(a => a.Status != (int)OrderStatus.服务中).ExecuteAffrows();
+            var tt2 = fsql.Delete<ResAppOrders>().Where(a => a.Status != OrderStatus.服务中).ExecuteAffrows();
             return (tt1 > 0 || tt2 > 0);
         }
         

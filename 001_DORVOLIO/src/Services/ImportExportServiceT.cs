@@ -17,7 +17,6 @@ using DORVOLIO.Models.Entity;
 using DORVOLIO.Models.Restaurant;
 using DORVOLIO.Restaurant;
 using FreeSql.DataAnnotations;
-using DORVOLIO.Models.ParametrosConfig;
 
 namespace DORVOLIO.Services
 {
@@ -534,13 +533,13 @@ namespace DORVOLIO.Services
 
                 PricePurchase = 0,
                 UnitPrice = a.UnitPrice,
-                Discount = a.Discount,
+                Discount = a.Discount ?? 0,
                 UnitsInStock = 0,
                 CategoryName = a.resCategories.CategoryName,
                 Remark = a.Remark,
                 ProductName2 = a.ProductName2,
                 UnitPrice2 = a.UnitPrice2,
-                Tax = a.Tax,
+                Tax = a.Tax ?? 0,
             });
 
 

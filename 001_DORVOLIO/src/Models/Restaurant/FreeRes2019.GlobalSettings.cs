@@ -1114,5 +1114,29 @@ namespace DORVOLIO.Models.Restaurant
         }
 
         #endregion
+
+        #region 电子发票
+        /// <summary>The e-invoice settings of configWeb (EInvoiceCode, TicketBAICode, TicketBAI_API), as the config page last read them.</summary>
+        public string EInvoiceCode
+        {
+            get { return _EInvoiceCode; }
+            set { if (_EInvoiceCode == value) return; var before = _EInvoiceCode; _EInvoiceCode = value; OnPropertyChanged(propertyName: "EInvoiceCode", before: before, after: value); }
+        }
+        private string _EInvoiceCode;
+
+        public string TicketBAICode
+        {
+            get { return _TicketBAICode; }
+            set { if (_TicketBAICode == value) return; var before = _TicketBAICode; _TicketBAICode = value; OnPropertyChanged(propertyName: "TicketBAICode", before: before, after: value); }
+        }
+        private string _TicketBAICode;
+
+        public string TicketBAI_API
+        {
+            get { return _TicketBAI_API; }
+            set { if (_TicketBAI_API == value) return; var before = _TicketBAI_API; _TicketBAI_API = value; OnPropertyChanged(propertyName: "TicketBAI_API", before: before, after: value); }
+        }
+        private string _TicketBAI_API;
+        #endregion
     }
 }

@@ -3,7 +3,6 @@ using System.Data.SqlClient;
 using System.Diagnostics;
 using System.IO;
 using DORVOLIO.Restaurant;
-using Microsoft.Extensions.Configuration;
 
 namespace DORVOLIO.Models.Restaurant
 {

@@ -1,4 +1,3 @@
-using DORVOLIO.ExternalApps.Common.Enums;
 using DORVOLIO.Models;
 using DORVOLIO.Models.Restaurant;
 using DORVOLIO.Restaurant;

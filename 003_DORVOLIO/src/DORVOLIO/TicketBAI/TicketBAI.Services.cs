@@ -1,7 +1,4 @@
-// Reads the program's database through DORVOLIO.Restaurant.Startup.fsql() (part 001). Until part 001
-// is compiled into this assembly the file is left out by the #if below; remove the #if/#endif (or
-// define DORVOLIO_PART001) when it is.
-#if DORVOLIO_PART001
+// The e-invoice helpers; they read the program's database through DORVOLIO.Restaurant.Startup.fsql().
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -281,4 +278,3 @@ namespace DORVOLIO.TicketBAI.Utils
         public static float Porcentaje(float tax) => tax > 1 ? tax : (float)Math.Round(tax * 100d, 2);
     }
 }
-#endif

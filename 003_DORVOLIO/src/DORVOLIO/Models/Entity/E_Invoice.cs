@@ -305,6 +305,37 @@ public class E_Invoice : DataTableBase
     [DisplayName("接收数据Peru")]
     public PanamaEInvoiceRespone? ResponsePanama { get => _responsePanama; set { if (Equals(_responsePanama, value)) return; _responsePanama = value; OnPropertyChanged(nameof(ResponsePanamaStr)); OnPropertyChanged(nameof(ResponsePanama)); } }
     #endregion
+
+    #region Invoice data
+    private string _customerID, _mentionInvoice, _tipoFactura, _invoiceLang, _invoiceTempFilePath, _invoiceFilePath, _printLang, _status, _taxNumber;
+    private DateTime? _operationDate;
+    private decimal _amountTotal;
+    /// <summary>The customer the invoice is made out to (Customers.CustomerID).</summary>
+    [JsonProperty, Column(StringLength = 255)]
+    public string CustomerID { get => _customerID; set => SetProperty(ref _customerID, value); }
+    [JsonProperty, Column(StringLength = -1)]
+    public string MentionInvoice { get => _mentionInvoice; set => SetProperty(ref _mentionInvoice, value); }
+    /// <summary>The request kind (ProductType): a registration or an annulment.</summary>
+    [JsonProperty, Column(StringLength = 50)]
+    public string TipoFactura { get => _tipoFactura; set => SetProperty(ref _tipoFactura, value); }
+    [JsonProperty, Column(StringLength = 50)]
+    public string InvoiceLang { get => _invoiceLang; set => SetProperty(ref _invoiceLang, value); }
+    [JsonProperty, Column(StringLength = 500)]
+    public string InvoiceTempFilePath { get => _invoiceTempFilePath; set => SetProperty(ref _invoiceTempFilePath, value); }
+    [JsonProperty, Column(StringLength = 500)]
+    public string InvoiceFilePath { get => _invoiceFilePath; set => SetProperty(ref _invoiceFilePath, value); }
+    [JsonProperty, Column(StringLength = 50)]
+    public string PrintLang { get => _printLang; set => SetProperty(ref _printLang, value); }
+    /// <summary>Signed or Rejected, as the service answered.</summary>
+    [JsonProperty, Column(StringLength = 50)]
+    public string status { get => _status; set => SetProperty(ref _status, value); }
+    [JsonProperty, Column(StringLength = 50)]
+    public string taxNumber { get => _taxNumber; set => SetProperty(ref _taxNumber, value); }
+    [JsonProperty]
+    public DateTime? OperationDate { get => _operationDate; set => SetProperty(ref _operationDate, value); }
+    [JsonProperty, Column(DbType = "decimal(19,4)")]
+    public decimal AmountTotal { get => _amountTotal; set => SetProperty(ref _amountTotal, value); }
+    #endregion
 }
 /// <summary>
 /// Shared by every *Str getter to turn a payload into readable text.

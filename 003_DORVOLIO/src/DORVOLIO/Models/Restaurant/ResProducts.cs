@@ -105,3 +105,12 @@ public class SaveAttribute : System.Attribute
     public SaveAttribute(string name) { Name = name; }
     public string Name { get; }
 }
+
+/// <summary>A category button of the order page, with how many of its dishes the open order holds.</summary>
+[Table(Name = "Categories", DisableSyncStructure = true)]
+public class ResCategoriesOrders : ResCategories
+{
+    [Column(IsIgnore = true)]
+    public int? Quantity { get => quantity; set => SetProperty(ref quantity, value); }
+    int? quantity;
+}
