@@ -3,15 +3,12 @@ using System;
 using System.Collections.Generic;
 using System.Globalization;
 using System.Linq;
-using System.Net.Http;
-using System.Text;
 using System.Threading.Tasks;
 using DORVOLIO.Models.Entity;
 using DORVOLIO.Models.Restaurant;
 using DORVOLIO.Restaurant;
 using DORVOLIO.TicketBAI.Modelo;
 using DORVOLIO.TicketBAI.Modelos;
-using DORVOLIO.TicketBAI.Services;
 using Newtonsoft.Json;
 using static DORVOLIO.TicketBAI.Utils.Utils;
 
@@ -147,13 +144,15 @@ namespace DORVOLIO.TicketBAI
 
         static async Task<(string info, InformeIvaRespone respone)> Informe(DateTime datestart, DateTime dateend, Titular titular, string agrupacion)
         {
-            var answer = await TicketBAIClient.PostAsync("/informe_iva", new InformeIva
+            var request = JsonConvert.SerializeObject(new InformeIva
             {
                 titular = titular,
                 desde = Fecha(datestart),
                 hasta = Fecha(dateend),
                 agrupacion = agrupacion,
-            });
+            }, new JsonSerializerSettings { NullValueHandling = NullValueHandling.Ignore });
+            // An error answer carries its JSON body too, so the body is read whatever the status.
+            var answer = await new DORVOLIO.API.AppResService(null).fetch(UrlApi + "/informe_iva", request, "POST", returnErrorBody: true);
             var respone = JsonConvert.DeserializeObject<InformeIvaRespone>(answer) ?? throw new Exception("API return null");
             if (respone.ErrorCodigo != 0) throw new Exception(respone.ErrorDescripcion);
             respone.detalles ??= new List<TicketBai_InformesDeIvaBase>();
@@ -214,26 +213,6 @@ namespace DORVOLIO.TicketBAI.Modelos
         public string nombre { get; set; }
         public int n_facturas { get; set; }
         public List<Service.TicketBai_InformesDeIvaBase> detalles { get; set; }
-    }
-}
-
-namespace DORVOLIO.TicketBAI.Services
-{
-    /// <summary>
-    /// Posts to the TicketBAI API set in configWeb ticketbaiApi. An error answer (HTTP 500) also
-    /// carries its JSON body, so the body is returned whatever the status.
-    /// </summary>
-    public static class TicketBAIClient
-    {
-        static readonly HttpClient http = new HttpClient();
-        static readonly JsonSerializerSettings setting = new() { NullValueHandling = NullValueHandling.Ignore };
-
-        public static async Task<string> PostAsync(string path, object data)
-        {
-            using var content = new StringContent(JsonConvert.SerializeObject(data, setting), Encoding.UTF8, "application/json");
-            using var rsp = await http.PostAsync(Utils.Utils.UrlApi + path, content);
-            return await rsp.Content.ReadAsStringAsync();
-        }
     }
 }
 
