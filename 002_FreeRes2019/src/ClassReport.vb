@@ -73,8 +73,9 @@ Public Class ClassReport
 
         Dim i As Integer = 0
         Dim rs As New Rservice
+        ' A status stored by name (已结账, 服务中) is taken as it is; the other labels (全部, es/en) go through TransStatus.
         Dim options As New Rservice.ReportOptions With {
-            .Status = status,
+            .Status = If([Enum].IsDefined(GetType(DORVOLIO.Models.Restaurant.OrderStatus), status), [Enum].Parse(GetType(DORVOLIO.Models.Restaurant.OrderStatus), status), Rservice.TransStatus(status)),
             .OrderDateStart = orderDate1,
             .OrderDate2 = orderDate2,
             .IsOrderListOnlyApp = G.isOrderListOnlyApp,

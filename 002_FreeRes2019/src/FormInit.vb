@@ -1,9 +1,10 @@
 Imports DORVOLIO.Restaurant
 
 ''' <summary>
-''' Start-up form of the database connection: TestDbConnection builds G.ConnectionString and G.ConPublic
-''' from the settings (colordre is the database server, db the database) and opens the connection once;
-''' it throws when the server cannot be reached.
+''' Start-up form of the database connection, shown by the application framework before the main form
+''' (My Project/ApplicationEvents.vb). TestDbConnection builds G.ConnectionString and G.ConPublic from the
+''' settings (colordre is the database server, db the database) and opens the connection once; it throws
+''' when the server cannot be reached.
 ''' </summary>
 Public Class FormInit
     Inherits Form
@@ -22,5 +23,24 @@ Public Class FormInit
         G.ConPublic = New SqlClient.SqlConnection(G.ConnectionString)
         G.ConPublic.Open()
         G.ConPublic.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Takes the screen scale, connects, points FreeSql (Startup.connstr) at the same database and
+    ''' upgrades its schema, as the DB button of the configuration page does; closes with OK, or with
+    ''' Cancel when the database cannot be reached.
+    ''' </summary>
+    Private Sub FormInit_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        G.dpirate = FormExtensions.GetDisplayScaleFactor(Me)
+        Try
+            TestDbConnection()
+            Startup.connstr = G.ConnectionString
+            Startup._fsql = Nothing
+            ClassUpdateDB.updateDB()
+            DialogResult = DialogResult.OK
+        Catch ex As Exception
+            MsgBox("请检查数据连接" & vbNewLine & ex.Message)
+            DialogResult = DialogResult.Cancel
+        End Try
     End Sub
 End Class

@@ -430,7 +430,7 @@ Partial Public Class FormRes
     Private Sub btnCalcReport_Click(sender As Object, e As EventArgs) Handles btnCalcReport.Click
         MsgBox(sender.Text)
     End Sub
-    Private Sub FormRes_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub FormRes_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         FormMonitor1.Close()
         FormMonitor2.Close()
     End Sub

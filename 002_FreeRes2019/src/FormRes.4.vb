@@ -88,8 +88,13 @@ start """" ""FreeRes2019.exe"" "
         If Prog IsNot Nothing Then Prog.Visible = False
     End Sub
 
-    Private Async Sub Form_Shown(sender As Object, e As EventArgs)
+    Private Async Sub Form_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         log("启动Form_Shown", (Now - starttime).TotalMilliseconds.ToString())
+        ' The pay, invoice, ticket preview and line remark panels are shown over the form when needed.
+        For Each uc As Control In {UcPay1, UcInvoiceInfo1, UcLog1, UcOrderDetailsRemark1}
+            uc.Visible = False
+            Controls.Add(uc)
+        Next
 
 
         TabControlMain.ItemSize = New Size(0, 1)

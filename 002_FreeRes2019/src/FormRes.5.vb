@@ -1,5 +1,6 @@
 Imports DORVOLIO.EnumsRes
 Imports DORVOLIO.Restaurant
+Imports DORVOLIO.Services
 
 Partial Public Class FormRes
     Inherits System.Windows.Forms.Form
@@ -77,5 +78,71 @@ Partial Public Class FormRes
     Private Sub init6Config()
         ClassConfig.initConfig(flpConfig)
         log("初始化线程6完成-flpConfig", (Now - starttime).TotalMilliseconds.ToString())
+    End Sub
+
+    ''' <summary>The left buttons open the page of TabControlMain their Tag names (0..7); the configuration
+    ''' page (7) leads to the lock page (8) while no administrator is logged in.</summary>
+    Private Sub btnLeft_Click(sender As Object, e As EventArgs) Handles btnLeft1.Click, btnLeft2.Click, btnLeft3.Click, btnLeft4.Click, btnLeft5.Click, btnLeft6.Click, btnLeft7.Click, btnLeft8.Click
+        Dim page As Integer = CInt(sender.Tag)
+        TabControlMain.SelectedIndex = If(page = 7 AndAlso Not G.isAdmin, 8, page)
+    End Sub
+
+    ''' <summary>Marks the left button of the page opened and refreshes the page: the tables (and their timer),
+    ''' the open order, the open orders list, the day report.</summary>
+    Private Sub TabControlMain_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabControlMain.SelectedIndexChanged
+        For Each b In {btnLeft1, btnLeft2, btnLeft3, btnLeft4, btnLeft5, btnLeft6, btnLeft7, btnLeft8}
+            b.BackColor = If(CInt(b.Tag) = TabControlMain.SelectedIndex, Color.OrangeRed, Color.DimGray)
+        Next
+        If Not loadFinish Then Exit Sub
+        TimerRefreshTable.Enabled = TabControlMain.SelectedIndex = 0
+        Select Case TabControlMain.SelectedIndex
+            Case 0 : ClassMesas.Desk_refresh(flpDesk, G.selectCusGroup, G.IsSelectCusGroup2, G.DeskSearch)
+            Case 1 : BtnClickII("refreshOrder")
+            Case 3 : LoadOrderList()
+            Case 5 : If Not G.isReportBusy Then ClassReport.loadReportDay(flpReportDay, ComboBox1.Text, DateTimePicker1.Value.Date, "")
+        End Select
+    End Sub
+
+    Private Sub TimerRefreshTable_Tick(sender As Object, e As EventArgs) Handles TimerRefreshTable.Tick
+        ClassMesas.Desk_refresh(flpDesk, G.selectCusGroup, G.IsSelectCusGroup2, G.DeskSearch)
+    End Sub
+
+    ''' <summary>Test print on the receipt printer, as btnPrnBarTest does on the bar printer.</summary>
+    Private Sub btnPrnTest_Click(sender As Object, e As EventArgs) Handles btnPrnTest.Click
+        G.CFG_Printer = PrinterDirectPrint.Text
+        Dim strError As String = Printer_ESC_POS.PrintTicketEscpos(G.CFG_Printer, strOutputData, Now, Now, True, "SPR-350", 42, 42, False, 0, Nothing, "", False, False, False, False, False, False, 4)
+        If strError.StartsWith("ERR:") Then MsgBox(strError, MsgBoxStyle.Exclamation)
+        If My.Settings.UseLocalPrinter = False Then
+            service.SetConfig(ConfigKey.Printer, PrinterDirectPrint.Text)
+            service.loadCfg(True)
+        End If
+    End Sub
+
+    ''' <summary>Test print on the kitchen printer.</summary>
+    Private Sub btnPrnCookTest_Click(sender As Object, e As EventArgs) Handles btnPrnCookTest.Click
+        G.CFG_PrinterCook = cbPrinterCook.Text
+        Dim strError As String = Printer_ESC_POS.PrintTicketEscpos(G.CFG_PrinterCook, strOutputData, Now, Now, True, "SPR-350", 42, 42, False, 0, Nothing, "", False, False, False, False, False, False, 4)
+        If strError.StartsWith("ERR:") Then MsgBox(strError, MsgBoxStyle.Exclamation)
+        If My.Settings.UseLocalPrinter = False Then
+            service.SetConfig(ConfigKey.PrinterCook, cbPrinterCook.Text)
+            service.loadCfg(True)
+        End If
+    End Sub
+
+    ''' <summary>Test print on the second kitchen printer.</summary>
+    Private Sub btnPrnCookIITest_Click(sender As Object, e As EventArgs) Handles btnPrnCookIITest.Click
+        G.CFG_PrinterCookII = cbPrinterCookII.Text
+        Dim strError As String = Printer_ESC_POS.PrintTicketEscpos(G.CFG_PrinterCookII, strOutputData, Now, Now, True, "SPR-350", 42, 42, False, 0, Nothing, "", False, False, False, False, False, False, 4)
+        If strError.StartsWith("ERR:") Then MsgBox(strError, MsgBoxStyle.Exclamation)
+        If My.Settings.UseLocalPrinter = False Then
+            service.SetConfig(ConfigKey.PrinterCookII, cbPrinterCookII.Text)
+            service.loadCfg(True)
+        End If
+    End Sub
+
+    ''' <summary>The TicketBAI presential check of the shop's NIF; shows the answer.</summary>
+    Private Async Sub btnFace2faceVerification_Click(sender As Object, e As EventArgs) Handles btnFace2faceVerification.Click
+        Dim rt = Await service.验证资料TicketBAI(service.GetConfig(ConfigKey.NIF))
+        MsgBox($"{rt.ErrorCodigo}: {rt.ErrorDescripcion}")
     End Sub
 End Class

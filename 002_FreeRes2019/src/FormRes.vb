@@ -19,13 +19,11 @@ Partial Public Class FormRes
     ''' </summary>
     Private loadFinish As Boolean
     ''' <summary>
-    ''' Date is System.DateTime, a value type. Until it is assigned, it holds DateTime.MinValue
-    ''' (midnight, 1 January of year 1), never Nothing, so a subtraction made before any assignment
-    ''' gives a very large span.
+    ''' When the form was made: the start-up log lines give the milliseconds since then.
     ''' </summary>
-    Dim starttime As Date
-    Dim resources As System.ComponentModel.ComponentResourceManager
-    Private service As DORVOLIO.Restaurant.Rservice
+    Dim starttime As Date = Now
+    Dim resources As New System.ComponentModel.ComponentResourceManager(GetType(FormRes))
+    Private service As New DORVOLIO.Restaurant.Rservice
 
     ''' <summary>
     ''' Dim at class level declares a Private field, the same access as the Private fields around

@@ -24,11 +24,13 @@ Public Class UcDesk
     Dim tt3 As New ToolTip
     Sub SetItem(item As DORVOLIO.Models.Restaurant.ResCustomersDto)
         SuspendLayout()
+        ' The order status by its stored name (服务中, 结账中 ...).
+        Dim status As String = item.Status?.ToString()
 
         ' An empty colour or "White" falls back to the status colour, so a custom white never
         ' overrides the status.
         If String.IsNullOrEmpty(item.Color) OrElse item.Color = "White" Then
-            Select Case item.Status
+            Select Case status
                 Case ("服务中")
                     Me.BackColor = Color.White
                 Case ("结账中")
@@ -40,17 +42,17 @@ Public Class UcDesk
             Me.BackColor = System.Drawing.ColorTranslator.FromHtml(item.Color)
         End If
         ' The Chinese status is kept for other languages and for statuses with no translation.
-        DeskStatus.Text = item.Status
+        DeskStatus.Text = status
         Select Case S.Language
             Case "en"
-                Select Case item.Status
+                Select Case status
                     Case "结账中"
                         Me.DeskStatus.Text = "Paying"
                     Case "服务中"
                         Me.DeskStatus.Text = "In service"
                 End Select
             Case "es"
-                Select Case item.Status
+                Select Case status
                     Case "结账中"
                         Me.DeskStatus.Text = "Pagando"
                     Case "服务中"

@@ -83,7 +83,7 @@ namespace FreeSql
             }
             if (!list.Any(c => c.Attr.IsPrimary))
             {
-                var id = list.FirstOrDefault(c => string.Equals(c.Prop.Name, "id", StringComparison.OrdinalIgnoreCase));
+                var id = list.FirstOrDefault(c => string.Equals(c.Prop.Name, "id", StringComparison.OrdinalIgnoreCase)) ?? list.FirstOrDefault(c => c.Attr.IsIdentity);
                 if (id != null) id.Attr.IsPrimary = true;
             }
             var first = list.Where(c => c.Attr.Position > 0).OrderBy(c => c.Attr.Position);

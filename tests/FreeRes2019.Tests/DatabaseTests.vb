@@ -2,6 +2,7 @@ Imports DORVOLIO.Models.Restaurant
 Imports DORVOLIO.Restaurant
 
 ''' <summary>Jobs on a new database of the SQL Server stand-in, joined the way the program joins them.</summary>
+<Collection("Program state")>
 Public Class DatabaseTests
     <Fact>
     Public Sub UpgradeOfANewDatabaseReachesTheFinalVersionAndTheServiceKeepsCategories()
