@@ -180,6 +180,7 @@ start """" ""FreeRes2019.exe"" "
         AddHandler btnPrn.Click, AddressOf BtnClick
         AddHandler btnPrnForce.Click, AddressOf BtnClick
         AddHandler btnReportPrint.Click, AddressOf BtnClick
+        AddHandler btnRePrint.Click, AddressOf BtnClick
         AddHandler btnInvoice.Click, AddressOf BtnClick
         AddHandler btnInvoice2.Click, AddressOf BtnClick
         AddHandler btnpreTicket.Click, AddressOf BtnClick

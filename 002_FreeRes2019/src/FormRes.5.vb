@@ -70,9 +70,12 @@ Partial Public Class FormRes
     End Sub
 
     Private Sub init5CustomerEdit()
-        ClassMesas.CustomerEditor_Init(flpClients)
-        ClassCustomerGroup.CustomerGroupNameEditor_load(flpCusGroup)
+        延时加载初始化编辑客户()
         log("初始化线程5完成-flpClients", (Now - starttime).TotalMilliseconds.ToString())
+    End Sub
+
+    Private Sub btnUsers_Click(sender As Object, e As EventArgs) Handles btnUsers.Click
+        FormUsers.Show()
     End Sub
 
     Private Sub init6Config()

@@ -969,7 +969,7 @@ Partial Class FormRes
         resources.ApplyResources(Me.btnRePrint, "btnRePrint")
         Me.btnRePrint.ForeColor = System.Drawing.Color.White
         Me.btnRePrint.Name = "btnRePrint"
-        Me.btnRePrint.Tag = ""
+        Me.btnRePrint.Tag = "RePrint"
         Me.btnRePrint.UseVisualStyleBackColor = False
         '
         'btnModifyInvoiceDates

@@ -32,11 +32,8 @@ Partial Public Class FormRes
     Dim titleOrg As String
     Private flpPayCtrlConut As Integer
     Dim index As Integer
-    ''' <summary>
-    ''' Starts as Nothing rather than an empty string. String.IsNullOrEmpty treats both the same,
-    ''' but members called on it directly throw until it is assigned.
-    ''' </summary>
-    Dim strOutputData As String
+    ''' <summary>The text of the test prints: the service's test text.</summary>
+    Dim strOutputData As String = service.strOutputData
     Dim isIdel As Boolean
     Dim Button打印服务器_BackColor As Color
 

@@ -256,3 +256,18 @@ CREATE TABLE SpecList (
 CREATE TABLE Sys_log_All (
     ID int IDENTITY(1,1) NOT NULL PRIMARY KEY
 )
+
+-- The settings rows of the printers and of printing that the program reads and updates (SetConfig only
+-- updates a row) but no upgrade step inserts; the table is the one ClassUpdateDB creates when missing.
+CREATE TABLE configWeb (
+    [ID] Integer NOT NULL PRIMARY KEY IDENTITY(1, 1),
+    [keyname] nvarchar(128) NOT NULL,
+    [kevalue] nvarchar(max) NULL,
+    Descr nvarchar(128),
+    KeyType int NOT NULL DEFAULT 0,
+    keyGroup nvarchar(128) NULL DEFAULT ''
+)
+
+INSERT INTO configWeb (keyname, kevalue, Descr) VALUES ('Printer', '', '小票打印机'), ('PrinterCook', '', '厨单打印机'), ('PrinterBar', '', '吧台打印机'),
+    ('Printer0', '', 'A0'), ('Printer1', '', 'A1'), ('Printer2', '', 'A2'), ('Printer3', '', 'A3'), ('Printer4', '', 'A4'), ('Printer5', '', 'A5'),
+    ('PrintEnable', '0', '打印')

@@ -326,8 +326,8 @@ Public Class UcMenuEdit
         Else
             filename = $"{G.AppPhotoPath}{Code.Text}.jpg"
             filename = filename.Replace("*", "_")
-            If Not My.Computer.FileSystem.DirectoryExists(G.AppPath & "\Photo") Then
-                My.Computer.FileSystem.CreateDirectory(G.AppPath & "\Photo")
+            If Not My.Computer.FileSystem.DirectoryExists(G.AppPhotoPath) Then
+                My.Computer.FileSystem.CreateDirectory(G.AppPhotoPath)
             End If
 
             Try

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Net
 Imports System.Net.Sockets
 
 ''' <summary>
@@ -14,18 +13,10 @@ Public NotInheritable Class SqlServerStandIn
     Public ReadOnly Property DataFolder As String
 
     Public Sub New()
-        Dim root = AppDomain.CurrentDomain.BaseDirectory
-        Do Until File.Exists(Path.Combine(root, "FreeRes2019.sln"))
-            root = Path.GetDirectoryName(root)
-        Loop
-        Dim listener As New TcpListener(IPAddress.Loopback, 0)
-        listener.Start()
-        Port = CType(listener.LocalEndpoint, IPEndPoint).Port
-        listener.Stop()
+        Port = FreePort()
         DataFolder = Path.Combine(Path.GetTempPath(), "res-test-" & Guid.NewGuid().ToString("N"))
-        Dim dll = Path.Combine(root, "stubs", "SqlServer", "bin", "Debug", "net10.0", "SqlServer.dll")
-        Dim schema = Path.Combine(root, "002_FreeRes2019", "src", "res_data.sql")
-        process = Process.Start(New ProcessStartInfo("dotnet", $"""{dll}"" --port {Port} --data ""{DataFolder}"" --init res_data=""{schema}""") With {.UseShellExecute = False})
+        Dim schema = Path.Combine(RepositoryRoot(), "002_FreeRes2019", "src", "res_data.sql")
+        process = Start("SqlServer", $"--port {Port} --data ""{DataFolder}"" --init res_data=""{schema}""")
         Dim until = Date.Now.AddSeconds(60)
         Do
             Try
@@ -45,12 +36,7 @@ Public NotInheritable Class SqlServerStandIn
         End Get
     End Property
 
+    ''' <summary>Nothing: the server runs until the "Program state" tests end (StandIns).</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Not process.HasExited Then process.Kill()
-        process.WaitForExit(5000)
-        Try
-            Directory.Delete(DataFolder, True)
-        Catch ex As IOException
-        End Try
     End Sub
 End Class

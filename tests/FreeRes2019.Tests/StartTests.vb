@@ -10,7 +10,9 @@ Public Class StartTests
     Public Sub TheTablePageListsTheTablesOfTheDatabase()
         Using server As New SqlServerStandIn()
             MySettings.Default.colordre = "127.0.0.1," & server.Port
-            Assert.Equal(DialogResult.OK, MyProject.Forms.FormInit.ShowDialog())
+            Using init As New FormInit
+                Assert.Equal(DialogResult.OK, init.ShowDialog())
+            End Using
             Dim service As New Rservice
             For Each id In {"1", "2", "3"}
                 service.AddCustomer(New ResCustomersLite With {.CustomerID = id, .CompanyName = "Mesa " & id, .CusGroup = 1})

@@ -189,8 +189,8 @@ namespace DORVOLIO.Restaurant
             foreach (var xq in tmpDetails)
             {
                 totalAmount += 1;
-                // Kitchen tickets and reprints show the full Quantity. Other prints show PrnQty.
-                if (prntype != EnumsRes.PrintType.sendcook && prntype != EnumsRes.PrintType.Reprint)
+                // Kitchen tickets show PrnQty, the quantity still to send; bills and reprints the full Quantity.
+                if (prntype == EnumsRes.PrintType.sendcook)
                 {
                     body += xq.PrnQty.GetValueOrDefault().ToString("F0").PadRight(4, char1);
                 }

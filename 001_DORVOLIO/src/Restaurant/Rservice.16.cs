@@ -93,8 +93,9 @@ namespace DORVOLIO.Restaurant
             }).ToList();
         }
 
-        /// <summary>Menu of a category for an order (the VB screens' name for GetOrdersMenu).</summary>
-        public List<ResOrdersMenu> OrdersMenu(int? orderID, int? categoryID, string SearchText = null) => GetOrdersMenu(orderID, categoryID, SearchText);
+        /// <summary>Menu for an order (the VB screens' name for GetOrdersMenu): every product, since the menu tiles are
+        /// reused by position and UcOrderCtrl.SetItem shows those of the category chosen.</summary>
+        public List<ResOrdersMenu> OrdersMenu(int? orderID, int? categoryID, string SearchText = null) => GetOrdersMenu(orderID, categoryID, SearchText, true);
 
         /// <summary>Today's report (OrderDateStart, default today; by month with IsReportMounth) from Orders.</summary>
         public List<ResReport> LoadReportDay(out List<string> uUIDs, ReportOptions o)

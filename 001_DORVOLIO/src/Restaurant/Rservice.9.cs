@@ -494,6 +494,7 @@ namespace DORVOLIO.Restaurant
                 case DORVOLIO.EnumsRes.PrintType.历史打印:
                     Result.AddCommand(PrintoneHistory(somethins.OrderID, prntype, somethins, forceEInvoice, 打印预览, cmdsOnly));
                     break;
+                case DORVOLIO.EnumsRes.PrintType.Reprint:
                 case DORVOLIO.EnumsRes.PrintType.APP打印:
                     // The 历史打印 check can never be true inside the APP打印 case, so only
                     // G.isReportHistory decides here.

@@ -35,7 +35,7 @@ namespace DORVOLIO.Models.Restaurant
         /// <summary>
         /// 餐厅桌位图片路径
         /// </summary>
-        public string AppPhotoPath { get; set; } = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Photo");
+        public string AppPhotoPath { get; set; } = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Photo") + Path.DirectorySeparatorChar;
 
         public string serveraddr { get; set; } = "pos.example";
 

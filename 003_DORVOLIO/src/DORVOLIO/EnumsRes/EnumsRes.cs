@@ -112,7 +112,10 @@ namespace DORVOLIO
             return attr.Description;
         }
 
+        /// <summary>A print type by name; the print buttons' tags name three by other words: "auto" (btnPrn),
+        /// "" (btnPrnForce, the bill alone) and "DayReport" (btnReportPrint).</summary>
         public static EnumsRes.PrintType ToPrintTypeEnum(string name) =>
+            name == "auto" ? EnumsRes.PrintType.自动页结账 : name == "" ? EnumsRes.PrintType.接单 : name == "DayReport" ? EnumsRes.PrintType.日报表 :
             (EnumsRes.PrintType)System.Enum.Parse(typeof(EnumsRes.PrintType), name, true);
 
         public static EnumsRes.BtnFunction ToBtnEnum(string name) =>

@@ -1,0 +1,186 @@
+Imports System.Data.SqlClient
+Imports System.Drawing
+Imports System.IO
+Imports System.Windows.Forms
+Imports DORVOLIO.Models.Dto
+Imports DORVOLIO.Models.Restaurant
+Imports DORVOLIO.Restaurant
+Imports FreeRes2019.My
+
+''' <summary>Jobs J35–J40: categories, products and photos, product list, tables and groups, users; each from the
+''' program's start on a new database of the SQL Server stand-in, through the handlers of the controls.</summary>
+<Collection("Program state")>
+Public Class MasterDataJobsTests
+
+    ''' <summary>Runs FormInit, then prepare (data a user made before), shows FormRes and waits until ready.</summary>
+    Private Shared Function Start(server As SqlServerStandIn, prepare As Action(Of Rservice), ready As Func(Of FormRes, Boolean)) As FormRes
+        MySettings.Default.colordre = "127.0.0.1," & server.Port
+        Using init As New FormInit
+            Assert.Equal(DialogResult.OK, init.ShowDialog())
+        End Using
+        prepare?.Invoke(New Rservice)
+        Dim form = MyProject.Forms.FormRes
+        form.Show()
+        WaitFor(Function() form.flpMenuEdit.Controls.Count > 1 AndAlso ready(form))
+        Return form
+    End Function
+
+    Private Shared Sub WaitFor(condition As Func(Of Boolean))
+        Dim until = Date.Now.AddSeconds(60)
+        Do
+            Application.DoEvents()
+        Loop Until condition() OrElse Date.Now > until
+    End Sub
+
+    ''' <summary>The first row of a query as "a|b|c", or Nothing.</summary>
+    Private Shared Function Row(server As SqlServerStandIn, sql As String) As String
+        Using cn As New SqlConnection(server.ConnectionString), cmd As New SqlCommand(sql, cn)
+            cn.Open()
+            Using r = cmd.ExecuteReader()
+                If Not r.Read() Then Return Nothing
+                Return String.Join("|", Enumerable.Range(0, r.FieldCount).Select(Function(i) Convert.ToString(r(i), Globalization.CultureInfo.InvariantCulture)))
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>Answers OK to the next confirmation (Dialog1) the program asks.</summary>
+    Private Shared Sub ConfirmNextDialog()
+        AddHandler MyProject.Forms.Dialog1.Shown, Sub(s, e) CType(s, Form).DialogResult = DialogResult.OK
+    End Sub
+
+    <Fact>
+    Public Sub J35_CategoryEditorAddsRenamesAndDeletesACategory()
+        Using server As New SqlServerStandIn()
+            Dim form = Start(server, Nothing, Function(f) f.flpCategoryEdit.Controls.OfType(Of UcCategoryEdit)().Any(Function(c) c.btnAdd.Tag = "CategoryAdd:Add"))
+            form.btnLeft3.PerformClick()
+            Dim add = form.flpCategoryEdit.Controls.OfType(Of UcCategoryEdit)().Last()
+            add.btnAdd.PerformClick()
+            Assert.Null(Row(server, "SELECT CategoryID FROM Categories"))
+            add.CategoryName.Text = "Postres"
+            add.CheckBoxCook.Checked = True
+            add.btnAdd.PerformClick()
+            Assert.Equal("Postres|True|False", Row(server, "SELECT CategoryName, PrintCookTicket, PrintCookTicket2 FROM Categories"))
+
+            Dim cat = form.flpCategoryEdit.Controls.OfType(Of UcCategoryEdit)().First(Function(c) c.Visible AndAlso c.CategoryID > 0)
+            Assert.Equal("Postres", cat.LabelCategoryName.Text)
+            cat.btnSave.PerformClick()
+            cat.CategoryName.Text = "Flanes"
+            cat.btnSave.PerformClick()
+            Assert.Equal("Flanes", Row(server, "SELECT CategoryName FROM Categories"))
+            Assert.Equal("Flanes", cat.LabelCategoryName.Text)
+
+            cat.btnSave.PerformClick()
+            cat.CheckBoxDel.Checked = True
+            ConfirmNextDialog()
+            cat.btnSave.PerformClick()
+            Assert.Null(Row(server, "SELECT CategoryID FROM Categories"))
+            Assert.False(cat.Visible)
+            form.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J36_MenuEditorAddsAProductToTheChosenCategory()
+        Using server As New SqlServerStandIn()
+            Dim form = Start(server, Sub(s)
+                                         s.AddCategories(New ResCategories With {.CategoryName = "Postres", .PrintCookTicket = True, .PrintCookTicket2 = False, .PrintCookTicketII = False, .PrintGroup = 0})
+                                         s.AddCategories(New ResCategories With {.CategoryName = "Bebidas", .PrintCookTicket = False, .PrintCookTicket2 = True, .PrintCookTicketII = False, .PrintGroup = 0})
+                                     End Sub, Function(f) f.flpMenuEdit.Controls.Count > 1 AndAlso f.flpCategoryEdit.Controls.Count > 2)
+            form.btnLeft3.PerformClick()
+            ModuleMain.BtnClickII(form.flpCategoryEdit.Controls.OfType(Of UcCategoryEdit)().First(Function(c) c.CategoryID = 2).LabelCategoryName.Tag.ToString())
+            Dim add = CType(form.flpMenuEdit.Controls(1), UcMenuEdit)
+            Assert.Equal("1", add.Code.Text)
+            add.Controls.Find("ProductName", True).First().Text = "Agua"
+            add.UnitPrice.Value = 1.5D
+            add.btnAdd.PerformClick()
+            Assert.Equal("1|Agua|2", Row(server, "SELECT UserCode, ProductName, CategoryID FROM Products"))
+            Assert.Equal(1.5D, CDec(Row(server, "SELECT UnitPrice FROM Products")))
+            Assert.Contains(form.flpMenuEdit.Controls.OfType(Of UcMenuEdit)(), Function(m) m.Visible AndAlso m.btnSave.Visible AndAlso m.Controls.Find("ProductName", True).First().Text = "Agua")
+            form.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J37_TheStartDownloadsAProductPhotoIntoThePhotoFolder()
+        Using server As New SqlServerStandIn()
+            Dim photo = Path.Combine(G.AppPhotoPath, "7.jpg")
+            Directory.CreateDirectory(G.AppPhotoPath)
+            File.Delete(photo)
+            Dim bytes As Byte()
+            Using bmp As New Bitmap(4, 4), ms As New MemoryStream()
+                bmp.Save(ms, Imaging.ImageFormat.Jpeg)
+                bytes = ms.ToArray()
+            End Using
+            Dim form = Start(server, Sub(s)
+                                         s.AddProduct(New ResProducts With {.UserCode = "7", .BarCode = "7", .ProductName = "Flan", .UnitPrice = 4.5D, .Tax = 0.1D})
+                                         ClassProduct.saveDB(bytes, "1", "x")
+                                     End Sub, Function(f) File.Exists(photo))
+            form.Close()
+            Assert.Equal(bytes, File.ReadAllBytes(photo))
+            Assert.Equal(ClassProduct.getBytesMd5Hash(bytes), Row(server, "SELECT Picture FROM Products"))
+            File.Delete(photo)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J38_ProductListSavesAPriceEditedInTheGrid()
+        Using server As New SqlServerStandIn()
+            Dim form = Start(server, Sub(s) s.AddProduct(New ResProducts With {.UserCode = "1", .BarCode = "1", .ProductName = "Flan", .UnitPrice = 4.5D, .Tax = 0.1D}), Function(f) True)
+            G.isAdmin = True
+            form.btnLeft7.PerformClick()
+            form.btnMenuList.PerformClick()
+            Dim list = MyProject.Forms.FormMenuList
+            Dim grid = list.DgvProducts
+            Assert.Equal(1, grid.Rows.Count)
+            grid.CurrentCell = grid.Rows(0).Cells(grid.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "UnitPrice").Index)
+            grid.CurrentCell.Value = 5.25D
+            list.btn保存.PerformClick()
+            Assert.Equal(5.25D, CDec(Row(server, "SELECT UnitPrice FROM Products")))
+            list.Close()
+            G.isAdmin = False
+            form.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J39_TableEditorAddsAndDeletesATableAndAddsAGroup()
+        Using server As New SqlServerStandIn()
+            Dim form = Start(server, Nothing, Function(f) f.flpClients.Controls.OfType(Of UcCustomerEdit)().Any(Function(c) c.Name = "CustomerEditAdd") AndAlso f.flpCusGroup.Controls.Count > 1)
+            form.btnLeft5.PerformClick()
+            Dim add = form.flpClients.Controls.OfType(Of UcCustomerEdit)().First(Function(c) c.Name = "CustomerEditAdd")
+            add.CustomerIDTb.Text = "T20"
+            add.CompanyNameTb.Text = "Terraza 20"
+            add.btnAdd.PerformClick()
+            Assert.Equal("T20|Terraza 20|1", Row(server, "SELECT CustomerID, CompanyName, CusGroup FROM Customers"))
+            Dim table = form.flpClients.Controls.OfType(Of UcCustomerEdit)().First(Function(c) c.Visible AndAlso c.Name <> "CustomerEditAdd" AndAlso c.EditCustomerID = "T20")
+            table.btnSave.PerformClick()
+            table.CheckBoxDel.Checked = True
+            ConfirmNextDialog()
+            table.btnSave.PerformClick()
+            Assert.Null(Row(server, "SELECT CustomerID FROM Customers"))
+
+            Dim group = form.flpCusGroup.Controls.OfType(Of UcCusGroupName)().Last()
+            group.CusGroupName.Text = "Terraza"
+            group.btnAdd.PerformClick()
+            Assert.NotNull(Row(server, "SELECT CusGroupID FROM CusGroupName WHERE CusGroupname = 'Terraza'"))
+            Assert.Contains(form.flpCusGroup.Controls.OfType(Of UcCusGroupName)(), Function(g) g.LabelCusGroupName.Text = "Terraza")
+            form.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J40_UsersButtonOpensTheUserListWithPasswordsMasked()
+        Using server As New SqlServerStandIn()
+            Dim form = Start(server, Sub(s) s.AddUser(New ConfigLite With {.Username = "maria", .UserPW = "1234"}), Function(f) True)
+            form.btnLeft7.PerformClick()
+            form.btnUsers.PerformClick()
+            Dim users = MyProject.Forms.FormUsers
+            Assert.True(users.Visible)
+            Dim grid = users.TlpMain.Controls.OfType(Of DataGridView)().Single()
+            Dim maria = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CType(r.DataBoundItem, ConfigNameRes).UserID = "maria")
+            Assert.Equal("****", maria.Cells(grid.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "UserPW").Index).Value)
+            users.Close()
+            form.Close()
+        End Using
+    End Sub
+End Class

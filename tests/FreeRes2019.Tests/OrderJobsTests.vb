@@ -1,0 +1,321 @@
+Imports System.Data.SqlClient
+Imports System.Windows.Forms
+Imports FreeRes2019.My
+
+''' <summary>The program started on a database with tables in two groups and dishes in two categories.</summary>
+Public NotInheritable Class OrderJobsProgram
+    Implements IDisposable
+
+    Public ReadOnly Server As New SqlServerStandIn()
+    Public ReadOnly Form As FormRes
+
+    Public Sub New()
+        MySettings.Default.colordre = "127.0.0.1," & Server.Port
+        Using init As New FormInit
+            Assert.Equal(DialogResult.OK, init.ShowDialog())
+        End Using
+        For i = 1 To 16
+            Exec($"INSERT INTO Customers (CustomerID, CompanyName, CusGroup) VALUES ('{i}','Mesa {i}',1)")
+        Next
+        Exec("INSERT INTO Customers (CustomerID, CompanyName, CusGroup) VALUES ('T1','Terraza 1',2)")
+        Exec("UPDATE CusGroupName SET UsePrice2 = 1 WHERE CusGroupID = 2")
+        Exec("INSERT INTO Categories (CategoryName, PrintCookTicket, PrintCookTicket2, Visible) VALUES ('Cocina',1,0,1),('Bebidas',0,1,1)")
+        Exec("INSERT INTO Products (UserCode, ProductName, UnitPrice, UnitPrice2, CategoryID) VALUES ('A12','Paella',12.5,14,1),('B1','Agua',2,2.5,2)")
+        ' A main form closed by an earlier test took the module's line editor panel with it.
+        If UcOrderDetailsRemark1.IsDisposed Then UcOrderDetailsRemark1 = New UcOrderDetailsRemark
+        Form = MyProject.Forms.FormRes
+        Form.Show()
+        WaitFor(Function() Form.flpPay.Controls.OfType(Of Button)().Any(Function(b) b.Text = "《"))
+    End Sub
+
+    Public Sub Exec(sql As String)
+        Using cn As New SqlConnection(Server.ConnectionString), cmd As New SqlCommand(sql, cn)
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Public Function Rows(sql As String) As List(Of String)
+        Dim result As New List(Of String)
+        Using cn As New SqlConnection(Server.ConnectionString), cmd As New SqlCommand(sql, cn)
+            cn.Open()
+            Using r = cmd.ExecuteReader()
+                While r.Read()
+                    result.Add(String.Join("|", Enumerable.Range(0, r.FieldCount).Select(Function(i) Convert.ToString(r(i), Globalization.CultureInfo.InvariantCulture))))
+                End While
+            End Using
+        End Using
+        Return result
+    End Function
+
+    ''' <summary>Runs the program's events until the condition holds (30 s at most).</summary>
+    Public Shared Function WaitFor(condition As Func(Of Boolean)) As Boolean
+        Dim until = Date.Now.AddSeconds(30)
+        Do
+            Application.DoEvents()
+            If condition() Then Return True
+            Threading.Thread.Sleep(20)
+        Loop Until Date.Now > until
+        Return False
+    End Function
+
+    ''' <summary>Answers the next dialog of type T, once it is shown.</summary>
+    Public Shared Sub Answer(Of T As Form)(act As Action(Of T))
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                   If f Is Nothing Then Return
+                                   timer.Stop()
+                                   act(f)
+                               End Sub
+        timer.Start()
+    End Sub
+
+    ''' <summary>Opens a table by a click on its tile.</summary>
+    Public Function OpenTable(name As String) As String
+        Form.TabControlMain.SelectedIndex = 0
+        BtnClickII("CusGroupSelect:All")
+        Dim tile = Form.flpDesk.Controls.OfType(Of UcDesk)().First(Function(d) d.DeskName.Text = name)
+        BtnClickII(tile.DeskName.Tag.ToString())
+        WaitFor(Function() Form.flpOrdersMenu.Controls.OfType(Of UcOrderCtrl)().Any(Function(c) c.Visible))
+        Return G.Global_LastOrderID
+    End Function
+
+    ''' <summary>Presses + (or -) on a dish tile and waits for the line and the order total the program saves.</summary>
+    Public Sub Press(code As String, Optional minus As Boolean = False)
+        Dim tile = Form.flpOrdersMenu.Controls.OfType(Of UcOrderCtrl)().First(Function(c) c.Name = "OrdersMenu" & code)
+        Dim count = Rows("SELECT * FROM [Order Details]").Count
+        BtnClickII(If(minus, tile.btnMinusmenu, tile.btnAddmenu).Tag.ToString())
+        Assert.True(WaitFor(Function() Rows("SELECT * FROM [Order Details]").Count > count AndAlso
+            Rows($"SELECT OrderID FROM Orders o WHERE OrderID={G.Global_LastOrderID} AND SubTotal = (SELECT SUM(Quantity * UnitPrice) FROM [Order Details] d WHERE d.OrderID = o.OrderID)").Count = 1))
+    End Sub
+
+    ''' <summary>What the order page lists: name|quantity|remark of each line shown.</summary>
+    Public Function Lines() As String()
+        Return Form.page2_L_panel_flpOrderDetalis.Controls.OfType(Of UcOrderDetails)().Where(Function(c) c.Visible).Select(Function(c) $"{c.ProductNameTb.Text}|{c.Quantity.Text}|{c.Remark.Text}").ToArray()
+    End Function
+
+    ''' <summary>The tiles shown in a panel: table names, or control names of the dish tiles.</summary>
+    Public Function Tiles(panel As Control) As String()
+        Return panel.Controls.OfType(Of Control)().Where(Function(c) c.Visible).Select(Function(c) If(TypeOf c Is UcDesk, CType(c, UcDesk).DeskName.Text, c.Name)).ToArray()
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Form.Close()
+        Server.Dispose()
+    End Sub
+End Class
+
+<Collection("Program state")>
+Public Class OrderJobsTests
+    Implements IClassFixture(Of OrderJobsProgram)
+
+    Private ReadOnly p As OrderJobsProgram
+
+    Public Sub New(program As OrderJobsProgram)
+        p = program
+    End Sub
+
+    Private Function Row(sql As String) As String
+        Return String.Join(";", p.Rows(sql))
+    End Function
+
+    <Fact>
+    Public Sub J1_AFreeTableGetsTheNextOrderAndABusyOneResumesIt()
+        Dim last = Row("SELECT max(OrderID) FROM Orders")
+        Dim id = p.OpenTable("Mesa 1")
+        Assert.Equal(If(last = "", CInt(Format(Now.Date, "yyMMdd")) * 100 + 1, CInt(last) + 1).ToString(), id)
+        Assert.Equal("1|服务中", Row($"SELECT CustomerID, Status FROM Orders WHERE OrderID={id}"))
+        Assert.Equal({1, "Mesa 1"}, {p.Form.TabControlMain.SelectedIndex, p.Form.LabelDeskNo.Text})
+        Assert.Equal(id, p.OpenTable("Mesa 1"))
+        Assert.Equal(id, Row("SELECT OrderID FROM Orders WHERE CustomerID='1'"))
+    End Sub
+
+    <Fact>
+    Public Sub J2_TheTablesByGroupBySearchAndRefreshedByTheTimer()
+        p.Form.TabControlMain.SelectedIndex = 0
+        BtnClickII("CusGroupSelect:2")
+        Assert.Equal({"Terraza 1"}, p.Tiles(p.Form.flpDesk))
+        BtnClickII("CusGroupSelect:All")
+        Assert.Equal(17, p.Tiles(p.Form.flpDesk).Length)
+        BtnClickII("DeskSerch:Terraza")
+        Assert.Equal({"Terraza 1"}, p.Tiles(p.Form.flpDesk))
+        BtnClickII("DeskSerch:")
+        p.Exec("INSERT INTO Orders (OrderID, CustomerID, Status, SubTotal) VALUES (700, '16', '服务中', 12.5)")
+        Dim busy = p.Form.flpDesk.Controls.OfType(Of UcDesk)().First(Function(d) d.DeskName.Text = "Mesa 16")
+        Assert.True(OrderJobsProgram.WaitFor(Function() busy.DeskStatus.Text = "服务中" AndAlso busy.DeskTotal.Text = "12.50 €"))
+    End Sub
+
+    <Fact>
+    Public Sub J3_TheMenuByCategoryAndBySearch()
+        p.OpenTable("Mesa 2")
+        BtnClickII("flpCategory:1")
+        Assert.Equal({"OrdersMenuA12"}, p.Tiles(p.Form.flpOrdersMenu))
+        BtnClickII("flpCategory:2")
+        Assert.Equal({"OrdersMenuB1"}, p.Tiles(p.Form.flpOrdersMenu))
+        BtnClickII("flpOrdersMenuSerch:pae")
+        Assert.Equal({"OrdersMenuA12"}, p.Tiles(p.Form.flpOrdersMenu))
+        BtnClickII("flpCategory:")
+        Assert.Equal({"OrdersMenuA12", "OrdersMenuB1"}, p.Tiles(p.Form.flpOrdersMenu))
+    End Sub
+
+    <Fact>
+    Public Sub J4_DishesAddedAndRemovedAreSavedWithTheirRoutingAndTheTotal()
+        Dim id = p.OpenTable("Mesa 3")
+        p.Press("A12")
+        p.Press("A12")
+        p.Press("B1")
+        p.Press("A12", minus:=True)
+        Assert.Equal("A12|1|12.5000|Cook|1;B1|1|2.0000|Bar|1", Row($"SELECT UserCode, SUM(Quantity), UnitPrice, Action, SUM(PrnQty) FROM [Order Details] WHERE OrderID={id} GROUP BY UserCode, UnitPrice, Action ORDER BY UserCode"))
+        Assert.Equal("14.5000", Row($"SELECT SubTotal FROM Orders WHERE OrderID={id}"))
+        Assert.Equal("1", p.Form.flpCategory.Controls.OfType(Of UcCategories)().First(Function(c) c.Name = "flpCategory1").Quantity.Text)
+        id = p.OpenTable("Terraza 1")
+        p.Press("A12")
+        Assert.Equal("14.0000", Row($"SELECT UnitPrice FROM [Order Details] WHERE OrderID={id}"))
+    End Sub
+
+    <Fact>
+    Public Sub J5_QuantityTimesCodeOnTheNumericPad()
+        Dim id = p.OpenTable("Mesa 4")
+        p.Form.page2_L_panel_NumPad.TextBoxInput.Text = "3*A12"
+        Assert.Equal("xPaella(12.50)", p.Form.page2_L_panel_NumPad.Info.Text)
+        p.Form.page2_L_panel_NumPad.EnterKey()
+        Assert.True(OrderJobsProgram.WaitFor(Function() Row($"SELECT UserCode, Quantity FROM [Order Details] WHERE OrderID={id}") = "A12|3.00"))
+    End Sub
+
+    <Fact>
+    Public Sub J6_EditingALineSavesRemarkRoutingAndPrice()
+        Dim id = p.OpenTable("Mesa 5")
+        p.Press("A12")
+        BtnClickII("refreshOrder")
+        Dim line = p.Form.page2_L_panel_flpOrderDetalis.Controls.OfType(Of UcOrderDetails)().First(Function(c) c.Visible)
+        BtnClickII(line.Tag.ToString())
+        Dim editor = UcOrderDetailsRemark1
+        Assert.Equal({"True", "Paella", "1"}, {editor.Visible.ToString(), editor.ProductNameLb.Text, editor.Quantity.Text})
+        editor.Remark.Text = "sin sal"
+        editor.Action.SelectedIndex = 2
+        editor.UnitPriceChg.Value = 11
+        editor.btnOK.PerformClick()
+        Assert.Equal("sin sal|cook|11.0000", Row($"SELECT Remark, Action, UnitPrice FROM [Order Details] WHERE OrderID={id}"))
+        Assert.Equal({"Paella|1|sin salcook x 1"}, p.Lines())
+    End Sub
+
+    <Fact>
+    Public Sub J7_ThePreviewOfKitchenAndBar()
+        p.OpenTable("Mesa 6")
+        p.Press("A12")
+        p.Press("B1")
+        BtnClickII("preTicket:Cook")
+        Assert.Equal({"Paella|1|Cook x 1"}, p.Lines())
+        BtnClickII("preTicket:Bar")
+        Assert.Equal({"Agua|1|Bar x 1"}, p.Lines())
+    End Sub
+
+    <Fact>
+    Public Sub J8_OrderDiscountInPercentAndInAmount()
+        Dim id = p.OpenTable("Mesa 7")
+        p.Press("A12")
+        p.Press("A12")
+        BtnClickII("OrderDiscount")
+        p.Form.NumericUpDownDiscountPercent.Value = 10
+        BtnClickII("OrderDiscountPercentOK")
+        Assert.Equal({"22.50", "2.5|22.5000"}, {p.Form.LabelTotal.Text, Row($"SELECT Discount, SubTotal FROM Orders WHERE OrderID={id}")})
+        BtnClickII("OrderDiscount")
+        p.Form.NumericUpDownDiscount.Value = 5
+        BtnClickII("OrderDiscountOK")
+        Assert.Equal({"20.00", "5|20.0000"}, {p.Form.LabelTotal.Text, Row($"SELECT Discount, SubTotal FROM Orders WHERE OrderID={id}")})
+    End Sub
+
+    <Fact>
+    Public Sub J9_RefreshShowsTheOrderAsStored()
+        Dim id = p.OpenTable("Mesa 8")
+        p.Exec($"INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, PrnQty, Action) SELECT {id}, ProductID, 'B1', 'Agua', 2, 2, 0, 0, '' FROM Products WHERE UserCode = 'B1'")
+        BtnClickII("refreshOrder")
+        Assert.Equal({id & "-", "4.00"}, {p.Form.LabelOrderID.Text, p.Form.LabelTotal.Text})
+        Assert.Equal({"Agua|2|"}, p.Lines())
+        Assert.Equal("2", p.Form.flpOrdersMenu.Controls.OfType(Of UcOrderCtrl)().First(Function(c) c.Name = "OrdersMenuB1").Quantity.Text)
+    End Sub
+
+    <Fact>
+    Public Sub J10_NumberOfDiners()
+        Dim id = p.OpenTable("Mesa 9")
+        BtnClickII("Pers")
+        p.Form.NumericUpDownPers.Value = 4
+        BtnClickII("PersOK")
+        Assert.Equal({"4", "4"}, {p.Form.LabelPers.Text, Row($"SELECT Body FROM Orders WHERE OrderID={id}")})
+    End Sub
+
+    <Fact>
+    Public Sub J11_MovingTheOrderRefusesABusyTable()
+        p.Exec("INSERT INTO Orders (OrderID, CustomerID, Status) VALUES (701, '11', '服务中')")
+        Dim id = p.OpenTable("Mesa 10")
+        Dim refusal = ""
+        OrderJobsProgram.Answer(Of DialogChangeDesk)(
+            Sub(d)
+                OrderJobsProgram.Answer(Of Dialog1)(
+                    Sub(msg)
+                        refusal = msg.LabelInfo.Text
+                        msg.btnOK.PerformClick()
+                        d.TextBoxDeskNew.Text = "Mesa 12"
+                        d.btnOK.PerformClick()
+                    End Sub)
+                d.TextBoxDeskNew.Text = "Mesa 11"
+                d.btnOK.PerformClick()
+            End Sub)
+        BtnClickII("ChangeDesk")
+        Assert.StartsWith("餐桌已经在服务中", refusal)
+        Assert.Equal({"Mesa 12", "12"}, {p.Form.LabelDeskNo.Text, Row($"SELECT CustomerID FROM Orders WHERE OrderID={id}")})
+    End Sub
+
+    <Fact>
+    Public Sub J12_EmptyingTheOrder()
+        Dim id = p.OpenTable("Mesa 13")
+        p.Press("A12")
+        OrderJobsProgram.Answer(Of Dialog1)(Sub(d) d.btnOK.PerformClick())
+        BtnClickII("CleanOrder")
+        Assert.Equal("", Row($"SELECT * FROM [Order Details] WHERE OrderID={id}"))
+        Assert.Equal("0.00", p.Form.LabelTotal.Text)
+        Assert.Empty(p.Lines())
+    End Sub
+
+    <Fact>
+    Public Sub J13_CancellingTheTableDropsItsOrder()
+        Dim id = p.OpenTable("Mesa 14")
+        p.Press("A12")
+        OrderJobsProgram.Answer(Of Dialog1)(Sub(d) d.btnOK.PerformClick())
+        BtnClickII("CancelDesk")
+        Assert.Equal(0, p.Form.TabControlMain.SelectedIndex)
+        Assert.Equal("", Row($"SELECT OrderID FROM Orders WHERE OrderID={id} UNION SELECT OrderID FROM [Order Details] WHERE OrderID={id}"))
+    End Sub
+
+    <Fact>
+    Public Sub J14_BackToTheTablesDropsAnEmptyOrderAndKeepsTheTotal()
+        Dim empty = p.OpenTable("Mesa 15")
+        p.Form.flpPay.Controls.OfType(Of Button)().First(Function(b) b.Text = "《").PerformClick()
+        Assert.Equal({"0", ""}, {p.Form.TabControlMain.SelectedIndex.ToString(), Row($"SELECT OrderID FROM Orders WHERE OrderID={empty}")})
+        Dim id = p.OpenTable("Mesa 15")
+        p.Press("B1")
+        p.Exec($"UPDATE Orders SET SubTotal = NULL WHERE OrderID={id}")
+        BtnClickII("Back2Desk")
+        Assert.Equal("2.0000", Row($"SELECT SubTotal FROM Orders WHERE OrderID={id}"))
+    End Sub
+
+    <Fact>
+    Public Sub J15_TheToolbarWidthToggles()
+        p.OpenTable("Mesa 2")
+        Dim column = p.Form.page2_TplOrders.ColumnStyles(2)
+        BtnClickII("HideToolsBar")
+        Assert.Equal({G.ToolsbarWidth / 3 + 10, 1}, {column.Width, If(p.Form.btnToolShow.Visible, 1, 0)})
+        BtnClickII("HideToolsBar")
+        Assert.Equal(CSng(G.ToolsbarWidth), column.Width)
+    End Sub
+
+    ''' <summary>The order total: lines less their percent discount, less the order's discount amount.</summary>
+    <Fact>
+    Public Sub OrderTotalTakesLineAndOrderDiscounts()
+        p.Exec("INSERT INTO Orders (OrderID, CustomerID, Status, Discount) VALUES (702, '99', '服务中', 1)")
+        p.Exec("INSERT INTO [Order Details] (OrderID, UserCode, ProductName, Quantity, UnitPrice, Discount) VALUES (702, 'A12', 'Paella', 2, 12.5, 10), (702, 'B1', 'Agua', 1, 2, 0)")
+        Assert.Equal(23.5D, New DORVOLIO.Restaurant.Rservice().OrderTotal(702, True))
+        Assert.Equal("23.5000", Row("SELECT SubTotal FROM Orders WHERE OrderID=702"))
+    End Sub
+End Class

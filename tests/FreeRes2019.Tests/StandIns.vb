@@ -1,0 +1,63 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+
+''' <summary>
+''' Starts the stand-in programs of stubs/ (built with the solution). They run until the "Program state" tests
+''' end: a closed main form's background work may still reach the database of its test after that test.
+''' </summary>
+Public Module StandIns
+    Private ReadOnly started As New List(Of Process)
+
+    ''' <summary>A TCP port of 127.0.0.1 that is free now.</summary>
+    Public Function FreePort() As Integer
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        FreePort = CType(listener.LocalEndpoint, IPEndPoint).Port
+        listener.Stop()
+    End Function
+
+    ''' <summary>The folder of FreeRes2019.sln.</summary>
+    Public Function RepositoryRoot() As String
+        Dim root = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(root, "FreeRes2019.sln"))
+            root = Path.GetDirectoryName(root)
+        Loop
+        Return root
+    End Function
+
+    ''' <summary>Starts stubs/NAME/bin/Debug/net10.0/NAME.dll with the arguments.</summary>
+    Public Function Start(name As String, arguments As String) As Process
+        Dim dll = Path.Combine(RepositoryRoot(), "stubs", name, "bin", "Debug", "net10.0", name & ".dll")
+        Dim p = Process.Start(New ProcessStartInfo("dotnet", $"""{dll}"" {arguments}") With {.UseShellExecute = False})
+        SyncLock started
+            started.Add(p)
+        End SyncLock
+        Return p
+    End Function
+
+    ''' <summary>Stops every stand-in started.</summary>
+    Public Sub StopAll()
+        SyncLock started
+            For Each p In started
+                If Not p.HasExited Then p.Kill()
+                p.WaitForExit(5000)
+            Next
+            started.Clear()
+        End SyncLock
+    End Sub
+End Module
+
+''' <summary>Stops the stand-ins once the "Program state" tests are over.</summary>
+Public NotInheritable Class StandInsStopper
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        StopAll()
+    End Sub
+End Class
+
+<CollectionDefinition("Program state")>
+Public Class ProgramStateCollection
+    Implements ICollectionFixture(Of StandInsStopper)
+End Class
