@@ -178,7 +178,21 @@ Public Class MasterDataJobsTests
             Assert.True(users.Visible)
             Dim grid = users.TlpMain.Controls.OfType(Of DataGridView)().Single()
             Dim maria = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CType(r.DataBoundItem, ConfigNameRes).UserID = "maria")
-            Assert.Equal("****", maria.Cells(grid.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "UserPW").Index).Value)
+            Dim password = maria.Cells(grid.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "UserPW").Index)
+            Assert.Equal("****", password.Value)
+            ' A masked password is left as stored when another cell is edited; a typed one is saved.
+            Dim name = maria.Cells(grid.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "UserID").Index)
+            Dim saved As New List(Of String)
+            For Each edit In {(name, "mari"), (password, "5678")}
+                grid.CurrentCell = edit.Item1
+                ' Mono marks the columns of a grid bound to a List read-only; .NET leaves them editable.
+                edit.Item1.OwningColumn.ReadOnly = False
+                grid.BeginEdit(True)
+                grid.EditingControl.Text = edit.Item2
+                grid.EndEdit()
+                saved.Add(Row(server, "SELECT UserID, UserPW FROM Config"))
+            Next
+            Assert.Equal({"mari|1234", "mari|5678"}, saved)
             users.Close()
             form.Close()
         End Using
