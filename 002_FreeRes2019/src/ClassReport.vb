@@ -74,6 +74,9 @@ Public Class ClassReport
         Dim i As Integer = 0
         Dim rs As New Rservice
         ' A status stored by name (已结账, 服务中) is taken as it is; the other labels (全部, es/en) go through TransStatus.
+        ' The open-orders list asks for "服务中' or [Status]=N'结账中" (text of an SQL filter); OrderStatus holds
+        ' no 结账中, so its first state is taken.
+        status = status.Split({"' or [Status]=N'"}, StringSplitOptions.None)(0)
         Dim options As New Rservice.ReportOptions With {
             .Status = If([Enum].IsDefined(GetType(DORVOLIO.Models.Restaurant.OrderStatus), status), [Enum].Parse(GetType(DORVOLIO.Models.Restaurant.OrderStatus), status), Rservice.TransStatus(status)),
             .OrderDateStart = orderDate1,

@@ -181,6 +181,7 @@ start """" ""FreeRes2019.exe"" "
         AddHandler btnPrnForce.Click, AddressOf BtnClick
         AddHandler btnReportPrint.Click, AddressOf BtnClick
         AddHandler btnRePrint.Click, AddressOf BtnClick
+        AddHandler btnModifyInvoiceDates.Click, AddressOf BtnClick
         AddHandler btnInvoice.Click, AddressOf BtnClick
         AddHandler btnInvoice2.Click, AddressOf BtnClick
         AddHandler btnpreTicket.Click, AddressOf BtnClick

@@ -978,7 +978,7 @@ Partial Class FormRes
         resources.ApplyResources(Me.btnModifyInvoiceDates, "btnModifyInvoiceDates")
         Me.btnModifyInvoiceDates.ForeColor = System.Drawing.Color.White
         Me.btnModifyInvoiceDates.Name = "btnModifyInvoiceDates"
-        Me.btnModifyInvoiceDates.Tag = ""
+        Me.btnModifyInvoiceDates.Tag = "ModifyInvoiceDates"
         Me.btnModifyInvoiceDates.UseVisualStyleBackColor = False
         '
         'btnOrderTop

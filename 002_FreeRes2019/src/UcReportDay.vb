@@ -42,7 +42,7 @@ Public Class UcReportDay
         End If
         ' The invoice title is appended to whichever title was chosen above.
         ProductNameLb.Text &= item.InvoiceTitle
-        Status.Text = item.Status
+        Status.Text = item.Status.ToString()
         ' A non-numeric subtotal leaves the amount blank and skips the payment breakdown.
         If Rservice.IsNumeric(item.SubTotal) Then
 

@@ -225,7 +225,7 @@ namespace FreeSql
                     if (v.Type != p.PropertyType)
                     {
                         if ((Nullable.GetUnderlyingType(v.Type) ?? v.Type) != (Nullable.GetUnderlyingType(p.PropertyType) ?? p.PropertyType)
-                            && !p.PropertyType.IsAssignableFrom(v.Type)) continue;
+                            && !p.PropertyType.IsAssignableFrom(v.Type) && !(Numeric(v.Type) && Numeric(p.PropertyType))) continue;
                         v = Expression.Convert(v, p.PropertyType);
                     }
                     binds.Add(Expression.Bind(p, v));
@@ -234,6 +234,9 @@ namespace FreeSql
             }
             return Expression.Lambda(Expression.MemberInit(ne, binds), a);
         }
+
+        /// <summary>A number type (or its nullable): FreeSql converts the value read between these, e.g. decimal Quantity to int.</summary>
+        static bool Numeric(Type t) => Type.GetTypeCode(Nullable.GetUnderlyingType(t) ?? t) is TypeCode c && c >= TypeCode.SByte && c <= TypeCode.Decimal;
 
         /// <summary>Given SQL with @name values from an object's properties, as linq2db raw SQL ({n} placeholders).</summary>
         internal static (string, object[]) Raw(string sql, object parms)

@@ -208,7 +208,8 @@ namespace DORVOLIO.Restaurant
 
         public long  OrderUnFinishCount() {
 
-            return fsql.Select<ResOrders>().Where(a => a.Status == OrderStatus.PaymentCompleted || a.Status == OrderStatus.Done).Count();
+            // An open table's order is 服务中 (as opened), or 打印出单 / 厨房已做 once its tickets are printed.
+            return fsql.Select<ResOrders>().Where(a => a.Status == OrderStatus.服务中 || a.Status == OrderStatus.打印出单 || a.Status == OrderStatus.厨房已做).Count();
 
        }
     }

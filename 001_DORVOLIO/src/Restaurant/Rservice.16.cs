@@ -97,7 +97,7 @@ namespace DORVOLIO.Restaurant
         /// reused by position and UcOrderCtrl.SetItem shows those of the category chosen.</summary>
         public List<ResOrdersMenu> OrdersMenu(int? orderID, int? categoryID, string SearchText = null) => GetOrdersMenu(orderID, categoryID, SearchText, true);
 
-        /// <summary>Today's report (OrderDateStart, default today; by month with IsReportMounth) from Orders.</summary>
+        /// <summary>Today's report (OrderDateStart, default today; by month with IsReportMounth) from Orders, one ticket a row.</summary>
         public List<ResReport> LoadReportDay(out List<string> uUIDs, ReportOptions o)
         {
             var (start, end) = ReportRange(o);
@@ -106,22 +106,33 @@ namespace DORVOLIO.Restaurant
                 .Where(a => a.OrderDate >= start && a.OrderDate < end)
                 .WhereIf(status != null, a => a.Status == status)
                 .OrderBy(a => a.OrderDate)
-                .ToList(a => new ResReport());
+                .ToList(a => new ResReport { TicketCount = 1 });
             uUIDs = list.Select(a => a.EInvoiceUUID).Where(a => !string.IsNullOrEmpty(a)).ToList();
             list.ForEach(GetFacturaInfo);
             return list;
         }
 
-        /// <summary>The same report from Orders_hitory.</summary>
+        /// <summary>The same report from Orders_hitory; with IsReportHistoryByDay one row a day, its tickets counted.</summary>
         public List<ResReport> LoadReportHistory(out List<string> uUIDs, ReportOptions o)
         {
             var (start, end) = ReportRange(o);
             var list = fsql.Select<Orders_hitory>()
                 .Where(a => a.OrderDate >= start && a.OrderDate < end)
                 .OrderBy(a => a.OrderDate)
-                .ToList(a => new ResReport());
+                .ToList(a => new ResReport { TicketCount = 1 });
             uUIDs = list.Select(a => a.EInvoiceUUID).Where(a => !string.IsNullOrEmpty(a)).ToList();
             list.ForEach(GetFacturaInfo);
+            if (o.IsReportHistoryByDay)
+                list = list.GroupBy(a => a.OrderDate?.Date).Select(g => new ResReport
+                {
+                    OrderDate = g.Key,
+                    TicketCount = g.Count(),
+                    Cash = g.Sum(a => a.Cash),
+                    VISA = g.Sum(a => a.VISA),
+                    PayOthers = g.Sum(a => a.PayOthers),
+                    Vouchers = g.Sum(a => a.Vouchers),
+                    SubTotal = g.Sum(a => a.SubTotal),
+                }).ToList();
             return list;
         }
 
@@ -133,10 +144,11 @@ namespace DORVOLIO.Restaurant
             return (start, end);
         }
 
-        /// <summary>Sold quantity per category (products with UnitsOnOrder above 0).</summary>
+        /// <summary>Sold quantity per category (products with UnitsOnOrder above 0); UnitPrice holds the category's sales (price × units).</summary>
         public List<ResProducts> ProductCategoryUnitsOnOrder() => ProductUnitsOnOrderByCategory()
             .GroupBy(a => a.CategoryID)
-            .Select(g => new ResProducts { CategoryID = g.Key, ProductName = g.First().resCategories?.CategoryName, UnitsOnOrder = g.Sum(a => a.UnitsOnOrder ?? 0) })
+            .Select(g => new ResProducts { CategoryID = g.Key, resCategories = g.First().resCategories, ProductName = g.First().resCategories?.CategoryName, UnitsOnOrder = g.Sum(a => a.UnitsOnOrder ?? 0), UnitPrice = g.Sum(a => a.UnitPrice * (decimal)(a.UnitsOnOrder ?? 0)) })
+            .OrderByDescending(a => a.UnitsOnOrder)
             .ToList();
     }
 

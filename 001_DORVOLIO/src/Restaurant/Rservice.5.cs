@@ -29,9 +29,9 @@ namespace DORVOLIO.Restaurant
             {
                 return false;
             }
-            // Orders not yet completed are dropped first, so only completed orders can reach the
-            // history tables below.
-            fsql.Delete<ResOrders>().Where(x => x.Status != OrderStatus.已完成).ExecuteAffrows();
+            // Orders not paid (已结账, as payment stores it) are dropped first, so only paid orders can
+            // reach the history tables below.
+            fsql.Delete<ResOrders>().Where(x => x.Status != OrderStatus.已结账).ExecuteAffrows();
             // Only detail lines whose order has a nonzero FacturaID and a CustomerID go to
             // history. FacturaID becomes the history OrderID, and Quantity and Discount are
             // narrowed to int and float.
@@ -46,10 +46,11 @@ namespace DORVOLIO.Restaurant
             });
 
             // Details are written before their order headers. Both are sorted by FacturaID, so
-            // history keeps invoice order.
+            // history keeps invoice order; both are keyed by FacturaID, as the history report and
+            // reprint look them up.
             fsql.Insert(q).ExecuteAffrows();
             fsql.Insert(fsql.Select<ResOrders>().Where(a => a.FacturaID != 0 && a.CustomerID != null)
-                .OrderBy(x => x.FacturaID).ToList(x => new Orders_hitory()))
+                .OrderBy(x => x.FacturaID).ToList(x => new Orders_hitory { OrderID = x.FacturaID ?? 0 }))
                 .ExecuteAffrows();
 
             // The three highest numbers are read before the tables are emptied, so one seed row
