@@ -13,7 +13,13 @@ Partial Public Class FormRes
 
     Private Sub btnPrnBarTest_Click(sender As Object, e As EventArgs) Handles btnPrnBarTest.Click
         G.CFG_PrinterBar = cbPrinterBar.Text
-        Dim strError As String = Printer_ESC_POS.PrintTicketEscpos(G.CFG_PrinterBar, strOutputData, Now, Now, True, "SPR-350", 42, 42, False, 0, Nothing, "", False, False, False, False, False, False, 4)
+        PrnTest(ConfigKey.PrinterBar, cbPrinterBar.Text)
+    End Sub
+
+    ''' <summary>Prints the test text on the printer named and, unless UseLocalPrinter, saves it as the
+    ''' setting of the key: the test buttons of the receipt, kitchen, bar and invoice printers.</summary>
+    Private Sub PrnTest(key As ConfigKey, printer As String)
+        Dim strError As String = Printer_ESC_POS.PrintTicketEscpos(printer, strOutputData, Now, Now, True, "SPR-350", 42, 42, False, 0, Nothing, "", False, False, False, False, False, False, 4)
         ' Print failures come back as a string starting "ERR:", not as an exception. Other results
         ' are not shown to the user.
         If strError.StartsWith("ERR:") Then MsgBox(strError, MsgBoxStyle.Exclamation)
@@ -21,20 +27,14 @@ Partial Public Class FormRes
         ' The printer is written to shared config and reloaded only when the local printer setting
         ' is off. Otherwise it stays in G only.
         If My.Settings.UseLocalPrinter = False Then
-            service.SetConfig(ConfigKey.PrinterBar, cbPrinterBar.Text)
+            service.SetConfig(key, printer)
             service.loadCfg(True)
         End If
     End Sub
 
     Private Sub btnPrnInvoiceTest_Click(sender As Object, e As EventArgs) Handles btnPrnInvoiceTest.Click
         G.CFG_PrinterInvoice = cbPrinterInvoice.Text
-        Dim strError As String = Printer_ESC_POS.PrintTicketEscpos(G.CFG_PrinterInvoice, strOutputData, Now, Now, True, "SPR-350", 42, 42, False, 0, Nothing, "", False, False, False, False, False, False, 4)
-        If strError.StartsWith("ERR:") Then MsgBox(strError, MsgBoxStyle.Exclamation)
-
-        If My.Settings.UseLocalPrinter = False Then
-            service.SetConfig(ConfigKey.PrinterInvoice, cbPrinterInvoice.Text)
-            service.loadCfg(True)
-        End If
+        PrnTest(ConfigKey.PrinterInvoice, cbPrinterInvoice.Text)
     End Sub
     Private Sub btnPrnA1A5_Click(sender As Object, e As EventArgs) Handles btnPrnA1.Click, btnPrnA2.Click, btnPrnA3.Click, btnPrnA4.Click, btnPrnA5.Click, btnPrnA0.Click
         ' The button Tag picks both the combo and the config key. Tag 3 reads cbPrn3 and saves

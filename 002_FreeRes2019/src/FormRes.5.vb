@@ -80,6 +80,13 @@ Partial Public Class FormRes
 
     Private Sub init6Config()
         ClassConfig.initConfig(flpConfig)
+        ' Each printer combo lists the printers configWeb holds, so one can be chosen for another role.
+        Dim printers = {"Printer", "PrinterCook", "PrinterCookII", "PrinterBar", "PrinterInvoice", "PrinterA0", "PrinterA1", "PrinterA2", "PrinterA3", "PrinterA4", "PrinterA5"}.
+            Select(Function(k) DORVOLIO.StringAndNumberExtensions.Decrypt(service.GetConfig(k))).Where(Function(p) p <> "").Distinct().ToArray()
+        For Each cb In {PrinterDirectPrint, cbPrinterCook, cbPrinterCookII, cbPrinterBar, cbPrinterInvoice, cbPrnA0, cbPrnA1, cbPrnA2, cbPrnA3, cbPrnA4, cbPrnA5}
+            cb.Items.Clear()
+            cb.Items.AddRange(printers)
+        Next
         log("初始化线程6完成-flpConfig", (Now - starttime).TotalMilliseconds.ToString())
     End Sub
 
@@ -113,34 +120,19 @@ Partial Public Class FormRes
     ''' <summary>Test print on the receipt printer, as btnPrnBarTest does on the bar printer.</summary>
     Private Sub btnPrnTest_Click(sender As Object, e As EventArgs) Handles btnPrnTest.Click
         G.CFG_Printer = PrinterDirectPrint.Text
-        Dim strError As String = Printer_ESC_POS.PrintTicketEscpos(G.CFG_Printer, strOutputData, Now, Now, True, "SPR-350", 42, 42, False, 0, Nothing, "", False, False, False, False, False, False, 4)
-        If strError.StartsWith("ERR:") Then MsgBox(strError, MsgBoxStyle.Exclamation)
-        If My.Settings.UseLocalPrinter = False Then
-            service.SetConfig(ConfigKey.Printer, PrinterDirectPrint.Text)
-            service.loadCfg(True)
-        End If
+        PrnTest(ConfigKey.Printer, PrinterDirectPrint.Text)
     End Sub
 
     ''' <summary>Test print on the kitchen printer.</summary>
     Private Sub btnPrnCookTest_Click(sender As Object, e As EventArgs) Handles btnPrnCookTest.Click
         G.CFG_PrinterCook = cbPrinterCook.Text
-        Dim strError As String = Printer_ESC_POS.PrintTicketEscpos(G.CFG_PrinterCook, strOutputData, Now, Now, True, "SPR-350", 42, 42, False, 0, Nothing, "", False, False, False, False, False, False, 4)
-        If strError.StartsWith("ERR:") Then MsgBox(strError, MsgBoxStyle.Exclamation)
-        If My.Settings.UseLocalPrinter = False Then
-            service.SetConfig(ConfigKey.PrinterCook, cbPrinterCook.Text)
-            service.loadCfg(True)
-        End If
+        PrnTest(ConfigKey.PrinterCook, cbPrinterCook.Text)
     End Sub
 
     ''' <summary>Test print on the second kitchen printer.</summary>
     Private Sub btnPrnCookIITest_Click(sender As Object, e As EventArgs) Handles btnPrnCookIITest.Click
         G.CFG_PrinterCookII = cbPrinterCookII.Text
-        Dim strError As String = Printer_ESC_POS.PrintTicketEscpos(G.CFG_PrinterCookII, strOutputData, Now, Now, True, "SPR-350", 42, 42, False, 0, Nothing, "", False, False, False, False, False, False, 4)
-        If strError.StartsWith("ERR:") Then MsgBox(strError, MsgBoxStyle.Exclamation)
-        If My.Settings.UseLocalPrinter = False Then
-            service.SetConfig(ConfigKey.PrinterCookII, cbPrinterCookII.Text)
-            service.loadCfg(True)
-        End If
+        PrnTest(ConfigKey.PrinterCookII, cbPrinterCookII.Text)
     End Sub
 
     ''' <summary>The TicketBAI presential check of the shop's NIF; shows the answer.</summary>

@@ -41,9 +41,9 @@ Public Class UcOrderDetailsRemark
             Case 1
                 myAction = "dish"
             Case 2
-                myAction = "cook"
+                myAction = "Cook"
             Case 3
-                myAction = "bar"
+                myAction = "Bar"
             Case 4
                 myAction = "help"
             Case 5
@@ -169,9 +169,9 @@ Public Class UcOrderDetailsRemark
                     Select Case MyReader("Action").ToString
                         Case "dish"
                             Action.SelectedIndex = 1
-                        Case "cook"
+                        Case "Cook"
                             Action.SelectedIndex = 2
-                        Case "bar"
+                        Case "Bar"
                             Action.SelectedIndex = 3
                         Case "help"
                             Action.SelectedIndex = 4

@@ -269,5 +269,5 @@ CREATE TABLE configWeb (
 )
 
 INSERT INTO configWeb (keyname, kevalue, Descr) VALUES ('Printer', '', '小票打印机'), ('PrinterCook', '', '厨单打印机'), ('PrinterBar', '', '吧台打印机'),
-    ('Printer0', '', 'A0'), ('Printer1', '', 'A1'), ('Printer2', '', 'A2'), ('Printer3', '', 'A3'), ('Printer4', '', 'A4'), ('Printer5', '', 'A5'),
+    ('PrinterA0', '', 'A0'), ('PrinterA1', '', 'A1'), ('PrinterA2', '', 'A2'), ('PrinterA3', '', 'A3'), ('PrinterA4', '', 'A4'), ('PrinterA5', '', 'A5'),
     ('PrintEnable', '0', '打印')

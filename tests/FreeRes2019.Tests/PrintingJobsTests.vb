@@ -5,7 +5,7 @@ Imports DORVOLIO.Restaurant
 Imports FreeRes2019.My
 
 ''' <summary>
-''' The print jobs (J16, J22) from the program's start, with the printer settings of
+''' The print jobs (J16, J21, J22, J29, J30, J45, J49) from the program's start, with the printer settings of
 ''' configWeb pointed at the ESC/POS printer stand-in; each test reads what the stand-in received.
 ''' </summary>
 <Collection("Program state")>
@@ -88,6 +88,138 @@ Public Class PrintingJobsTests
             Dim labels = IO.File.ReadAllLines(file)
             Assert.Equal(2, labels.Length)
             Assert.Contains("Arroz", labels(0))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J21_TheDrawerPulseGoesToTheReceiptPrinter()
+        Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
+            StartWithOrder(server, printer)
+            MyProject.Forms.FormRes.TabControlMain.SelectedIndex = 1
+            MyProject.Forms.FormRes.btnCajon.PerformClick()
+            Dim jobs = printer.WaitJobs(1)
+            MyProject.Forms.FormRes.Close()
+            Assert.Equal(ChrW(27) & "p" & ChrW(0) & ChrW(25), jobs.Single().Substring(0, 4))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J29_TheDayReportListsTheClosedOrdersAndTheirTotal()
+        Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
+            StartWithOrder(server, printer)
+            Sql(server, "UPDATE Orders SET Status = '已结账', SubTotal = 60, FacturaID = 7 WHERE OrderID = 1001")
+            MyProject.Forms.FormRes.TabControlMain.SelectedIndex = 5
+            MyProject.Forms.FormRes.btnReportPrint.PerformClick()
+            Dim report = printer.WaitJobs(1).Single()
+            MyProject.Forms.FormRes.Close()
+            Assert.Matches("Iva\(10%\) +5\.45", report)
+            Assert.Matches("Base +54\.55", report)
+            Assert.Matches("TOTAL +60\.00", report)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J30_TheTicketChosenInTheReportIsPrintedAgain()
+        Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
+            StartWithOrder(server, printer)
+            Sql(server, "UPDATE Orders SET Status = '已结账', SubTotal = 12, FacturaID = 7 WHERE OrderID = 1001")
+            Dim form = MyProject.Forms.FormRes
+            form.TabControlMain.SelectedIndex = 5
+            BtnClickII(form.flpReportDay.Controls.OfType(Of UcReportDay)().Single().ProductNameLb.Tag.ToString())
+            form.btnRePrint.PerformClick()
+            Dim ticket = printer.WaitJobs(1).Single()
+            form.Close()
+            Assert.Contains("2   Arroz", ticket)
+            Assert.Contains("12.00", ticket)
+        End Using
+    End Sub
+
+    ''' <summary>The printers chosen in the combos (filled with those of configWeb) print the test text and are
+    ''' saved; the kitchen printer saved is the one the next kitchen ticket reaches.</summary>
+    <Fact>
+    Public Sub J45_ATestPrintPrintsTheTestTextAndSavesThePrinter()
+        Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
+            StartWithOrder(server, printer)
+            Sql(server, "UPDATE configWeb SET kevalue = '' WHERE keyname = 'PrinterCook'")
+            Dim form = MyProject.Forms.FormRes
+            form.TabControlMain.SelectedIndex = 7
+            form.cbPrinterCook.SelectedItem = printer.Setting
+            form.btnPrnCookTest.PerformClick()
+            form.cbPrnA0.SelectedItem = printer.Setting
+            form.btnPrnA0.PerformClick()
+            G.CFG_Printer = Nothing
+            G.CFG_PrinterCook = Nothing
+            BtnClickII("printTicket:auto")
+            Dim jobs = printer.WaitJobs(3)
+            form.Close()
+            Assert.Contains("Print test", jobs(0))
+            Assert.Contains("Print test", jobs(1))
+            Assert.Contains("Pollo", jobs(2))
+            Assert.Equal(printer.Setting, Sql(server, "SELECT kevalue FROM configWeb WHERE keyname = 'PrinterCook'"))
+            Assert.Equal(printer.Setting, Sql(server, "SELECT kevalue FROM configWeb WHERE keyname = 'PrinterA0'"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J49_TheQueueIsPrintedAndMarkedDoneAndCleared()
+        Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
+            StartWithOrder(server, printer)
+            Sql(server, "INSERT INTO TaskList (Task) VALUES ('Reprint=1001')")
+            Dim form = MyProject.Forms.FormRes
+            form.TabControlMain.SelectedIndex = 6
+            form.打印服务器ToolStripMenuItem.PerformClick()
+            Dim ticket = printer.WaitJobs(1).Single()
+            Dim done = OrderJobsProgram.WaitFor(Function() Convert.ToString(Sql(server, "SELECT Code FROM TaskList")) = "done")
+            form.打印服务器ToolStripMenuItem.PerformClick()
+            Dim timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       Dim box = Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Text = "询问")
+                                       If box Is Nothing Then Return
+                                       timer.Stop()
+                                       box.DialogResult = DialogResult.Yes
+                                   End Sub
+            timer.Start()
+            form.btnDelTaskList.PerformClick()
+            form.Close()
+            Assert.Contains("2   Arroz", ticket)
+            Assert.True(done)
+            Assert.Equal(0, Sql(server, "SELECT COUNT(*) FROM TaskList"))
+        End Using
+    End Sub
+
+    ''' <summary>A kitchen line opened in the line editor and confirmed keeps its routing: it still reaches the
+    ''' kitchen printer.</summary>
+    <Fact>
+    Public Sub AKitchenLineConfirmedInTheEditorStillGoesToTheKitchen()
+        Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
+            If UcOrderDetailsRemark1.IsDisposed Then UcOrderDetailsRemark1 = New UcOrderDetailsRemark
+            StartWithOrder(server, printer)
+            Dim form = MyProject.Forms.FormRes
+            form.TabControlMain.SelectedIndex = 1
+            Dim line = form.page2_L_panel_flpOrderDetalis.Controls.OfType(Of UcOrderDetails)().First(Function(c) c.Visible AndAlso c.ProductNameTb.Text = "Pollo")
+            BtnClickII(line.Tag.ToString())
+            UcOrderDetailsRemark1.btnOK.PerformClick()
+            BtnClickII("printTicket:auto")
+            Dim kitchen = printer.WaitJobs(1).Single()
+            form.Close()
+            Assert.Contains("Pollo", kitchen)
+            Assert.DoesNotContain("Arroz", kitchen)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PrintingAnEmptyOrderSaysSo()
+        Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
+            StartWithOrder(server, printer, False)
+            Dim said As String = Nothing
+            OrderJobsProgram.Answer(Of Dialog1)(Sub(d)
+                                                    said = d.LabelInfo.Text
+                                                    d.Close()
+                                                End Sub)
+            BtnClickII("printTicket:auto")
+            MyProject.Forms.FormRes.Close()
+            Assert.Equal("单据为空！", said)
+            Assert.Empty(printer.Jobs())
         End Using
     End Sub
 End Class

@@ -99,9 +99,9 @@ namespace DORVOLIO.Restaurant
                     a.ProductName += "#" + a.Remark;
                 }
 
-                // The "cook" or "bar" tag is appended to the name so the printed line shows its
+                // The "Cook" or "Bar" tag is appended to the name so the printed line shows its
                 // target.
-                if (!string.IsNullOrWhiteSpace(a.Action) && (a.Action == "cook" || a.Action == "bar"))
+                if (!string.IsNullOrWhiteSpace(a.Action) && (a.Action == "Cook" || a.Action == "Bar"))
                 {
                     a.ProductName += a.Action;
                 }

@@ -21,7 +21,7 @@ namespace DORVOLIO.Restaurant
         {
             var reportInput = new ReportOptions
             {
-                Status = OrderStatus.Closed,
+                Status = OrderStatus.已结账,
                 OrderDateStart = orderDate1,
                 OrderDate2 = "",
                 IsOrderListOnlyApp = G.isOrderListOnlyApp,

@@ -75,7 +75,7 @@ namespace DORVOLIO.Services
         }
 
         /// <summary>
-        /// Prints a plain text (printer test). Returns "" when sent, otherwise the error text.
+        /// Prints a plain text (printer test). Returns "" when sent, otherwise "ERR:" and the error text.
         /// </summary>
         public static string PrintTicketEscpos(string printer, string text, DateTime orderDate, DateTime printDate, bool cut, string model,
             int columns, int columns2, bool useGBK, int titleSize, object logo, string title, bool bold, bool center, bool openDrawer,
@@ -92,7 +92,8 @@ namespace DORVOLIO.Services
             if (beep) sb.Append(ESC + "B\u0002\u0002");
             sb.Append(ESC + "d" + Raw(Math.Max(0, Math.Min(255, feedLines))));
             if (cut) sb.Append(GS + "VA\u0003");
-            return Send(printer, "9100", sb.ToString(), useGBK);
+            var error = Send(printer, "9100", sb.ToString(), useGBK);
+            return error == "" ? "" : "ERR:" + error;
         }
 
         /// <summary>Opens the cash drawer (ESC p 0 25 250).</summary>
