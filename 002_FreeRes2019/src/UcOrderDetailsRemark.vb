@@ -41,9 +41,9 @@ Public Class UcOrderDetailsRemark
             Case 1
                 myAction = "dish"
             Case 2
-                myAction = "Cook"
+                myAction = "cook"
             Case 3
-                myAction = "Bar"
+                myAction = "bar"
             Case 4
                 myAction = "help"
             Case 5
@@ -166,12 +166,13 @@ Public Class UcOrderDetailsRemark
 
                     Remark.Text = MyReader("Remark").ToString
                     UnitPriceChg.Visible = False
-                    Select Case MyReader("Action").ToString
+                    ' Adding a dish routes it as Cook/Bar (FormRes.ThreadProcess), this editor as cook/bar: both are shown.
+                    Select Case MyReader("Action").ToString.ToLower
                         Case "dish"
                             Action.SelectedIndex = 1
-                        Case "Cook"
+                        Case "cook"
                             Action.SelectedIndex = 2
-                        Case "Bar"
+                        Case "bar"
                             Action.SelectedIndex = 3
                         Case "help"
                             Action.SelectedIndex = 4

@@ -197,8 +197,8 @@ Public Class OrderJobsTests
         editor.Action.SelectedIndex = 2
         editor.UnitPriceChg.Value = 11
         editor.btnOK.PerformClick()
-        Assert.Equal("sin sal|Cook|11.0000", Row($"SELECT Remark, Action, UnitPrice FROM [Order Details] WHERE OrderID={id}"))
-        Assert.Equal({"Paella|1|sin salCook x 1"}, p.Lines())
+        Assert.Equal("sin sal|cook|11.0000", Row($"SELECT Remark, Action, UnitPrice FROM [Order Details] WHERE OrderID={id}"))
+        Assert.Equal({"Paella|1|sin salcook x 1"}, p.Lines())
     End Sub
 
     <Fact>

@@ -99,9 +99,9 @@ namespace DORVOLIO.Restaurant
                     a.ProductName += "#" + a.Remark;
                 }
 
-                // The "Cook" or "Bar" tag is appended to the name so the printed line shows its
+                // The "cook" or "bar" tag is appended to the name so the printed line shows its
                 // target.
-                if (!string.IsNullOrWhiteSpace(a.Action) && (a.Action == "Cook" || a.Action == "Bar"))
+                if (!string.IsNullOrWhiteSpace(a.Action) && (a.Action == "cook" || a.Action == "bar"))
                 {
                     a.ProductName += a.Action;
                 }
