@@ -148,4 +148,9 @@ Partial Public Class FormRes
         Dim rt = Await service.验证资料TicketBAI(service.GetConfig(ConfigKey.NIF))
         MsgBox($"{rt.ErrorCodigo}: {rt.ErrorDescripcion}")
     End Sub
+
+    ''' <summary>The TicketBAI VAT reports (monthly and daily) of the invoices registered.</summary>
+    Private Sub btnTicketBaiReport_Click(sender As Object, e As EventArgs) Handles btnTicketBaiReport.Click
+        FormRepostTicketBai.Show()
+    End Sub
 End Class

@@ -192,6 +192,7 @@ Partial Class FormRes
         Me.TimerChkWebPrint = New System.Windows.Forms.Timer(Me.components)
         Me.FreekeyTimer = New System.Windows.Forms.Timer(Me.components)
         Me.btnMenuList = New System.Windows.Forms.Button()
+        Me.btnTicketBaiReport = New System.Windows.Forms.Button()
         CType(Me.SplitContainerMain, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SplitContainerMain.Panel1.SuspendLayout()
         Me.SplitContainerMain.Panel2.SuspendLayout()
@@ -1054,6 +1055,7 @@ Partial Class FormRes
         Me.FlowLayoutPanel3.Controls.Add(Me.btnFace2faceVerification)
         Me.FlowLayoutPanel3.Controls.Add(Me.btnImportDatas)
         Me.FlowLayoutPanel3.Controls.Add(Me.btnMenuList)
+        Me.FlowLayoutPanel3.Controls.Add(Me.btnTicketBaiReport)
         resources.ApplyResources(Me.FlowLayoutPanel3, "FlowLayoutPanel3")
         Me.FlowLayoutPanel3.Name = "FlowLayoutPanel3"
         '
@@ -1888,6 +1890,14 @@ Partial Class FormRes
         Me.btnMenuList.ForeColor = System.Drawing.Color.Black
         Me.btnMenuList.Name = "btnMenuList"
         Me.btnMenuList.UseVisualStyleBackColor = False
+        '
+        'btnTicketBaiReport
+        '
+        Me.btnTicketBaiReport.BackColor = System.Drawing.Color.White
+        resources.ApplyResources(Me.btnTicketBaiReport, "btnTicketBaiReport")
+        Me.btnTicketBaiReport.ForeColor = System.Drawing.Color.Black
+        Me.btnTicketBaiReport.Name = "btnTicketBaiReport"
+        Me.btnTicketBaiReport.UseVisualStyleBackColor = False
         '
         'FormRes
         '

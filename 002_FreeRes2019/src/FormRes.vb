@@ -99,5 +99,6 @@ Partial Public Class FormRes
     Friend WithEvents btn导出 As Button
     Friend WithEvents btnImportDatas As Button
     Friend WithEvents btnMenuList As Button
+    Friend WithEvents btnTicketBaiReport As Button
 
 End Class

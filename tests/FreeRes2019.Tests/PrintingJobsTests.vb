@@ -13,7 +13,7 @@ Public Class PrintingJobsTests
 
     ''' <summary>Starts the program on a new database with printing on and every printer of configWeb at the
     ''' stand-in, and opens order 1001 of table "Mesa 1": 2 x Arroz 3.50 and 1 x Pollo 5.00 for the kitchen.</summary>
-    Private Shared Sub StartWithOrder(server As SqlServerStandIn, printer As PrinterStandIn, Optional withLines As Boolean = True)
+    Friend Shared Sub StartWithOrder(server As SqlServerStandIn, printer As PrinterStandIn, Optional withLines As Boolean = True)
         MySettings.Default.colordre = "127.0.0.1," & server.Port
         Using init As New FormInit
             Assert.Equal(DialogResult.OK, init.ShowDialog())
@@ -41,7 +41,7 @@ Public Class PrintingJobsTests
         G.Global_LastOrderID = "1001"
     End Sub
 
-    Private Shared Function Sql(server As SqlServerStandIn, text As String) As Object
+    Friend Shared Function Sql(server As SqlServerStandIn, text As String) As Object
         Using cn As New SqlConnection(server.ConnectionString), cmd As New SqlCommand(text, cn)
             cn.Open()
             Return cmd.ExecuteScalar()

@@ -99,10 +99,11 @@ namespace DORVOLIO.Restaurant
 
 
         /// <summary>
-        /// The newest non-"Retorno" invoice for the order, or null.
+        /// The newest non-"Retorno" invoice for the order, or null. An invoice without a customer name
+        /// (a table's order has none) is no return.
         /// </summary>
         public E_Invoice 查询TicketBAI_不含退单(int OrderID) {
-            return fsql.Select<E_Invoice>().Where(a=>a.OrderID==OrderID && a.CustomerName != "Retorno").OrderByDescending(a=>a.ID).First();
+            return fsql.Select<E_Invoice>().Where(a=>a.OrderID==OrderID && (a.CustomerName == null || a.CustomerName != "Retorno")).OrderByDescending(a=>a.ID).First();
         }
         /// <summary>
         /// All invoices for the order, oldest first, including returns.
@@ -211,13 +212,18 @@ namespace DORVOLIO.Restaurant
                     PrintLang = order.PrintLang,
                     serie = datas.cabecera.serie,
                     numero = datas.cabecera.numero,
-                    UUID = order.EInvoiceUUID,
+                    // The identifier and the QR link of the registration; 处理票号 reads them back.
+                    UUID = result_.ErrorCodigo == 0 ? result_.factura?.tbai : order.EInvoiceUUID,
+                    Url = result_.factura?.qr,
                     status = result_.ErrorCodigo == 0 ? "Signed" : "Rejected",
                     CustomerName = order.CustomerName,
                     taxNumber = taxNumber,
                     OperationDate = product.GetSetFromConfig(productType.ToString(), () => DateTime.Now),
                     AmountTotal = result_.factura.importe_total_factura ?? 0,
                 }).ExecuteAffrowsAsync();
+                // The order is marked with its e-invoice, so a later print does not register it again.
+                if (result_.ErrorCodigo == 0)
+                    await fsql.Update<ResOrders>().Set(a => a.EInvoiceUUID, result_.factura.tbai).Where(a => a.OrderID == OrderID).ExecuteAffrowsAsync();
             }
             catch (Exception ex)
             {

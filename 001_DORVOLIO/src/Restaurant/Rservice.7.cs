@@ -350,7 +350,7 @@ namespace DORVOLIO.Restaurant
 
         //自动打印 print auto
         public async Task<List<PrintCommand>> PrintAuto(int SQL_OrderID, string ticket_txt, PrintOptions somethins,
-            Func<string, string, string, bool> 打印预览, Action<int> onRefresh, bool cmdsOnly = false, bool cookOnly = false)
+            Func<string, string, string, bool> 打印预览, Action<int> onRefresh, bool cmdsOnly = false, bool cookOnly = false, bool forceEInvoice = false)
         {
             List<PrintCommand> commands = new List<PrintCommand>();
 
@@ -393,7 +393,7 @@ namespace DORVOLIO.Restaurant
             // a kitchen-only run.
             if (!is_print && !cookOnly)
             {
-                commands.AddRange(await this.BuildTicket(SQL_OrderID, PrintType.结账Ticket, somethins, false,
+                commands.AddRange(await this.BuildTicket(SQL_OrderID, PrintType.结账Ticket, somethins, forceEInvoice,
                     打印预览, null,
                     cmdsOnly));
             }

@@ -517,7 +517,7 @@ namespace DORVOLIO.Restaurant
                     Result.AddCommands(await PrintAuto(somethins.OrderID, ticket_txt, somethins, 打印预览, onRefresh, cmdsOnly, true));
                     break;
                 default:
-                    Result.AddCommands(await PrintAuto(somethins.OrderID, ticket_txt, somethins, 打印预览, onRefresh, cmdsOnly));
+                    Result.AddCommands(await PrintAuto(somethins.OrderID, ticket_txt, somethins, 打印预览, onRefresh, cmdsOnly, forceEInvoice: forceEInvoice));
                     break;
             }
 
