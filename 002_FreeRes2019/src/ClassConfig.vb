@@ -199,7 +199,7 @@ Public Class ClassConfig
 
         flpApp.ResumeLayout()
     End Sub
-    Async Public Shared Sub initConfig(flpApp As FlowLayoutPanel, Optional cfgTableName As String = "configWeb")
+    Async Public Shared Function initConfig(flpApp As FlowLayoutPanel, Optional cfgTableName As String = "configWeb") As Task
         flpApp.SuspendLayout()
         Try
             Dim ucCfgs As List(Of Control) = Await Task.Run(Function()
@@ -227,5 +227,5 @@ Public Class ClassConfig
         End Try
         flpApp.ResumeLayout()
 
-    End Sub
+    End Function
 End Class

@@ -148,7 +148,7 @@ Public Class ClassLanguageHelper
 
                 Next
 
-            ElseIf Control2.Tag = "uc" Then
+            ElseIf Object.Equals(Control2.Tag, "uc") Then
                 Dim resourcesz As New ComponentResourceManager(Control2.[GetType]())
                 ForeachPanelControls(Control2, gstrAppCulture, resourcesz)
 

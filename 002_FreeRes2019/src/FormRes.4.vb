@@ -35,7 +35,7 @@ Partial Public Class FormRes
         If Not My.Computer.FileSystem.DirectoryExists(G.AppPath & "\it") Then
             My.Computer.FileSystem.CreateDirectory(G.AppPath & "\it")
         End If
-        Dim UrlPath As String = "https://downloads.example/FreeRes/Release"
+        Dim UrlPath As String = My.Settings.UpdateUrl
         Dim fileslist As New List(Of String) From {
             "/FreeRes2019.exe", "/FreeRes2019.exe.config",
             "/en/FreeRes2019.resources.dll", "/es/FreeRes2019.resources.dll", "/it/FreeRes2019.resources.dll"}
@@ -122,6 +122,8 @@ start """" ""FreeRes2019.exe"" "
         TimerRefreshTable.Interval = DORVOLIO.ObjectExtensions.ToInt(System.TimeSpan.FromSeconds(7).TotalMilliseconds)
         TimerChkWebPrint.Interval = DORVOLIO.ObjectExtensions.ToInt(System.TimeSpan.FromSeconds(5).TotalMilliseconds)
         FreekeyTimer.Interval = DORVOLIO.ObjectExtensions.ToInt(System.TimeSpan.FromSeconds(30).TotalMilliseconds)
+        ' The FreeRes key rotates when the configWeb setting FreekeyTimer is on.
+        FreekeyTimer.Enabled = service.GetConfigBool(ConfigKey.FreekeyTimer)
 
         Try
             Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(S.Language, False)

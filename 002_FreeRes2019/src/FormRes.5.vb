@@ -78,8 +78,10 @@ Partial Public Class FormRes
         FormUsers.Show()
     End Sub
 
-    Private Sub init6Config()
-        ClassConfig.initConfig(flpConfig)
+    Private Async Sub init6Config()
+        UcSerchConfig.type = BtnFunction.ConfigSerch
+        Await ClassConfig.initConfig(flpConfig)
+        ClassConfig.refreshConfig(flpConfig)
         log("初始化线程6完成-flpConfig", (Now - starttime).TotalMilliseconds.ToString())
     End Sub
 

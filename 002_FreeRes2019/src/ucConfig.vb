@@ -91,7 +91,7 @@ Public Class UcConfig
         Me.SuspendLayout()
         Me.item = item
         loading = True
-
+        keyname = item.keyname
         cfgID = item.ID.ToString
         Me.Descr.Text = item.Descr
         Me.cfgTableName = cfgTableName
@@ -114,12 +114,14 @@ Public Class UcConfig
         Me.ResumeLayout()
     End Sub
     ''' <summary>
-    ''' An empty cfgID keeps later edits in this row from being saved.
+    ''' An empty cfgID keeps later edits in this row from being saved; the row keeps no setting, so its
+    ''' emptied text is not checked as the number a setting of KeyType 1 needs.
     ''' </summary>
     Public Sub HideItem()
         Me.SuspendLayout()
         loading = True
         cfgID = ""
+        item = New DORVOLIO.Models.Entity.configWeb
         Me.Descr.Text = ""
         kevalue.Visible = True
         CheckBox1.Visible = False

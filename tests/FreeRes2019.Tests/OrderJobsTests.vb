@@ -59,11 +59,11 @@ Public NotInheritable Class OrderJobsProgram
         Return False
     End Function
 
-    ''' <summary>Answers the next dialog of type T, once it is shown.</summary>
-    Public Shared Sub Answer(Of T As Form)(act As Action(Of T))
+    ''' <summary>Answers the next dialog of type T (that matches, if given), once it is shown.</summary>
+    Public Shared Sub Answer(Of T As Form)(act As Action(Of T), Optional match As Func(Of T, Boolean) = Nothing)
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
-                                   Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                   Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso (match Is Nothing OrElse match(x)))
                                    If f Is Nothing Then Return
                                    timer.Stop()
                                    act(f)
