@@ -78,8 +78,10 @@ Partial Public Class FormRes
         FormUsers.Show()
     End Sub
 
-    Private Sub init6Config()
-        ClassConfig.initConfig(flpConfig)
+    Private Async Sub init6Config()
+        UcSerchConfig.type = BtnFunction.ConfigSerch
+        Await ClassConfig.initConfig(flpConfig)
+        ClassConfig.refreshConfig(flpConfig)
         ' Each printer combo lists the printers configWeb holds, so one can be chosen for another role.
         Dim printers = {"Printer", "PrinterCook", "PrinterCookII", "PrinterBar", "PrinterInvoice", "PrinterA0", "PrinterA1", "PrinterA2", "PrinterA3", "PrinterA4", "PrinterA5"}.
             Select(Function(k) DORVOLIO.StringAndNumberExtensions.Decrypt(service.GetConfig(k))).Where(Function(p) p <> "").Distinct().ToArray()
