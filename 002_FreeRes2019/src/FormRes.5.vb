@@ -79,9 +79,6 @@ Partial Public Class FormRes
     End Sub
 
     Private Async Sub init6Config()
-        UcSerchConfig.type = BtnFunction.ConfigSerch
-        Await ClassConfig.initConfig(flpConfig)
-        ClassConfig.refreshConfig(flpConfig)
         ' Each printer combo lists the printers configWeb holds, so one can be chosen for another role.
         Dim printers = {"Printer", "PrinterCook", "PrinterCookII", "PrinterBar", "PrinterInvoice", "PrinterA0", "PrinterA1", "PrinterA2", "PrinterA3", "PrinterA4", "PrinterA5"}.
             Select(Function(k) DORVOLIO.StringAndNumberExtensions.Decrypt(service.GetConfig(k))).Where(Function(p) p <> "").Distinct().ToArray()
@@ -89,6 +86,9 @@ Partial Public Class FormRes
             cb.Items.Clear()
             cb.Items.AddRange(printers)
         Next
+        UcSerchConfig.type = BtnFunction.ConfigSerch
+        Await ClassConfig.initConfig(flpConfig)
+        ClassConfig.refreshConfig(flpConfig)
         log("初始化线程6完成-flpConfig", (Now - starttime).TotalMilliseconds.ToString())
     End Sub
 
