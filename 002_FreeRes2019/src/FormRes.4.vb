@@ -270,6 +270,10 @@ start """" ""FreeRes2019.exe"" "
         LabelOrderID.Font = New Font("Verdana", 11)
         LabelDeskNo.Font = New Font("Verdana", 15)
         initCloudPrint()
+        ' The kitchen monitor and the pass monitor open beside the main form when their modules are
+        ' enabled; FormRes_FormClosing closes them.
+        If service.GetConfigBool("EnableCookMonitorModule") Then FormMonitor1.Show()
+        If service.GetConfigBool("EnableTransferModule") Then FormMonitor2.Show()
 
     End Sub
 

@@ -3,13 +3,18 @@ Imports System.Windows.Forms
 Imports FreeRes2019.My
 
 ''' <summary>The program started on a database with tables in two groups and dishes in two categories.</summary>
-Public NotInheritable Class OrderJobsProgram
+Public Class OrderJobsProgram
     Implements IDisposable
 
     Public ReadOnly Server As New SqlServerStandIn()
     Public ReadOnly Form As FormRes
 
     Public Sub New()
+        Me.New(Nothing)
+    End Sub
+
+    ''' <summary>The same program; setup runs on its database before the main form opens.</summary>
+    Protected Sub New(setup As Action(Of OrderJobsProgram))
         MySettings.Default.colordre = "127.0.0.1," & Server.Port
         Using init As New FormInit
             Assert.Equal(DialogResult.OK, init.ShowDialog())
@@ -23,6 +28,7 @@ Public NotInheritable Class OrderJobsProgram
         Exec("INSERT INTO Products (UserCode, ProductName, UnitPrice, UnitPrice2, CategoryID) VALUES ('A12','Paella',12.5,14,1),('B1','Agua',2,2.5,2)")
         ' A main form closed by an earlier test took the module's line editor panel with it.
         If UcOrderDetailsRemark1.IsDisposed Then UcOrderDetailsRemark1 = New UcOrderDetailsRemark
+        setup?.Invoke(Me)
         Form = MyProject.Forms.FormRes
         Form.Show()
         WaitFor(Function() Form.flpPay.Controls.OfType(Of Button)().Any(Function(b) b.Text = "《"))

@@ -29,7 +29,11 @@ Public Module StandIns
     ''' <summary>Starts stubs/NAME/bin/Debug/net10.0/NAME.dll with the arguments.</summary>
     Public Function Start(name As String, arguments As String) As Process
         Dim dll = Path.Combine(RepositoryRoot(), "stubs", name, "bin", "Debug", "net10.0", name & ".dll")
-        Dim p = Process.Start(New ProcessStartInfo("dotnet", $"""{dll}"" {arguments}") With {.UseShellExecute = False})
+        Return Track(Process.Start(New ProcessStartInfo("dotnet", $"""{dll}"" {arguments}") With {.UseShellExecute = False}))
+    End Function
+
+    ''' <summary>Stops the process with the stand-ins.</summary>
+    Public Function Track(p As Process) As Process
         SyncLock started
             started.Add(p)
         End SyncLock
