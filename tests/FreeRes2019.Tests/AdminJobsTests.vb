@@ -59,7 +59,7 @@ End Class
 
 ''' <summary>Jobs J41–J44, J46–J48, J50 and J54: licence edition, admin lock, database setup, settings, language,
 ''' update, key and on-screen keyboard, from the program's start through the controls of its pages.</summary>
-<Collection("Program state")>
+<Collection("Program state"), AnswersEnd>
 Public Class AdminJobsTests
     Implements IClassFixture(Of AdminJobsProgram)
 

@@ -2,7 +2,7 @@ Imports DORVOLIO.Models.Restaurant
 Imports DORVOLIO.Restaurant
 
 ''' <summary>Jobs on a new database of the SQL Server stand-in, joined the way the program joins them.</summary>
-<Collection("Program state")>
+<Collection("Program state"), AnswersEnd>
 Public Class DatabaseTests
     <Fact>
     Public Sub UpgradeOfANewDatabaseReachesTheFinalVersionAndTheServiceKeepsCategories()

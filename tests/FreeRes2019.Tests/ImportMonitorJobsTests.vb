@@ -43,7 +43,7 @@ Public NotInheritable Class MonitorProgram
     End Sub
 End Class
 
-<Collection("Program state")>
+<Collection("Program state"), AnswersEnd>
 Public Class ImportMonitorJobsTests
     Implements IClassFixture(Of MonitorProgram)
 
@@ -65,7 +65,7 @@ Public Class ImportMonitorJobsTests
         Dim typed As Form = Nothing, typedAt As Date
         Dim until = Date.Now.AddMinutes(1)
         replying?.Stop()
-        Dim timer As New Timer With {.Interval = 200}
+        Dim timer = AnswerTimer(200)
         replying = timer
         AddHandler timer.Tick,
             Sub()

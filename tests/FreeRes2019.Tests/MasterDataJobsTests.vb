@@ -9,7 +9,7 @@ Imports FreeRes2019.My
 
 ''' <summary>Jobs J35–J40: categories, products and photos, product list, tables and groups, users; each from the
 ''' program's start on a new database of the SQL Server stand-in, through the handlers of the controls.</summary>
-<Collection("Program state")>
+<Collection("Program state"), AnswersEnd>
 Public Class MasterDataJobsTests
 
     ''' <summary>Runs FormInit, then prepare (data a user made before), shows FormRes and waits until ready.</summary>

@@ -2,6 +2,31 @@ Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports FreeRes2019.My
 
+''' <summary>The timers that answer the program's dialogs in the tests; those a test leaves waiting are stopped when it
+''' ends (AnswersEnd), so that they answer no dialog of a later test.</summary>
+Public Module DialogAnswers
+    Private ReadOnly timers As New List(Of Timer)
+
+    Public Function AnswerTimer(interval As Integer) As Timer
+        AnswerTimer = New Timer With {.Interval = interval}
+        timers.Add(AnswerTimer)
+    End Function
+
+    Public Sub StopAnswers()
+        timers.ForEach(Sub(t) t.Dispose())
+        timers.Clear()
+    End Sub
+End Module
+
+''' <summary>Stops the dialog answers of each test of the class when the test ends.</summary>
+Public NotInheritable Class AnswersEndAttribute
+    Inherits Xunit.Sdk.BeforeAfterTestAttribute
+
+    Public Overrides Sub After(methodUnderTest As Reflection.MethodInfo)
+        StopAnswers()
+    End Sub
+End Class
+
 ''' <summary>The program started on a database with tables in two groups and dishes in two categories.</summary>
 Public Class OrderJobsProgram
     Implements IDisposable
@@ -68,7 +93,7 @@ Public Class OrderJobsProgram
 
     ''' <summary>Answers the next dialog of type T (that matches, if given), once it is shown.</summary>
     Public Shared Sub Answer(Of T As Form)(act As Action(Of T), Optional match As Func(Of T, Boolean) = Nothing)
-        Dim timer As New Timer With {.Interval = 100}
+        Dim timer = AnswerTimer(100)
         AddHandler timer.Tick, Sub()
                                    Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso (match Is Nothing OrElse match(x)))
                                    If f Is Nothing Then Return
@@ -113,7 +138,7 @@ Public Class OrderJobsProgram
     End Sub
 End Class
 
-<Collection("Program state")>
+<Collection("Program state"), AnswersEnd>
 Public Class OrderJobsTests
     Implements IClassFixture(Of OrderJobsProgram)
 

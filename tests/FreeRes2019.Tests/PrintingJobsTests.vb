@@ -8,7 +8,7 @@ Imports FreeRes2019.My
 ''' The print jobs (J16, J21, J22, J29, J30, J45, J49) from the program's start, with the printer settings of
 ''' configWeb pointed at the ESC/POS printer stand-in; each test reads what the stand-in received.
 ''' </summary>
-<Collection("Program state")>
+<Collection("Program state"), AnswersEnd>
 Public Class PrintingJobsTests
 
     ''' <summary>Starts the program on a new database with printing on and every printer of configWeb at the
@@ -171,7 +171,7 @@ Public Class PrintingJobsTests
             Dim ticket = printer.WaitJobs(1).Single()
             Dim done = OrderJobsProgram.WaitFor(Function() Convert.ToString(Sql(server, "SELECT Code FROM TaskList")) = "done")
             form.打印服务器ToolStripMenuItem.PerformClick()
-            Dim timer As New Timer With {.Interval = 100}
+            Dim timer = AnswerTimer(100)
             AddHandler timer.Tick, Sub()
                                        Dim box = Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Text = "询问")
                                        If box Is Nothing Then Return

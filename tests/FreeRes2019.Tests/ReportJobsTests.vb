@@ -9,7 +9,7 @@ Imports DORVOLIO.TicketBAI
 ''' day: yesterday order 100 (Factura 4, Mesa 3, 30.00 cash), today 101 (Factura 5, Mesa 1, 10.00 cash, VAT
 ''' 10 %) and 102 (Factura 6, Mesa 2, 22.00 by card, VAT 21 %), all paid, no table open.
 ''' </summary>
-<Collection("Program state")>
+<Collection("Program state"), AnswersEnd>
 Public Class ReportJobsTests
     Implements IClassFixture(Of OrderJobsProgram)
 
@@ -57,7 +57,7 @@ Public Class ReportJobsTests
     ''' <summary>Closes the message boxes (MsgBox) the program shows next, keeping their texts.</summary>
     Private Shared Function CloseMessages() As List(Of String)
         Dim texts As New List(Of String)
-        Dim timer As New Timer With {.Interval = 100}
+        Dim timer = AnswerTimer(100)
         AddHandler timer.Tick, Sub()
                                    For Each f In Application.OpenForms.OfType(Of Form)().Where(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm").ToList()
                                        texts.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)))

@@ -29,7 +29,11 @@ Public Module StandIns
     ''' <summary>Starts stubs/NAME/bin/Debug/net10.0/NAME.dll with the arguments.</summary>
     Public Function Start(name As String, arguments As String) As Process
         Dim dll = Path.Combine(RepositoryRoot(), "stubs", name, "bin", "Debug", "net10.0", name & ".dll")
-        Return Track(Process.Start(New ProcessStartInfo("dotnet", $"""{dll}"" {arguments}") With {.UseShellExecute = False}))
+        ' Their output is read and dropped, so that it does not bury the test host's own.
+        Dim p = Process.Start(New ProcessStartInfo("dotnet", $"""{dll}"" {arguments}") With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+        p.BeginOutputReadLine()
+        p.BeginErrorReadLine()
+        Return Track(p)
     End Function
 
     ''' <summary>Stops the process with the stand-ins.</summary>

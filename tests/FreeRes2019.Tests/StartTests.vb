@@ -4,7 +4,7 @@ Imports DORVOLIO.Restaurant
 Imports FreeRes2019.My
 
 ''' <summary>The program's start on a new database of the SQL Server stand-in: FormInit, then the main form shown.</summary>
-<Collection("Program state")>
+<Collection("Program state"), AnswersEnd>
 Public Class StartTests
     <Fact>
     Public Sub TheTablePageListsTheTablesOfTheDatabase()

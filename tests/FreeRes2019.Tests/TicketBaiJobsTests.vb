@@ -9,7 +9,7 @@ Imports FreeRes2019.My
 ''' The TicketBAI jobs (J19, J34, J53) from the program's start, with configWeb ticketbaiApi pointed at
 ''' the TicketBAI stand-in (stubs/TicketBai) and the printers at the printer stand-in.
 ''' </summary>
-<Collection("Program state")>
+<Collection("Program state"), AnswersEnd>
 Public Class TicketBaiJobsTests
     Implements IDisposable
     ''' <summary>The shop's NIF: a well-formed CIF.</summary>
@@ -42,7 +42,7 @@ Public Class TicketBaiJobsTests
 
     ''' <summary>Closes the next message box once it is shown and adds its text to seen.</summary>
     Private Shared Sub AnswerMessage(seen As List(Of String))
-        Dim timer As New Timer With {.Interval = 100}
+        Dim timer = AnswerTimer(100)
         AddHandler timer.Tick, Sub()
                                    Dim f = Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm")
                                    If f Is Nothing Then Return
