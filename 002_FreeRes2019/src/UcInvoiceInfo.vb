@@ -167,6 +167,7 @@ Public Class UcInvoiceInfo
 Address=N'{5}',
 TaxNumber=N'{6}'
 WHERE [CustomerID]=N'{7}'", PhoneTextBox.Text, CompanyNameTextBox.Text, CityTextBox.Text, PostalCodeTextBox.Text, PhoneTextBox.Text, AdressTextBox.Text, TextBoxCif.Text, ShipCustomerID)
+        SQL_quiry1(SQLString)
     End Sub
     Private Sub ButtonClear_Click(sender As Object, e As EventArgs) Handles ButtonClear.Click
         CompanyNameTextBox.Text = String.Empty

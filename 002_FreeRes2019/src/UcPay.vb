@@ -212,7 +212,8 @@ Public Class UcPay
                     TextBoxChange.Text = FormatNumber(change, 2)
                     Cash -= change
                 Else
-                    TextBoxChange.Text = FormatNumber(0, 2)
+                    ' A shortfall shows as negative change, which Enter and OK refuse.
+                    TextBoxChange.Text = FormatNumber(change, 2)
                 End If
 
                 ' When short, the shortfall shows as a positive amount due. For example, a total

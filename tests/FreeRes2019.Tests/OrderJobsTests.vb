@@ -21,8 +21,12 @@ Public NotInheritable Class OrderJobsProgram
         Exec("UPDATE CusGroupName SET UsePrice2 = 1 WHERE CusGroupID = 2")
         Exec("INSERT INTO Categories (CategoryName, PrintCookTicket, PrintCookTicket2, Visible) VALUES ('Cocina',1,0,1),('Bebidas',0,1,1)")
         Exec("INSERT INTO Products (UserCode, ProductName, UnitPrice, UnitPrice2, CategoryID) VALUES ('A12','Paella',12.5,14,1),('B1','Agua',2,2.5,2)")
-        ' A main form closed by an earlier test took the module's line editor panel with it.
+        Exec("INSERT INTO paymode (link, btnname) VALUES ('Cash','Efectivo'), ('VISA','Tarjeta')")
+        ' A main form closed by an earlier test took the module's panels (line editor, pay, invoice, preview) with it.
         If UcOrderDetailsRemark1.IsDisposed Then UcOrderDetailsRemark1 = New UcOrderDetailsRemark
+        If UcPay1.IsDisposed Then UcPay1 = New UcPay
+        If UcInvoiceInfo1.IsDisposed Then UcInvoiceInfo1 = New UcInvoiceInfo
+        If UcLog1.IsDisposed Then UcLog1 = New UcLog
         Form = MyProject.Forms.FormRes
         Form.Show()
         WaitFor(Function() Form.flpPay.Controls.OfType(Of Button)().Any(Function(b) b.Text = "《"))

@@ -326,11 +326,6 @@ namespace DORVOLIO.Restaurant
                         }
                         else
                         {
-                            // orderAlbaranID is only computed on this branch. On the else path
-                            // further down it keeps its initial value of 0.
-                            orderAlbaranID = fsql
-                                    .Select<ResOrders>()
-                                    .Max<int>(a => a.AlbaranID ?? 0) + 1;
                             newFID = fsql
                                 .Select<ResOrders>()
                                 .Max<int>(a => a.FacturaID ?? 0) + 1;
@@ -352,9 +347,11 @@ namespace DORVOLIO.Restaurant
                     }
                     else
                     {
-                        // Reached when the invoiced share already meets miniFace. It writes the
-                        // orderAlbaranID value, which is still 0 here because that value is only
-                        // computed on the branch above.
+                        // Reached when the invoiced share already meets miniFace: the order gets
+                        // the next delivery-note number instead.
+                        orderAlbaranID = fsql
+                                .Select<ResOrders>()
+                                .Max<int>(a => a.AlbaranID ?? 0) + 1;
                         SQL_quiry1(string.Format("Update Orders set AlbaranID=({0}) where OrderID={1}", orderAlbaranID, OrderID));
                     }
                 }
