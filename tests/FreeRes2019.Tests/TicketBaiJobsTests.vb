@@ -23,9 +23,6 @@ Public Class TicketBaiJobsTests
         For Each setting In {({"TicketBAI", "1"}), ({"NIF", Nif}), ({"ticketbaiApi", $"http://127.0.0.1:{port}"}), ({"ticketbaiApiKey", "clave-tienda"})}
             PrintingJobsTests.Sql(server, $"INSERT INTO configWeb (keyname, kevalue, Descr) VALUES ('{setting(0)}', '{setting(1)}', '{setting(0)}')")
         Next
-        ' A main form closed by an earlier test took the module's pay and preview panels with it.
-        If UcPay1.IsDisposed Then UcPay1 = New UcPay
-        If UcLog1.IsDisposed Then UcLog1 = New UcLog
         PrintingJobsTests.StartWithOrder(server, printer, False)
         PrintingJobsTests.Sql(server, "INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Tax, Action, PrnQty) VALUES (1001, 1, 'A1', 'Arroz', 2, 3.5, 0, 0.1, '', 0), (1001, 2, 'P1', 'Pollo', 1, 5, 0, 0.1, '', 0)")
         ' The TicketBAI code, stored and kept in the settings (S) as the configuration page does.
