@@ -51,7 +51,7 @@ Public Class DialogChangeInvoiceNo
 
         Dim facturaNo = TextBoxFacturaNO.Text.Replace("'", "''")
         Dim invoiceLabel = InvoiceIILabel.Replace("'", "''")
-        Dim SQL_c1 = $"SELECT  FacturaID  FROM [Orders] where [FacturaID]='{facturaNo}' {If(CheckBoxFacSerial2.Checked, " and InvoiceLabel='" & invoiceLabel & "'", " and isnull(DATALENGTH(InvoiceLabel),0)=0")}"
+        Dim SQL_c1 = $"SELECT  FacturaID  FROM [Orders] where [FacturaID]='{facturaNo}' {If(CheckBoxFacSerial2.Checked, " and InvoiceLabel='" & invoiceLabel & "'", " and DATALENGTH(InvoiceLabel)=0")}"
         Dim res = SQL_quiry1(SQL_c1)
         If res.Length > 0 Then
             Dialog1.LabelInfo.Text = "发票号已存在，请输入新的发票号！" & Environment.NewLine & Environment.NewLine & "Numero de factura existente,Por favor ingrese nuevo el número de la factura."

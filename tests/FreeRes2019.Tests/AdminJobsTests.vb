@@ -23,7 +23,7 @@ Public NotInheritable Class AdminJobsProgram
         Exec("INSERT INTO paymode (link, btnname, btnname_en, btnname_es, [enable], sorting) VALUES ('cash', '现金', 'Cash', 'Efectivo', 1, 1)")
         Exec("UPDATE configWeb SET kevalue = 'True' WHERE keyname = 'FreekeyTimer'")
         G.isAdmin = False
-        OrderJobsProgram.RenewPanels()
+        OrderJobsProgram.FreshStart()
         Form = MyProject.Forms.FormRes
         Form.Show()
         OrderJobsProgram.WaitFor(Function() Form.flpPay.Controls.OfType(Of Button)().Any(Function(b) b.Text = "《") AndAlso

@@ -19,7 +19,7 @@ Public Class MasterDataJobsTests
             Assert.Equal(DialogResult.OK, init.ShowDialog())
         End Using
         prepare?.Invoke(New Rservice)
-        OrderJobsProgram.RenewPanels()
+        OrderJobsProgram.FreshStart()
         Dim form = MyProject.Forms.FormRes
         form.Show()
         WaitFor(Function() form.flpMenuEdit.Controls.Count > 1 AndAlso ready(form))

@@ -52,16 +52,19 @@ Public Class OrderJobsProgram
         Exec("INSERT INTO Categories (CategoryName, PrintCookTicket, PrintCookTicket2, Visible) VALUES ('Cocina',1,0,1),('Bebidas',0,1,1)")
         Exec("INSERT INTO Products (UserCode, ProductName, UnitPrice, UnitPrice2, CategoryID) VALUES ('A12','Paella',12.5,14,1),('B1','Agua',2,2.5,2)")
         Exec("INSERT INTO paymode (link, btnname) VALUES ('Cash','Efectivo'), ('VISA','Tarjeta')")
-        RenewPanels()
+        FreshStart()
         setup?.Invoke(Me)
         Form = MyProject.Forms.FormRes
         Form.Show()
         WaitFor(Function() Form.flpPay.Controls.OfType(Of Button)().Any(Function(b) b.Text = "《"))
     End Sub
 
-    ''' <summary>A main form closed by an earlier test took the module's panels (line editor, pay, invoice, preview)
-    ''' with it: new ones for the next main form.</summary>
-    Public Shared Sub RenewPanels()
+    ''' <summary>Before a start: closes the forms a failed earlier test left open, and gives the next main form new
+    ''' module panels (line editor, pay, invoice, preview) for those a closed main form took with it.</summary>
+    Public Shared Sub FreshStart()
+        For Each f In Application.OpenForms.OfType(Of Form)().ToList()
+            f.Close()
+        Next
         If UcOrderDetailsRemark1.IsDisposed Then UcOrderDetailsRemark1 = New UcOrderDetailsRemark
         If UcPay1.IsDisposed Then UcPay1 = New UcPay
         If UcInvoiceInfo1.IsDisposed Then UcInvoiceInfo1 = New UcInvoiceInfo

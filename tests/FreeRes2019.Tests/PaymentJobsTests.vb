@@ -126,7 +126,8 @@ Public Class PaymentJobsTests
     <Fact>
     Public Sub J18_InvoiceNumberOnTheSecondButtonThenChangedRefusingADuplicate()
         svc.SetConfig(ConfigKey.ModInvoiceNoEnable, "1")
-        p.Exec("INSERT INTO Orders (OrderID, CustomerID, Status, FacturaID) VALUES (703, '99', '已结账', 119)")
+        ' An invoice of the main series printed with customer data: its label is stored empty.
+        p.Exec("INSERT INTO Orders (OrderID, CustomerID, Status, FacturaID, InvoiceLabel) VALUES (703, '99', '已结账', 119, '')")
         Dim id = Order3("Mesa 4")
         Dim count = printer.Jobs().Count
         BtnClickII("btnInvoice2")

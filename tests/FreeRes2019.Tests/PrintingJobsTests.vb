@@ -32,7 +32,7 @@ Public Class PrintingJobsTests
             Sql(server, "INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Action, PrnQty) VALUES (1001, 1, 'A1', 'Arroz', 2, 3.5, 0, '', 2)")
             Sql(server, "INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Action, PrnQty) VALUES (1001, 2, 'P1', 'Pollo', 1, 5, 0, 'Cook', 1)")
         End If
-        OrderJobsProgram.RenewPanels()
+        OrderJobsProgram.FreshStart()
         Dim form = MyProject.Forms.FormRes
         form.Show()
         Dim until = Date.Now.AddSeconds(60)

@@ -18,7 +18,7 @@ Public Class StartTests
                 service.AddCustomer(New ResCustomersLite With {.CustomerID = id, .CompanyName = "Mesa " & id, .CusGroup = 1})
             Next
 
-            OrderJobsProgram.RenewPanels()
+            OrderJobsProgram.FreshStart()
             Dim form = MyProject.Forms.FormRes
             form.Show()
             Dim desks As IEnumerable(Of String) = Nothing

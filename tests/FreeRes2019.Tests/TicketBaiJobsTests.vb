@@ -56,7 +56,8 @@ Public Class TicketBaiJobsTests
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
             StartWithTicketBai(server, printer)
             BtnClickII("flpPay:Cash")
-            Assert.True(OrderJobsProgram.WaitFor(Function() UcPay1.Visible))
+            ' The pay panel puts the total in the cash box once shown.
+            Assert.True(OrderJobsProgram.WaitFor(Function() UcPay1.Visible AndAlso UcPay1.TextBoxCash.Text = UcPay1.TextBoxTTOTAL.Text))
             ' Printing not asked for: the order has no e-invoice yet, so the ticket prints all the same.
             UcPay1.CheckBoxPrn.Checked = False
             UcPay1.ButtonPayOk.PerformClick()
