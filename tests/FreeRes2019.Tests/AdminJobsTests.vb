@@ -201,8 +201,10 @@ Public Class AdminJobsTests
         p.Form.btnES.PerformClick()
         Assert.True(OrderJobsProgram.WaitFor(Function() File.ReadAllText(ini).Contains("""Language"":""es""")))
         Assert.Equal({"Mesas", "Efectivo", "Efectivo"}, {p.Form.btnLeft1.Text, p.Form.flpPay.Controls.OfType(Of Button)().First(Function(b) b.Name = "flpPaycash").Text, UcPay1.LabelCash.Text})
+        Assert.Equal("Imprimir factura", UcInvoiceInfo1.ButtonPrnInvoice.Text)
         p.Form.btnCHN.PerformClick()
         Assert.Equal({"餐桌", "现金"}, {p.Form.btnLeft1.Text, p.Form.flpPay.Controls.OfType(Of Button)().First(Function(b) b.Name = "flpPaycash").Text})
+        Assert.Equal({"现金", "打印发票"}, {UcPay1.LabelCash.Text, UcInvoiceInfo1.ButtonPrnInvoice.Text})
     End Sub
 
     <Fact>
