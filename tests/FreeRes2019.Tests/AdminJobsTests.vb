@@ -1,59 +1,22 @@
-Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Windows.Forms
 Imports FreeRes2019.My
 
 ''' <summary>The program started on a database with three tables, an admin password and the key timer on.</summary>
 Public NotInheritable Class AdminJobsProgram
-    Implements IDisposable
-
-    Public ReadOnly Server As New SqlServerStandIn()
-    Public ReadOnly Form As FormRes
+    Inherits OrderJobsProgram
 
     Public Sub New()
-        MySettings.Default.colordre = "127.0.0.1," & Server.Port
-        Using init As New FormInit
-            Assert.Equal(DialogResult.OK, init.ShowDialog())
-        End Using
-        For i = 1 To 3
-            Exec($"INSERT INTO Customers (CustomerID, CompanyName, CusGroup) VALUES ('{i}','Mesa {i}',1)")
-        Next
-        ' No schema upgrade adds the AdminPW row: a shop that locks the admin pages has it.
-        Exec("INSERT INTO configWeb (keyname, kevalue, Descr) VALUES ('AdminPW', '1234', 'Admin PW')")
-        Exec("INSERT INTO paymode (link, btnname, btnname_en, btnname_es, [enable], sorting) VALUES ('cash', '现金', 'Cash', 'Efectivo', 1, 1)")
-        Exec("UPDATE configWeb SET kevalue = 'True' WHERE keyname = 'FreekeyTimer'")
-        G.isAdmin = False
-        OrderJobsProgram.FreshStart()
-        Form = MyProject.Forms.FormRes
-        Form.Show()
-        OrderJobsProgram.WaitFor(Function() Form.flpPay.Controls.OfType(Of Button)().Any(Function(b) b.Text = "《") AndAlso
-            Form.flpConfig.Controls.OfType(Of UcConfig)().Any(Function(c) c.Descr.Text <> "" AndAlso c.item.ID > 0))
-    End Sub
-
-    Public Sub Exec(sql As String)
-        Using cn As New SqlConnection(Server.ConnectionString), cmd As New SqlCommand(sql, cn)
-            cn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
-    ''' <summary>The rows of a query as "a|b;c|d".</summary>
-    Public Function Row(sql As String) As String
-        Using cn As New SqlConnection(Server.ConnectionString), cmd As New SqlCommand(sql, cn)
-            cn.Open()
-            Using r = cmd.ExecuteReader()
-                Dim rows As New List(Of String)
-                While r.Read()
-                    rows.Add(String.Join("|", Enumerable.Range(0, r.FieldCount).Select(Function(i) Convert.ToString(r(i), Globalization.CultureInfo.InvariantCulture))))
-                End While
-                Return String.Join(";", rows)
-            End Using
-        End Using
-    End Function
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Form.Close()
-        Server.Dispose()
+        MyBase.New(Sub(p)
+                       For i = 1 To 3
+                           p.Server.Exec($"INSERT INTO Customers (CustomerID, CompanyName, CusGroup) VALUES ('{i}','Mesa {i}',1)")
+                       Next
+                       ' No schema upgrade adds the AdminPW row: a shop that locks the admin pages has it.
+                       p.Server.Exec("INSERT INTO configWeb (keyname, kevalue, Descr) VALUES ('AdminPW', '1234', 'Admin PW')")
+                       p.Server.Exec("INSERT INTO paymode (link, btnname, btnname_en, btnname_es, [enable], sorting) VALUES ('cash', '现金', 'Cash', 'Efectivo', 1, 1)")
+                       p.Server.Exec("UPDATE configWeb SET kevalue = 'True' WHERE keyname = 'FreekeyTimer'")
+                       G.isAdmin = False
+                   End Sub, Function(f) f.flpConfig.Controls.OfType(Of UcConfig)().Any(Function(c) c.Descr.Text <> "" AndAlso c.item.ID > 0))
     End Sub
 End Class
 
@@ -122,7 +85,7 @@ Public Class AdminJobsTests
         Assert.Equal("个人版", p.Form.LabelVer.Text)
         ' What Label6 does with the code typed into its input box (it then restarts the program).
         Assert.Equal("个人版", checkVer("ABCD-2026"))
-        Assert.Equal(";", p.Row("SELECT kevalue FROM configWeb WHERE keyname IN ('AutCode', 'ExpiredDate')"))
+        Assert.Equal(";", p.Server.Row("SELECT kevalue FROM configWeb WHERE keyname IN ('AutCode', 'ExpiredDate')"))
     End Sub
 
     <Fact>
@@ -165,7 +128,7 @@ Public Class AdminJobsTests
         p.Form.UcSerchConfig.SearchTextBox.Text = "DefaultTax"
         Assert.Equal({"DefaultTax|10"}, rows().Select(Function(r) r.item.keyname & "|" & r.kevalue.Text))
         rows()(0).kevalue.Text = "12.5"
-        Assert.Equal("12.5", p.Row("SELECT kevalue FROM configWeb WHERE keyname = 'DefaultTax'"))
+        Assert.Equal("12.5", p.Server.Row("SELECT kevalue FROM configWeb WHERE keyname = 'DefaultTax'"))
         Dim message = ""
         Read(Sub(m) message = m)
         rows()(0).kevalue.Text = "12.55"
@@ -176,12 +139,12 @@ Public Class AdminJobsTests
         Assert.True(rows()(0).ValidateChildren())
         p.Form.UcSerchConfig.SearchTextBox.Text = "PrintEnable"
         rows().First(Function(r) r.item.keyname = "PrintEnable").CheckBox1.Checked = True
-        Assert.Equal("True", p.Row("SELECT kevalue FROM configWeb WHERE keyname = 'PrintEnable'"))
+        Assert.Equal("True", p.Server.Row("SELECT kevalue FROM configWeb WHERE keyname = 'PrintEnable'"))
     End Sub
 
     <Fact>
     Public Sub J46_BusyTablesFirstIsALocalOption()
-        p.Exec("INSERT INTO Orders (OrderID, CustomerID, Status) VALUES (801, '3', '服务中')")
+        p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, Status) VALUES (801, '3', '服务中')")
         OpenConfigPage()
         p.Form.CheckBox3.Checked = True
         Assert.True(MySettings.Default.OrderbyBusyDesk)
@@ -217,15 +180,7 @@ Public Class AdminJobsTests
         Dim app = Directory.CreateDirectory(Path.Combine(site, "app")).FullName
         Dim before = (G.AppPath, Environment.CurrentDirectory, MySettings.Default.UpdateUrl)
         Try
-            OrderJobsProgram.WaitFor(Function()
-                                         Try
-                                             Using New Net.Sockets.TcpClient("127.0.0.1", port)
-                                             End Using
-                                             Return True
-                                         Catch ex As Net.Sockets.SocketException
-                                             Return False
-                                         End Try
-                                     End Function)
+            WaitForPort(port, server)
             MySettings.Default.UpdateUrl = $"http://127.0.0.1:{port}"
             G.AppPath = app
             Environment.CurrentDirectory = app
@@ -249,12 +204,12 @@ Public Class AdminJobsTests
     Public Sub J50_TheFreeResKeyTimerAndATypedKeyAreSaved()
         Assert.True(p.Form.FreekeyTimer.Enabled)
         p.Form.FreekeyTextBox.Text = "ABCD"
-        Assert.Equal("ABCD", p.Row("SELECT kevalue FROM configWeb WHERE keyname = 'FreeResKey'"))
+        Assert.Equal("ABCD", p.Server.Row("SELECT kevalue FROM configWeb WHERE keyname = 'FreeResKey'"))
         p.Form.FreekeyProgressBar.Value = p.Form.FreekeyProgressBar.Maximum
         p.Form.FreekeyTimer.Interval = 100
         Assert.True(OrderJobsProgram.WaitFor(Function() p.Form.FreekeyTextBox.Text <> "ABCD"))
         p.Form.FreekeyTimer.Interval = 30000
-        Assert.Equal(p.Form.FreekeyTextBox.Text, p.Row("SELECT kevalue FROM configWeb WHERE keyname = 'FreeResKey'"))
+        Assert.Equal(p.Form.FreekeyTextBox.Text, p.Server.Row("SELECT kevalue FROM configWeb WHERE keyname = 'FreeResKey'"))
     End Sub
 
     <Fact>

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Net.Sockets
 Imports System.Windows.Forms
 Imports FreeRes2019.My
 Imports MiniExcelLibs
@@ -17,16 +16,7 @@ Public NotInheritable Class MariaDbServer
         File.WriteAllText(Path.Combine(dir, "init.sql"), initSql)
         Process.Start(New ProcessStartInfo("mariadb-install-db", $"--no-defaults --datadir=""{dir}/data"" --user=root --skip-test-db") With {.UseShellExecute = False, .RedirectStandardOutput = True}).WaitForExit()
         Dim server = Track(Process.Start(New ProcessStartInfo("/usr/sbin/mariadbd", $"--no-defaults --datadir=""{dir}/data"" --port={Port} --bind-address=127.0.0.1 --socket=""{dir}/mysqld.sock"" --user=root --log-error=""{dir}/error.log"" --init-file=""{dir}/init.sql""") With {.UseShellExecute = False}))
-        Dim until = Date.Now.AddSeconds(60)
-        Do
-            Try
-                Using New TcpClient("127.0.0.1", Port)
-                End Using
-                Exit Do
-            Catch ex As SocketException When Date.Now < until AndAlso Not server.HasExited
-                Threading.Thread.Sleep(200)
-            End Try
-        Loop
+        WaitForPort(Port, server)
     End Sub
 End Class
 
@@ -36,9 +26,9 @@ Public NotInheritable Class MonitorProgram
 
     Public Sub New()
         MyBase.New(Sub(p)
-                       p.Exec("UPDATE configWeb SET kevalue='1' WHERE keyname IN ('EnableTransferModule','EnableCookMonitorModule')")
+                       p.Server.Exec("UPDATE configWeb SET kevalue='1' WHERE keyname IN ('EnableTransferModule','EnableCookMonitorModule')")
                        ' The dishes carry their code as barcode too, as the menu editor saves them.
-                       p.Exec("UPDATE Products SET BarCode = UserCode")
+                       p.Server.Exec("UPDATE Products SET BarCode = UserCode")
                    End Sub)
     End Sub
 End Class
@@ -118,7 +108,7 @@ INSERT INTO dalsavextaurant.menu VALUES ('A12','Paella','Haixianfan',0,12.5,14,1
         f.btn导入Excel.PerformClick()
         Assert.True(OrderJobsProgram.WaitFor(Function() f.Items.Count = 3))
         save("2")
-        Assert.Equal({"Flan|4.5000|Postres", "Tarta|5.0000|Postres"}, p.Rows("SELECT ProductName, UnitPrice, CategoryName FROM Products p JOIN Categories c ON c.CategoryID = p.CategoryID WHERE UserCode LIKE 'P%' ORDER BY UserCode"))
+        Assert.Equal({"Flan|4.5000|Postres", "Tarta|5.0000|Postres"}, p.Server.Rows("SELECT ProductName, UnitPrice, CategoryName FROM Products p JOIN Categories c ON c.CategoryID = p.CategoryID WHERE UserCode LIKE 'P%' ORDER BY UserCode"))
 
         Reply(DialogResult.No, $"127.0.0.1;Port={dalsavex.Port}", "dalsavextaurant", "caja", "clave", DialogResult.OK)
         f.btn导入博浩.PerformClick()
@@ -126,7 +116,7 @@ INSERT INTO dalsavextaurant.menu VALUES ('A12','Paella','Haixianfan',0,12.5,14,1
         ' Paella (A12) is on the menu already: it is matched and not added again.
         save("2")
         Assert.Contains("已存在不重复添加 1", f.TextBoxLog.Text)
-        Assert.Equal({"Cordero|18.0000|Carnes", "Rioja|15.0000|Vinos"}, p.Rows("SELECT ProductName, UnitPrice, CategoryName FROM Products p JOIN Categories c ON c.CategoryID = p.CategoryID WHERE UserCode IN ('C2','V1') ORDER BY UserCode"))
+        Assert.Equal({"Cordero|18.0000|Carnes", "Rioja|15.0000|Vinos"}, p.Server.Rows("SELECT ProductName, UnitPrice, CategoryName FROM Products p JOIN Categories c ON c.CategoryID = p.CategoryID WHERE UserCode IN ('C2','V1') ORDER BY UserCode"))
 
         Dim desktop = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(desktop)
@@ -153,7 +143,7 @@ INSERT INTO dalsavextaurant.menu VALUES ('A12','Paella','Haixianfan',0,12.5,14,1
         Assert.Equal({"Mesa 7 X 1", "Mesa 8 X 1"}, tables.Select(Function(t) t.ProductNameTb.Text & t.ProductName2.Text).OrderBy(Function(s) s))
         Dim click = GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         click.Invoke(tables.First(Function(t) t.ProductNameTb.Text = "Mesa 7"), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
-        Assert.Equal({$"{one}|", $"{two}|Cook"}, p.Rows($"SELECT OrderID, Action FROM [Order Details] WHERE OrderID IN ({one},{two}) ORDER BY OrderID"))
+        Assert.Equal({$"{one}|", $"{two}|Cook"}, p.Server.Rows($"SELECT OrderID, Action FROM [Order Details] WHERE OrderID IN ({one},{two}) ORDER BY OrderID"))
         Assert.True(OrderJobsProgram.WaitFor(Function() shown(monitor.flpOrderDetalis).SequenceEqual({"Paella 1"})))
     End Sub
 End Class

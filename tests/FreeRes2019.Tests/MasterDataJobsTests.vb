@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports System.Drawing
 Imports System.IO
 Imports System.Windows.Forms
@@ -14,34 +13,7 @@ Public Class MasterDataJobsTests
 
     ''' <summary>Runs FormInit, then prepare (data a user made before), shows FormRes and waits until ready.</summary>
     Private Shared Function Start(server As SqlServerStandIn, prepare As Action(Of Rservice), ready As Func(Of FormRes, Boolean)) As FormRes
-        MySettings.Default.colordre = "127.0.0.1," & server.Port
-        Using init As New FormInit
-            Assert.Equal(DialogResult.OK, init.ShowDialog())
-        End Using
-        prepare?.Invoke(New Rservice)
-        OrderJobsProgram.FreshStart()
-        Dim form = MyProject.Forms.FormRes
-        form.Show()
-        WaitFor(Function() form.flpMenuEdit.Controls.Count > 1 AndAlso ready(form))
-        Return form
-    End Function
-
-    Private Shared Sub WaitFor(condition As Func(Of Boolean))
-        Dim until = Date.Now.AddSeconds(60)
-        Do
-            Application.DoEvents()
-        Loop Until condition() OrElse Date.Now > until
-    End Sub
-
-    ''' <summary>The first row of a query as "a|b|c", or Nothing.</summary>
-    Private Shared Function Row(server As SqlServerStandIn, sql As String) As String
-        Using cn As New SqlConnection(server.ConnectionString), cmd As New SqlCommand(sql, cn)
-            cn.Open()
-            Using r = cmd.ExecuteReader()
-                If Not r.Read() Then Return Nothing
-                Return String.Join("|", Enumerable.Range(0, r.FieldCount).Select(Function(i) Convert.ToString(r(i), Globalization.CultureInfo.InvariantCulture)))
-            End Using
-        End Using
+        Return OrderJobsProgram.StartOn(server, Sub() prepare?.Invoke(New Rservice), Function(form) form.flpMenuEdit.Controls.Count > 1 AndAlso ready(form), 60)
     End Function
 
     ''' <summary>Answers OK to the next confirmation (Dialog1) the program asks.</summary>
@@ -56,25 +28,25 @@ Public Class MasterDataJobsTests
             form.btnLeft3.PerformClick()
             Dim add = form.flpCategoryEdit.Controls.OfType(Of UcCategoryEdit)().Last()
             add.btnAdd.PerformClick()
-            Assert.Null(Row(server, "SELECT CategoryID FROM Categories"))
+            Assert.Null(server.Rows("SELECT CategoryID FROM Categories").FirstOrDefault())
             add.CategoryName.Text = "Postres"
             add.CheckBoxCook.Checked = True
             add.btnAdd.PerformClick()
-            Assert.Equal("Postres|True|False", Row(server, "SELECT CategoryName, PrintCookTicket, PrintCookTicket2 FROM Categories"))
+            Assert.Equal("Postres|True|False", server.Rows("SELECT CategoryName, PrintCookTicket, PrintCookTicket2 FROM Categories").FirstOrDefault())
 
             Dim cat = form.flpCategoryEdit.Controls.OfType(Of UcCategoryEdit)().First(Function(c) c.Visible AndAlso c.CategoryID > 0)
             Assert.Equal("Postres", cat.LabelCategoryName.Text)
             cat.btnSave.PerformClick()
             cat.CategoryName.Text = "Flanes"
             cat.btnSave.PerformClick()
-            Assert.Equal("Flanes", Row(server, "SELECT CategoryName FROM Categories"))
+            Assert.Equal("Flanes", server.Rows("SELECT CategoryName FROM Categories").FirstOrDefault())
             Assert.Equal("Flanes", cat.LabelCategoryName.Text)
 
             cat.btnSave.PerformClick()
             cat.CheckBoxDel.Checked = True
             ConfirmNextDialog()
             cat.btnSave.PerformClick()
-            Assert.Null(Row(server, "SELECT CategoryID FROM Categories"))
+            Assert.Null(server.Rows("SELECT CategoryID FROM Categories").FirstOrDefault())
             Assert.False(cat.Visible)
             form.Close()
         End Using
@@ -94,8 +66,8 @@ Public Class MasterDataJobsTests
             add.Controls.Find("ProductName", True).First().Text = "Agua"
             add.UnitPrice.Value = 1.5D
             add.btnAdd.PerformClick()
-            Assert.Equal("1|Agua|2", Row(server, "SELECT UserCode, ProductName, CategoryID FROM Products"))
-            Assert.Equal(1.5D, CDec(Row(server, "SELECT UnitPrice FROM Products")))
+            Assert.Equal("1|Agua|2", server.Rows("SELECT UserCode, ProductName, CategoryID FROM Products").FirstOrDefault())
+            Assert.Equal(1.5D, CDec(server.Rows("SELECT UnitPrice FROM Products").FirstOrDefault()))
             Assert.Contains(form.flpMenuEdit.Controls.OfType(Of UcMenuEdit)(), Function(m) m.Visible AndAlso m.btnSave.Visible AndAlso m.Controls.Find("ProductName", True).First().Text = "Agua")
             form.Close()
         End Using
@@ -118,7 +90,7 @@ Public Class MasterDataJobsTests
                                      End Sub, Function(f) File.Exists(photo))
             form.Close()
             Assert.Equal(bytes, File.ReadAllBytes(photo))
-            Assert.Equal(ClassProduct.getBytesMd5Hash(bytes), Row(server, "SELECT Picture FROM Products"))
+            Assert.Equal(ClassProduct.getBytesMd5Hash(bytes), server.Rows("SELECT Picture FROM Products").FirstOrDefault())
             File.Delete(photo)
         End Using
     End Sub
@@ -136,7 +108,7 @@ Public Class MasterDataJobsTests
             grid.CurrentCell = grid.Rows(0).Cells(grid.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "UnitPrice").Index)
             grid.CurrentCell.Value = 5.25D
             list.btn保存.PerformClick()
-            Assert.Equal(5.25D, CDec(Row(server, "SELECT UnitPrice FROM Products")))
+            Assert.Equal(5.25D, CDec(server.Rows("SELECT UnitPrice FROM Products").FirstOrDefault()))
             list.Close()
             G.isAdmin = False
             form.Close()
@@ -152,18 +124,18 @@ Public Class MasterDataJobsTests
             add.CustomerIDTb.Text = "T20"
             add.CompanyNameTb.Text = "Terraza 20"
             add.btnAdd.PerformClick()
-            Assert.Equal("T20|Terraza 20|1", Row(server, "SELECT CustomerID, CompanyName, CusGroup FROM Customers"))
+            Assert.Equal("T20|Terraza 20|1", server.Rows("SELECT CustomerID, CompanyName, CusGroup FROM Customers").FirstOrDefault())
             Dim table = form.flpClients.Controls.OfType(Of UcCustomerEdit)().First(Function(c) c.Visible AndAlso c.Name <> "CustomerEditAdd" AndAlso c.EditCustomerID = "T20")
             table.btnSave.PerformClick()
             table.CheckBoxDel.Checked = True
             ConfirmNextDialog()
             table.btnSave.PerformClick()
-            Assert.Null(Row(server, "SELECT CustomerID FROM Customers"))
+            Assert.Null(server.Rows("SELECT CustomerID FROM Customers").FirstOrDefault())
 
             Dim group = form.flpCusGroup.Controls.OfType(Of UcCusGroupName)().Last()
             group.CusGroupName.Text = "Terraza"
             group.btnAdd.PerformClick()
-            Assert.NotNull(Row(server, "SELECT CusGroupID FROM CusGroupName WHERE CusGroupname = 'Terraza'"))
+            Assert.NotNull(server.Rows("SELECT CusGroupID FROM CusGroupName WHERE CusGroupname = 'Terraza'").FirstOrDefault())
             Assert.Contains(form.flpCusGroup.Controls.OfType(Of UcCusGroupName)(), Function(g) g.LabelCusGroupName.Text = "Terraza")
             form.Close()
         End Using
@@ -191,7 +163,7 @@ Public Class MasterDataJobsTests
                 grid.BeginEdit(True)
                 grid.EditingControl.Text = edit.Item2
                 grid.EndEdit()
-                saved.Add(Row(server, "SELECT UserID, UserPW FROM Config"))
+                saved.Add(server.Rows("SELECT UserID, UserPW FROM Config").FirstOrDefault())
             Next
             Assert.Equal({"mari|1234", "mari|5678"}, saved)
             users.Close()

@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports FreeRes2019.My
 
@@ -40,24 +39,39 @@ Public Class OrderJobsProgram
 
     ''' <summary>The same program; setup runs on its database before the main form opens.</summary>
     Protected Sub New(setup As Action(Of OrderJobsProgram))
-        MySettings.Default.colordre = "127.0.0.1," & Server.Port
+        Me.New(Sub(p)
+                   For i = 1 To 16
+                       p.Server.Exec($"INSERT INTO Customers (CustomerID, CompanyName, CusGroup) VALUES ('{i}','Mesa {i}',1)")
+                   Next
+                   p.Server.Exec("INSERT INTO Customers (CustomerID, CompanyName, CusGroup) VALUES ('T1','Terraza 1',2)")
+                   p.Server.Exec("UPDATE CusGroupName SET UsePrice2 = 1 WHERE CusGroupID = 2")
+                   p.Server.Exec("INSERT INTO Categories (CategoryName, PrintCookTicket, PrintCookTicket2, Visible) VALUES ('Cocina',1,0,1),('Bebidas',0,1,1)")
+                   p.Server.Exec("INSERT INTO Products (UserCode, ProductName, UnitPrice, UnitPrice2, CategoryID) VALUES ('A12','Paella',12.5,14,1),('B1','Agua',2,2.5,2)")
+                   p.Server.Exec("INSERT INTO paymode (link, btnname) VALUES ('Cash','Efectivo'), ('VISA','Tarjeta')")
+                   setup?.Invoke(p)
+               End Sub, Nothing)
+    End Sub
+
+    ''' <summary>The program started on a new database of its own that data fills (after FormInit, before the main
+    ''' form opens); the main form is ready once it shows its pay buttons and ready (if given) holds.</summary>
+    Protected Sub New(data As Action(Of OrderJobsProgram), ready As Func(Of FormRes, Boolean))
+        Form = StartOn(Server, Sub() data(Me), Function(f) f.flpPay.Controls.OfType(Of Button)().Any(Function(b) b.Text = "《") AndAlso (ready Is Nothing OrElse ready(f)))
+    End Sub
+
+    ''' <summary>Starts the program on the server: FormInit (which must end OK), then data, then the main form shown,
+    ''' the program's events run until ready holds (seconds at most). Gives the main form.</summary>
+    Public Shared Function StartOn(server As SqlServerStandIn, data As Action, ready As Func(Of FormRes, Boolean), Optional seconds As Integer = 30) As FormRes
+        MySettings.Default.colordre = "127.0.0.1," & server.Port
         Using init As New FormInit
             Assert.Equal(DialogResult.OK, init.ShowDialog())
         End Using
-        For i = 1 To 16
-            Exec($"INSERT INTO Customers (CustomerID, CompanyName, CusGroup) VALUES ('{i}','Mesa {i}',1)")
-        Next
-        Exec("INSERT INTO Customers (CustomerID, CompanyName, CusGroup) VALUES ('T1','Terraza 1',2)")
-        Exec("UPDATE CusGroupName SET UsePrice2 = 1 WHERE CusGroupID = 2")
-        Exec("INSERT INTO Categories (CategoryName, PrintCookTicket, PrintCookTicket2, Visible) VALUES ('Cocina',1,0,1),('Bebidas',0,1,1)")
-        Exec("INSERT INTO Products (UserCode, ProductName, UnitPrice, UnitPrice2, CategoryID) VALUES ('A12','Paella',12.5,14,1),('B1','Agua',2,2.5,2)")
-        Exec("INSERT INTO paymode (link, btnname) VALUES ('Cash','Efectivo'), ('VISA','Tarjeta')")
+        data?.Invoke()
         FreshStart()
-        setup?.Invoke(Me)
-        Form = MyProject.Forms.FormRes
-        Form.Show()
-        WaitFor(Function() Form.flpPay.Controls.OfType(Of Button)().Any(Function(b) b.Text = "《"))
-    End Sub
+        Dim form = MyProject.Forms.FormRes
+        form.Show()
+        WaitFor(Function() ready(form), seconds)
+        Return form
+    End Function
 
     ''' <summary>Before a start: closes the forms a failed earlier test left open, and gives the next main form new
     ''' module panels (line editor, pay, invoice, preview) for those a closed main form took with it.</summary>
@@ -71,29 +85,9 @@ Public Class OrderJobsProgram
         If UcLog1.IsDisposed Then UcLog1 = New UcLog
     End Sub
 
-    Public Sub Exec(sql As String)
-        Using cn As New SqlConnection(Server.ConnectionString), cmd As New SqlCommand(sql, cn)
-            cn.Open()
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
-    Public Function Rows(sql As String) As List(Of String)
-        Dim result As New List(Of String)
-        Using cn As New SqlConnection(Server.ConnectionString), cmd As New SqlCommand(sql, cn)
-            cn.Open()
-            Using r = cmd.ExecuteReader()
-                While r.Read()
-                    result.Add(String.Join("|", Enumerable.Range(0, r.FieldCount).Select(Function(i) Convert.ToString(r(i), Globalization.CultureInfo.InvariantCulture))))
-                End While
-            End Using
-        End Using
-        Return result
-    End Function
-
-    ''' <summary>Runs the program's events until the condition holds (30 s at most).</summary>
-    Public Shared Function WaitFor(condition As Func(Of Boolean)) As Boolean
-        Dim until = Date.Now.AddSeconds(30)
+    ''' <summary>Runs the program's events until the condition holds (seconds at most).</summary>
+    Public Shared Function WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 30) As Boolean
+        Dim until = Date.Now.AddSeconds(seconds)
         Do
             Application.DoEvents()
             If condition() Then Return True
@@ -127,10 +121,10 @@ Public Class OrderJobsProgram
     ''' <summary>Presses + (or -) on a dish tile and waits for the line and the order total the program saves.</summary>
     Public Sub Press(code As String, Optional minus As Boolean = False)
         Dim tile = Form.flpOrdersMenu.Controls.OfType(Of UcOrderCtrl)().First(Function(c) c.Name = "OrdersMenu" & code)
-        Dim count = Rows("SELECT * FROM [Order Details]").Count
+        Dim count = Server.Rows("SELECT * FROM [Order Details]").Count
         BtnClickII(If(minus, tile.btnMinusmenu, tile.btnAddmenu).Tag.ToString())
-        Assert.True(WaitFor(Function() Rows("SELECT * FROM [Order Details]").Count > count AndAlso
-            Rows($"SELECT OrderID FROM Orders o WHERE OrderID={G.Global_LastOrderID} AND SubTotal = (SELECT SUM(Quantity * UnitPrice) FROM [Order Details] d WHERE d.OrderID = o.OrderID)").Count = 1))
+        Assert.True(WaitFor(Function() Server.Rows("SELECT * FROM [Order Details]").Count > count AndAlso
+            Server.Rows($"SELECT OrderID FROM Orders o WHERE OrderID={G.Global_LastOrderID} AND SubTotal = (SELECT SUM(Quantity * UnitPrice) FROM [Order Details] d WHERE d.OrderID = o.OrderID)").Count = 1))
     End Sub
 
     ''' <summary>What the order page lists: name|quantity|remark of each line shown.</summary>
@@ -159,19 +153,15 @@ Public Class OrderJobsTests
         p = program
     End Sub
 
-    Private Function Row(sql As String) As String
-        Return String.Join(";", p.Rows(sql))
-    End Function
-
     <Fact>
     Public Sub J1_AFreeTableGetsTheNextOrderAndABusyOneResumesIt()
-        Dim last = Row("SELECT max(OrderID) FROM Orders")
+        Dim last = p.Server.Row("SELECT max(OrderID) FROM Orders")
         Dim id = p.OpenTable("Mesa 1")
         Assert.Equal(If(last = "", CInt(Format(Now.Date, "yyMMdd")) * 100 + 1, CInt(last) + 1).ToString(), id)
-        Assert.Equal("1|服务中", Row($"SELECT CustomerID, Status FROM Orders WHERE OrderID={id}"))
+        Assert.Equal("1|服务中", p.Server.Row($"SELECT CustomerID, Status FROM Orders WHERE OrderID={id}"))
         Assert.Equal({1, "Mesa 1"}, {p.Form.TabControlMain.SelectedIndex, p.Form.LabelDeskNo.Text})
         Assert.Equal(id, p.OpenTable("Mesa 1"))
-        Assert.Equal(id, Row("SELECT OrderID FROM Orders WHERE CustomerID='1'"))
+        Assert.Equal(id, p.Server.Row("SELECT OrderID FROM Orders WHERE CustomerID='1'"))
     End Sub
 
     <Fact>
@@ -184,7 +174,7 @@ Public Class OrderJobsTests
         BtnClickII("DeskSerch:Terraza")
         Assert.Equal({"Terraza 1"}, p.Tiles(p.Form.flpDesk))
         BtnClickII("DeskSerch:")
-        p.Exec("INSERT INTO Orders (OrderID, CustomerID, Status, SubTotal) VALUES (700, '16', '服务中', 12.5)")
+        p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, Status, SubTotal) VALUES (700, '16', '服务中', 12.5)")
         Dim busy = p.Form.flpDesk.Controls.OfType(Of UcDesk)().First(Function(d) d.DeskName.Text = "Mesa 16")
         Assert.True(OrderJobsProgram.WaitFor(Function() busy.DeskStatus.Text = "服务中" AndAlso busy.DeskTotal.Text = "12.50 €"))
     End Sub
@@ -209,12 +199,12 @@ Public Class OrderJobsTests
         p.Press("A12")
         p.Press("B1")
         p.Press("A12", minus:=True)
-        Assert.Equal("A12|1|12.5000|Cook|1;B1|1|2.0000|Bar|1", Row($"SELECT UserCode, SUM(Quantity), UnitPrice, Action, SUM(PrnQty) FROM [Order Details] WHERE OrderID={id} GROUP BY UserCode, UnitPrice, Action ORDER BY UserCode"))
-        Assert.Equal("14.5000", Row($"SELECT SubTotal FROM Orders WHERE OrderID={id}"))
+        Assert.Equal("A12|1|12.5000|Cook|1;B1|1|2.0000|Bar|1", p.Server.Row($"SELECT UserCode, SUM(Quantity), UnitPrice, Action, SUM(PrnQty) FROM [Order Details] WHERE OrderID={id} GROUP BY UserCode, UnitPrice, Action ORDER BY UserCode"))
+        Assert.Equal("14.5000", p.Server.Row($"SELECT SubTotal FROM Orders WHERE OrderID={id}"))
         Assert.Equal("1", p.Form.flpCategory.Controls.OfType(Of UcCategories)().First(Function(c) c.Name = "flpCategory1").Quantity.Text)
         id = p.OpenTable("Terraza 1")
         p.Press("A12")
-        Assert.Equal("14.0000", Row($"SELECT UnitPrice FROM [Order Details] WHERE OrderID={id}"))
+        Assert.Equal("14.0000", p.Server.Row($"SELECT UnitPrice FROM [Order Details] WHERE OrderID={id}"))
     End Sub
 
     <Fact>
@@ -223,7 +213,7 @@ Public Class OrderJobsTests
         p.Form.page2_L_panel_NumPad.TextBoxInput.Text = "3*A12"
         Assert.Equal("xPaella(12.50)", p.Form.page2_L_panel_NumPad.Info.Text)
         p.Form.page2_L_panel_NumPad.EnterKey()
-        Assert.True(OrderJobsProgram.WaitFor(Function() Row($"SELECT UserCode, Quantity FROM [Order Details] WHERE OrderID={id}") = "A12|3.00"))
+        Assert.True(OrderJobsProgram.WaitFor(Function() p.Server.Row($"SELECT UserCode, Quantity FROM [Order Details] WHERE OrderID={id}") = "A12|3.00"))
     End Sub
 
     <Fact>
@@ -239,7 +229,7 @@ Public Class OrderJobsTests
         editor.Action.SelectedIndex = 2
         editor.UnitPriceChg.Value = 11
         editor.btnOK.PerformClick()
-        Assert.Equal("sin sal|cook|11.0000", Row($"SELECT Remark, Action, UnitPrice FROM [Order Details] WHERE OrderID={id}"))
+        Assert.Equal("sin sal|cook|11.0000", p.Server.Row($"SELECT Remark, Action, UnitPrice FROM [Order Details] WHERE OrderID={id}"))
         Assert.Equal({"Paella|1|sin salcook x 1"}, p.Lines())
     End Sub
 
@@ -262,17 +252,17 @@ Public Class OrderJobsTests
         BtnClickII("OrderDiscount")
         p.Form.NumericUpDownDiscountPercent.Value = 10
         BtnClickII("OrderDiscountPercentOK")
-        Assert.Equal({"22.50", "2.5|22.5000"}, {p.Form.LabelTotal.Text, Row($"SELECT Discount, SubTotal FROM Orders WHERE OrderID={id}")})
+        Assert.Equal({"22.50", "2.5|22.5000"}, {p.Form.LabelTotal.Text, p.Server.Row($"SELECT Discount, SubTotal FROM Orders WHERE OrderID={id}")})
         BtnClickII("OrderDiscount")
         p.Form.NumericUpDownDiscount.Value = 5
         BtnClickII("OrderDiscountOK")
-        Assert.Equal({"20.00", "5|20.0000"}, {p.Form.LabelTotal.Text, Row($"SELECT Discount, SubTotal FROM Orders WHERE OrderID={id}")})
+        Assert.Equal({"20.00", "5|20.0000"}, {p.Form.LabelTotal.Text, p.Server.Row($"SELECT Discount, SubTotal FROM Orders WHERE OrderID={id}")})
     End Sub
 
     <Fact>
     Public Sub J9_RefreshShowsTheOrderAsStored()
         Dim id = p.OpenTable("Mesa 8")
-        p.Exec($"INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, PrnQty, Action) SELECT {id}, ProductID, 'B1', 'Agua', 2, 2, 0, 0, '' FROM Products WHERE UserCode = 'B1'")
+        p.Server.Exec($"INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, PrnQty, Action) SELECT {id}, ProductID, 'B1', 'Agua', 2, 2, 0, 0, '' FROM Products WHERE UserCode = 'B1'")
         BtnClickII("refreshOrder")
         Assert.Equal({id & "-", "4.00"}, {p.Form.LabelOrderID.Text, p.Form.LabelTotal.Text})
         Assert.Equal({"Agua|2|"}, p.Lines())
@@ -285,12 +275,12 @@ Public Class OrderJobsTests
         BtnClickII("Pers")
         p.Form.NumericUpDownPers.Value = 4
         BtnClickII("PersOK")
-        Assert.Equal({"4", "4"}, {p.Form.LabelPers.Text, Row($"SELECT Body FROM Orders WHERE OrderID={id}")})
+        Assert.Equal({"4", "4"}, {p.Form.LabelPers.Text, p.Server.Row($"SELECT Body FROM Orders WHERE OrderID={id}")})
     End Sub
 
     <Fact>
     Public Sub J11_MovingTheOrderRefusesABusyTable()
-        p.Exec("INSERT INTO Orders (OrderID, CustomerID, Status) VALUES (701, '11', '服务中')")
+        p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, Status) VALUES (701, '11', '服务中')")
         Dim id = p.OpenTable("Mesa 10")
         Dim refusal = ""
         OrderJobsProgram.Answer(Of DialogChangeDesk)(
@@ -307,7 +297,7 @@ Public Class OrderJobsTests
             End Sub)
         BtnClickII("ChangeDesk")
         Assert.StartsWith("餐桌已经在服务中", refusal)
-        Assert.Equal({"Mesa 12", "12"}, {p.Form.LabelDeskNo.Text, Row($"SELECT CustomerID FROM Orders WHERE OrderID={id}")})
+        Assert.Equal({"Mesa 12", "12"}, {p.Form.LabelDeskNo.Text, p.Server.Row($"SELECT CustomerID FROM Orders WHERE OrderID={id}")})
     End Sub
 
     <Fact>
@@ -316,7 +306,7 @@ Public Class OrderJobsTests
         p.Press("A12")
         OrderJobsProgram.Answer(Of Dialog1)(Sub(d) d.btnOK.PerformClick())
         BtnClickII("CleanOrder")
-        Assert.Equal("", Row($"SELECT * FROM [Order Details] WHERE OrderID={id}"))
+        Assert.Equal("", p.Server.Row($"SELECT * FROM [Order Details] WHERE OrderID={id}"))
         Assert.Equal("0.00", p.Form.LabelTotal.Text)
         Assert.Empty(p.Lines())
     End Sub
@@ -328,19 +318,19 @@ Public Class OrderJobsTests
         OrderJobsProgram.Answer(Of Dialog1)(Sub(d) d.btnOK.PerformClick())
         BtnClickII("CancelDesk")
         Assert.Equal(0, p.Form.TabControlMain.SelectedIndex)
-        Assert.Equal("", Row($"SELECT OrderID FROM Orders WHERE OrderID={id} UNION SELECT OrderID FROM [Order Details] WHERE OrderID={id}"))
+        Assert.Equal("", p.Server.Row($"SELECT OrderID FROM Orders WHERE OrderID={id} UNION SELECT OrderID FROM [Order Details] WHERE OrderID={id}"))
     End Sub
 
     <Fact>
     Public Sub J14_BackToTheTablesDropsAnEmptyOrderAndKeepsTheTotal()
         Dim empty = p.OpenTable("Mesa 15")
         p.Form.flpPay.Controls.OfType(Of Button)().First(Function(b) b.Text = "《").PerformClick()
-        Assert.Equal({"0", ""}, {p.Form.TabControlMain.SelectedIndex.ToString(), Row($"SELECT OrderID FROM Orders WHERE OrderID={empty}")})
+        Assert.Equal({"0", ""}, {p.Form.TabControlMain.SelectedIndex.ToString(), p.Server.Row($"SELECT OrderID FROM Orders WHERE OrderID={empty}")})
         Dim id = p.OpenTable("Mesa 15")
         p.Press("B1")
-        p.Exec($"UPDATE Orders SET SubTotal = NULL WHERE OrderID={id}")
+        p.Server.Exec($"UPDATE Orders SET SubTotal = NULL WHERE OrderID={id}")
         BtnClickII("Back2Desk")
-        Assert.Equal("2.0000", Row($"SELECT SubTotal FROM Orders WHERE OrderID={id}"))
+        Assert.Equal("2.0000", p.Server.Row($"SELECT SubTotal FROM Orders WHERE OrderID={id}"))
     End Sub
 
     <Fact>
@@ -356,9 +346,9 @@ Public Class OrderJobsTests
     ''' <summary>The order total: lines less their percent discount, less the order's discount amount.</summary>
     <Fact>
     Public Sub OrderTotalTakesLineAndOrderDiscounts()
-        p.Exec("INSERT INTO Orders (OrderID, CustomerID, Status, Discount) VALUES (702, '99', '服务中', 1)")
-        p.Exec("INSERT INTO [Order Details] (OrderID, UserCode, ProductName, Quantity, UnitPrice, Discount) VALUES (702, 'A12', 'Paella', 2, 12.5, 10), (702, 'B1', 'Agua', 1, 2, 0)")
+        p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, Status, Discount) VALUES (702, '99', '服务中', 1)")
+        p.Server.Exec("INSERT INTO [Order Details] (OrderID, UserCode, ProductName, Quantity, UnitPrice, Discount) VALUES (702, 'A12', 'Paella', 2, 12.5, 10), (702, 'B1', 'Agua', 1, 2, 0)")
         Assert.Equal(23.5D, New DORVOLIO.Restaurant.Rservice().OrderTotal(702, True))
-        Assert.Equal("23.5000", Row("SELECT SubTotal FROM Orders WHERE OrderID=702"))
+        Assert.Equal("23.5000", p.Server.Row("SELECT SubTotal FROM Orders WHERE OrderID=702"))
     End Sub
 End Class

@@ -25,10 +25,6 @@ Public Class PaymentJobsTests
         G.CFG_Printer = Nothing
     End Sub
 
-    Private Function Row(sql As String) As String
-        Return String.Join(";", p.Rows(sql))
-    End Function
-
     ''' <summary>The first print job since the first count jobs that holds the text, once it has arrived.</summary>
     Private Shared Function Ticket(count As Integer, text As String, Optional at As PrinterStandIn = Nothing) As String
         at = If(at, printer)
@@ -41,9 +37,9 @@ Public Class PaymentJobsTests
         Dim id = p.OpenTable(table)
         p.Form.page2_L_panel_NumPad.TextBoxInput.Text = "2*A12"
         p.Form.page2_L_panel_NumPad.EnterKey()
-        Assert.True(OrderJobsProgram.WaitFor(Function() Row($"SELECT d.Quantity, o.SubTotal FROM [Order Details] d JOIN Orders o ON o.OrderID = d.OrderID WHERE d.OrderID={id}") = "2.00|25.0000"))
+        Assert.True(OrderJobsProgram.WaitFor(Function() p.Server.Row($"SELECT d.Quantity, o.SubTotal FROM [Order Details] d JOIN Orders o ON o.OrderID = d.OrderID WHERE d.OrderID={id}") = "2.00|25.0000"))
         p.Press("B1")
-        p.Exec($"UPDATE [Order Details] SET Action = '', PrnQty = 0 WHERE OrderID={id}")
+        p.Server.Exec($"UPDATE [Order Details] SET Action = '', PrnQty = 0 WHERE OrderID={id}")
         Return id
     End Function
 
@@ -57,7 +53,7 @@ Public Class PaymentJobsTests
 
     <Fact>
     Public Sub J20_PayingInCashMarksTheOrderPaidCountsTheDishesOpensTheDrawerAndFreesTheTable()
-        Dim before = Row("SELECT UnitsOnOrder FROM Products ORDER BY UserCode").Split(";"c).Select(Function(x) CDec(x)).ToArray()
+        Dim before = p.Server.Row("SELECT UnitsOnOrder FROM Products ORDER BY UserCode").Split(";"c).Select(Function(x) CDec(x)).ToArray()
         ' A printer of its own: on the shared one the kitchen ticket of this order at times never came (after the drawer pulses of earlier payments).
         Dim own As New PrinterStandIn()
         For Each key In {ConfigKey.Printer, ConfigKey.PrinterCook, ConfigKey.PrinterBar, ConfigKey.PrinterInvoice}
@@ -70,13 +66,13 @@ Public Class PaymentJobsTests
         panel.TextBoxCash.Text = "20"
         Assert.Equal({"-7.00", "7.00"}, {panel.TextBoxChange.Text, panel.TextBoxNeedPay.Text})
         panel.ButtonPayOk.PerformClick()
-        Assert.Equal("服务中", Row($"SELECT Status FROM Orders WHERE OrderID={id}"))
+        Assert.Equal("服务中", p.Server.Row($"SELECT Status FROM Orders WHERE OrderID={id}"))
         panel.TextBoxCash.Text = "50"
         Assert.Equal("23.00", panel.TextBoxChange.Text)
         panel.ButtonPayOk.PerformClick()
         Assert.True(OrderJobsProgram.WaitFor(Function() Not panel.ButtonPayOk.Enabled))
-        Assert.Equal("已结账|Dinero.|27|0", Row($"SELECT Status, PayMode, CAST(Cash AS int), CAST(VISA AS int) FROM Orders WHERE OrderID={id}"))
-        Dim after = Row("SELECT UnitsOnOrder FROM Products ORDER BY UserCode").Split(";"c).Select(Function(x) CDec(x)).ToArray()
+        Assert.Equal("已结账|Dinero.|27|0", p.Server.Row($"SELECT Status, PayMode, CAST(Cash AS int), CAST(VISA AS int) FROM Orders WHERE OrderID={id}"))
+        Dim after = p.Server.Row("SELECT UnitsOnOrder FROM Products ORDER BY UserCode").Split(";"c).Select(Function(x) CDec(x)).ToArray()
         Assert.Equal({before(0) + 2, before(1) + 1}, after)
         Assert.Contains("27.00", Ticket(count, "Paella", own))
         Assert.NotNull(Ticket(count, ChrW(27) & "p", own))
@@ -95,7 +91,7 @@ Public Class PaymentJobsTests
         Assert.Equal({"0.00", "0.00"}, {panel.TextBoxChange.Text, panel.TextBoxNeedPay.Text})
         panel.ButtonPayOk.PerformClick()
         Assert.True(OrderJobsProgram.WaitFor(Function() Not panel.ButtonPayOk.Enabled))
-        Assert.Equal("已结账|Dinero.VISA.|10|17|True", Row($"SELECT Status, PayMode, CAST(Cash AS int), CAST(VISA AS int), CASE WHEN FacturaID > 0 THEN 'True' END FROM Orders WHERE OrderID={id}"))
+        Assert.Equal("已结账|Dinero.VISA.|10|17|True", p.Server.Row($"SELECT Status, PayMode, CAST(Cash AS int), CAST(VISA AS int), CASE WHEN FacturaID > 0 THEN 'True' END FROM Orders WHERE OrderID={id}"))
     End Sub
 
     <Fact>
@@ -108,31 +104,31 @@ Public Class PaymentJobsTests
         inv.TextBoxCif.Text = "B123"
         inv.PhoneTextBox.Text = "600111222"
         inv.ButtonOK.PerformClick()
-        Assert.Equal("600111222|ACME|B123", Row("SELECT CustomerID, CompanyName, TaxNumber FROM Customers WHERE Phone='600111222'"))
-        Assert.Equal("ACME:B123:::600111222:|600111222", Row($"SELECT txtInvoice, ShipCustomerID FROM Orders WHERE OrderID={id}"))
+        Assert.Equal("600111222|ACME|B123", p.Server.Row("SELECT CustomerID, CompanyName, TaxNumber FROM Customers WHERE Phone='600111222'"))
+        Assert.Equal("ACME:B123:::600111222:|600111222", p.Server.Row($"SELECT txtInvoice, ShipCustomerID FROM Orders WHERE OrderID={id}"))
         inv.TextBoxSerch.Text = "B123"
         Assert.Equal(1, inv.DataGridView1.Rows.Count)
         inv.CompanyNameTextBox.Text = "ACME SL"
         inv.ButtonOK.PerformClick()
-        Assert.Equal("ACME SL", Row("SELECT CompanyName FROM Customers WHERE Phone='600111222'"))
+        Assert.Equal("ACME SL", p.Server.Row("SELECT CompanyName FROM Customers WHERE Phone='600111222'"))
         Dim count = printer.Jobs().Count
         inv.ButtonPrnInvoice.PerformClick()
         Dim bill = Ticket(count, "Cliente:")
         Assert.Contains("ACME SL", bill)
         Assert.Contains("CIF: B123", bill)
-        Assert.NotEqual("", Row($"SELECT FacturaID FROM Orders WHERE OrderID={id} AND FacturaID > 0"))
+        Assert.NotEqual("", p.Server.Row($"SELECT FacturaID FROM Orders WHERE OrderID={id} AND FacturaID > 0"))
     End Sub
 
     <Fact>
     Public Sub J18_InvoiceNumberOnTheSecondButtonThenChangedRefusingADuplicate()
         svc.SetConfig(ConfigKey.ModInvoiceNoEnable, "1")
         ' An invoice of the main series printed with customer data: its label is stored empty.
-        p.Exec("INSERT INTO Orders (OrderID, CustomerID, Status, FacturaID, InvoiceLabel) VALUES (703, '99', '已结账', 119, '')")
+        p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, Status, FacturaID, InvoiceLabel) VALUES (703, '99', '已结账', 119, '')")
         Dim id = Order3("Mesa 4")
         Dim count = printer.Jobs().Count
         BtnClickII("btnInvoice2")
-        Dim first = Row($"SELECT FacturaID FROM Orders WHERE OrderID={id}")
-        Assert.Equal(Row("SELECT MAX(FacturaID) FROM Orders"), first)
+        Dim first = p.Server.Row($"SELECT FacturaID FROM Orders WHERE OrderID={id}")
+        Assert.Equal(p.Server.Row("SELECT MAX(FacturaID) FROM Orders"), first)
         Assert.Contains(first, Ticket(count, "27.00"))
         Assert.True(OrderJobsProgram.WaitFor(Function() p.Form.LabelOrderID.Text = $"{id}-{first}"))
         Dim refusal = ""
@@ -150,19 +146,19 @@ Public Class PaymentJobsTests
             End Sub)
         BtnClickII("ChangeInvoiceNo")
         Assert.StartsWith("发票号已存在", refusal)
-        Assert.Equal({"150", $"{id}-150"}, {Row($"SELECT FacturaID FROM Orders WHERE OrderID={id}"), p.Form.LabelOrderID.Text})
+        Assert.Equal({"150", $"{id}-150"}, {p.Server.Row($"SELECT FacturaID FROM Orders WHERE OrderID={id}"), p.Form.LabelOrderID.Text})
     End Sub
 
     ''' <summary>Under the miniFace share an order gets the next invoice number; at or over it the next delivery-note number.</summary>
     <Fact>
     Public Sub NextFacturaAndAlbaranByTheMiniFaceShare()
-        p.Exec($"INSERT INTO Orders (OrderID, CustomerID, Status, SubTotal, AlbaranID, RequiredDate) VALUES (802, '99', '已结账', 100000, 30, '{Date.Today:yyyy-MM-dd}'), (803, '99', '已结账', 10, NULL, '{Date.Today:yyyy-MM-dd}'), (804, '99', '已结账', 10, NULL, '{Date.Today:yyyy-MM-dd}')")
-        Dim maxF = CInt(Row("SELECT isnull(MAX(FacturaID), 0) FROM Orders"))
+        p.Server.Exec($"INSERT INTO Orders (OrderID, CustomerID, Status, SubTotal, AlbaranID, RequiredDate) VALUES (802, '99', '已结账', 100000, 30, '{Date.Today:yyyy-MM-dd}'), (803, '99', '已结账', 10, NULL, '{Date.Today:yyyy-MM-dd}'), (804, '99', '已结账', 10, NULL, '{Date.Today:yyyy-MM-dd}')")
+        Dim maxF = CInt(p.Server.Row("SELECT isnull(MAX(FacturaID), 0) FROM Orders"))
         Assert.True(svc.PrintAuto(803, False, False, 50))
-        Assert.Equal((maxF + 1).ToString(), Row("SELECT FacturaID FROM Orders WHERE OrderID=803"))
-        Dim maxA = CInt(Row("SELECT isnull(MAX(AlbaranID), 0) FROM Orders"))
+        Assert.Equal((maxF + 1).ToString(), p.Server.Row("SELECT FacturaID FROM Orders WHERE OrderID=803"))
+        Dim maxA = CInt(p.Server.Row("SELECT isnull(MAX(AlbaranID), 0) FROM Orders"))
         Assert.False(svc.PrintAuto(804, False, False, 0))
-        Assert.Equal("|" & (maxA + 1).ToString(), Row("SELECT FacturaID, AlbaranID FROM Orders WHERE OrderID=804"))
+        Assert.Equal("|" & (maxA + 1).ToString(), p.Server.Row("SELECT FacturaID, AlbaranID FROM Orders WHERE OrderID=804"))
     End Sub
 
     <Fact>
@@ -175,16 +171,16 @@ Public Class PaymentJobsTests
             End Sub)
         BtnClickII("btnSplitTicket")
         Dim newId = G.Global_OrderID_SplitTicket
-        Assert.Equal("5|12.5000", Row($"SELECT CustomerID, SubTotal FROM Orders WHERE OrderID={newId}"))
-        Assert.Equal("A12|1", Row($"SELECT UserCode, CAST(SUM(Quantity) AS int) FROM [Order Details] WHERE OrderID={newId} GROUP BY UserCode"))
-        Assert.Equal("14.5000", Row($"SELECT SubTotal FROM Orders WHERE OrderID={id}"))
+        Assert.Equal("5|12.5000", p.Server.Row($"SELECT CustomerID, SubTotal FROM Orders WHERE OrderID={newId}"))
+        Assert.Equal("A12|1", p.Server.Row($"SELECT UserCode, CAST(SUM(Quantity) AS int) FROM [Order Details] WHERE OrderID={newId} GROUP BY UserCode"))
+        Assert.Equal("14.5000", p.Server.Row($"SELECT SubTotal FROM Orders WHERE OrderID={id}"))
         Assert.Equal("14.50", p.Form.LabelTotal.Text)
     End Sub
 
     <Fact>
     Public Sub J24_PrintGroupTotalsOnTheCalcReportButton()
         svc.SetConfig(ConfigKey.OrderByPrintGroup, "1")
-        p.Exec("UPDATE Categories SET PrintGroup = CategoryID")
+        p.Server.Exec("UPDATE Categories SET PrintGroup = CategoryID")
         Order3("Mesa 6")
         BtnClickII("refreshOrder")
         Assert.Equal("1: 25.00" & Environment.NewLine & "2: 2.00", p.Form.btnCalcReport.Text)

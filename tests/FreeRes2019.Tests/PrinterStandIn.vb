@@ -2,21 +2,15 @@ Imports System.IO
 
 ''' <summary>
 ''' Starts the ESC/POS printer stand-in (stubs/Printer, built with the solution) on a free port with a new
-''' output folder; Jobs gives the bytes of each print job received so far, oldest first.
+''' output folder (Folder); Jobs gives the bytes of each print job received so far, oldest first.
 ''' </summary>
 Public NotInheritable Class PrinterStandIn
-    Implements IDisposable
-
-    Private ReadOnly process As Process
-    Public ReadOnly Property Port As Integer
-    Public ReadOnly Property OutFolder As String
+    Inherits StandInProgram
 
     Public Sub New()
-        Port = FreePort()
-        OutFolder = Path.Combine(Path.GetTempPath(), "printer-test-" & Guid.NewGuid().ToString("N"))
-        process = Start("Printer", $"--port {Port} --out ""{OutFolder}""")
+        MyBase.New("Printer", "printer-test-", Function(port, folder) $"--port {port} --out ""{folder}""")
         Dim until = Date.Now.AddSeconds(60)
-        Do Until Directory.Exists(OutFolder) OrElse Date.Now > until OrElse process.HasExited
+        Do Until Directory.Exists(Folder) OrElse Date.Now > until OrElse process.HasExited
             Threading.Thread.Sleep(100)
         Loop
         Threading.Thread.Sleep(500)
@@ -32,7 +26,7 @@ Public NotInheritable Class PrinterStandIn
     ''' <summary>The jobs received so far, as text (GBK, as the program sends them).</summary>
     Public Function Jobs() As List(Of String)
         Dim gbk = Text.Encoding.GetEncoding(936)
-        Return Directory.GetFiles(OutFolder, "job-*.bin").OrderBy(Function(f) f).Select(Function(f) gbk.GetString(File.ReadAllBytes(f))).ToList()
+        Return Directory.GetFiles(Folder, "job-*.bin").OrderBy(Function(f) f).Select(Function(f) gbk.GetString(File.ReadAllBytes(f))).ToList()
     End Function
 
     ''' <summary>Waits (pumping window messages) until at least count jobs have arrived, for up to 30 s.</summary>
@@ -44,8 +38,4 @@ Public NotInheritable Class PrinterStandIn
         Loop
         Return Jobs()
     End Function
-
-    ''' <summary>Nothing: the printer runs until the "Program state" tests end (StandIns).</summary>
-    Public Sub Dispose() Implements IDisposable.Dispose
-    End Sub
 End Class

@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports DORVOLIO.EnumsRes
 Imports DORVOLIO.Restaurant
@@ -14,40 +13,25 @@ Public Class PrintingJobsTests
     ''' <summary>Starts the program on a new database with printing on and every printer of configWeb at the
     ''' stand-in, and opens order 1001 of table "Mesa 1": 2 x Arroz 3.50 and 1 x Pollo 5.00 for the kitchen.</summary>
     Friend Shared Sub StartWithOrder(server As SqlServerStandIn, printer As PrinterStandIn, Optional withLines As Boolean = True)
-        MySettings.Default.colordre = "127.0.0.1," & server.Port
-        Using init As New FormInit
-            Assert.Equal(DialogResult.OK, init.ShowDialog())
-        End Using
-        Dim service As New Rservice
-        For Each key In {ConfigKey.Printer, ConfigKey.PrinterCook, ConfigKey.PrinterCookII, ConfigKey.PrinterBar, ConfigKey.PrinterInvoice}
-            service.SetConfig(key, printer.Setting)
-        Next
-        service.SetConfig(ConfigKey.PrintEnable, "1")
-        G.CFG_Printer = Nothing
-        Sql(server, "INSERT INTO Customers (CustomerID, CompanyName) VALUES ('1', 'Mesa 1')")
-        Sql(server, $"INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, TaxInclude, OrderDate, RequiredDate) VALUES (1001, '1', 'Mesa 1', '服务中', 1, '{Date.Today:yyyy-MM-dd}', '{Date.Today:yyyy-MM-dd}')")
-        Sql(server, "INSERT INTO Categories (CategoryName, PrintCookTicket, Visible) VALUES ('Platos', 0, 1), ('Cocina', 1, 1)")
-        Sql(server, "INSERT INTO Products (UserCode, ProductName, UnitPrice, CategoryID) VALUES ('A1', 'Arroz', 3.5, 1), ('P1', 'Pollo', 5, 2)")
-        If withLines Then
-            Sql(server, "INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Action, PrnQty) VALUES (1001, 1, 'A1', 'Arroz', 2, 3.5, 0, '', 2)")
-            Sql(server, "INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Action, PrnQty) VALUES (1001, 2, 'P1', 'Pollo', 1, 5, 0, 'Cook', 1)")
-        End If
-        OrderJobsProgram.FreshStart()
-        Dim form = MyProject.Forms.FormRes
-        form.Show()
-        Dim until = Date.Now.AddSeconds(60)
-        Do
-            Application.DoEvents()
-        Loop Until Date.Now > until OrElse form.flpPay.Controls.OfType(Of Button)().Any(Function(b) b.Text = "《")
+        OrderJobsProgram.StartOn(server,
+            Sub()
+                Dim service As New Rservice
+                For Each key In {ConfigKey.Printer, ConfigKey.PrinterCook, ConfigKey.PrinterCookII, ConfigKey.PrinterBar, ConfigKey.PrinterInvoice}
+                    service.SetConfig(key, printer.Setting)
+                Next
+                service.SetConfig(ConfigKey.PrintEnable, "1")
+                G.CFG_Printer = Nothing
+                server.Exec("INSERT INTO Customers (CustomerID, CompanyName) VALUES ('1', 'Mesa 1')")
+                server.Exec($"INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, TaxInclude, OrderDate, RequiredDate) VALUES (1001, '1', 'Mesa 1', '服务中', 1, '{Date.Today:yyyy-MM-dd}', '{Date.Today:yyyy-MM-dd}')")
+                server.Exec("INSERT INTO Categories (CategoryName, PrintCookTicket, Visible) VALUES ('Platos', 0, 1), ('Cocina', 1, 1)")
+                server.Exec("INSERT INTO Products (UserCode, ProductName, UnitPrice, CategoryID) VALUES ('A1', 'Arroz', 3.5, 1), ('P1', 'Pollo', 5, 2)")
+                If withLines Then
+                    server.Exec("INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Action, PrnQty) VALUES (1001, 1, 'A1', 'Arroz', 2, 3.5, 0, '', 2)")
+                    server.Exec("INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Action, PrnQty) VALUES (1001, 2, 'P1', 'Pollo', 1, 5, 0, 'Cook', 1)")
+                End If
+            End Sub, Function(f) f.flpPay.Controls.OfType(Of Button)().Any(Function(b) b.Text = "《"), 60)
         G.Global_LastOrderID = "1001"
     End Sub
-
-    Friend Shared Function Sql(server As SqlServerStandIn, text As String) As Object
-        Using cn As New SqlConnection(server.ConnectionString), cmd As New SqlCommand(text, cn)
-            cn.Open()
-            Return cmd.ExecuteScalar()
-        End Using
-    End Function
 
     <Fact>
     Public Sub J16_PrintSendsTheKitchenLinesThenTheBill()
@@ -58,24 +42,24 @@ Public Class PrintingJobsTests
             BtnClickII("printTicket:auto")
             Dim jobs = printer.WaitJobs(2)
             Dim until = Date.Now.AddSeconds(20)
-            Do Until Convert.ToString(Sql(server, "SELECT HisTotal FROM Orders WHERE OrderID = 1001")) <> "" OrElse Date.Now > until
+            Do Until Convert.ToString(server.Scalar("SELECT HisTotal FROM Orders WHERE OrderID = 1001")) <> "" OrElse Date.Now > until
                 Application.DoEvents()
             Loop
             MyProject.Forms.FormRes.Close()
-            Assert.Equal(12D, Convert.ToDecimal(Sql(server, "SELECT HisTotal FROM Orders WHERE OrderID = 1001")))
+            Assert.Equal(12D, Convert.ToDecimal(server.Scalar("SELECT HisTotal FROM Orders WHERE OrderID = 1001")))
             Assert.Contains("Pollo", kitchen.Single())
             Assert.DoesNotContain("Arroz", kitchen.Single())
             Assert.Contains("2   Arroz", jobs(1))
             Assert.Contains("1   Pollo", jobs(1))
             Assert.Contains("12.00", jobs(1))
-            Assert.Equal(0D, Convert.ToDecimal(Sql(server, "SELECT PrnQty FROM [Order Details] WHERE UserCode = 'P1'")))
+            Assert.Equal(0D, Convert.ToDecimal(server.Scalar("SELECT PrnQty FROM [Order Details] WHERE UserCode = 'P1'")))
         End Using
     End Sub
 
     <Fact>
     Public Sub J22_TheLabelButtonPrintsALabelALine()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
-            Dim folder = IO.Path.Combine(printer.OutFolder, "tsc")
+            Dim folder = IO.Path.Combine(printer.Folder, "tsc")
             IO.Directory.CreateDirectory(folder)
             Environment.SetEnvironmentVariable("TSCLIB_OUT", folder)
             StartWithOrder(server, printer)
@@ -108,7 +92,7 @@ Public Class PrintingJobsTests
     Public Sub J29_TheDayReportListsTheClosedOrdersAndTheirTotal()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
             StartWithOrder(server, printer)
-            Sql(server, "UPDATE Orders SET Status = '已结账', SubTotal = 60, FacturaID = 7 WHERE OrderID = 1001")
+            server.Exec("UPDATE Orders SET Status = '已结账', SubTotal = 60, FacturaID = 7 WHERE OrderID = 1001")
             MyProject.Forms.FormRes.TabControlMain.SelectedIndex = 5
             MyProject.Forms.FormRes.btnReportPrint.PerformClick()
             Dim report = printer.WaitJobs(1).Single()
@@ -123,7 +107,7 @@ Public Class PrintingJobsTests
     Public Sub J30_TheTicketChosenInTheReportIsPrintedAgain()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
             StartWithOrder(server, printer)
-            Sql(server, "UPDATE Orders SET Status = '已结账', SubTotal = 12, FacturaID = 7 WHERE OrderID = 1001")
+            server.Exec("UPDATE Orders SET Status = '已结账', SubTotal = 12, FacturaID = 7 WHERE OrderID = 1001")
             Dim form = MyProject.Forms.FormRes
             form.TabControlMain.SelectedIndex = 5
             BtnClickII(form.flpReportDay.Controls.OfType(Of UcReportDay)().Single().ProductNameLb.Tag.ToString())
@@ -141,7 +125,7 @@ Public Class PrintingJobsTests
     Public Sub J45_ATestPrintPrintsTheTestTextAndSavesThePrinter()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
             StartWithOrder(server, printer)
-            Sql(server, "UPDATE configWeb SET kevalue = '' WHERE keyname = 'PrinterCook'")
+            server.Exec("UPDATE configWeb SET kevalue = '' WHERE keyname = 'PrinterCook'")
             Dim form = MyProject.Forms.FormRes
             form.TabControlMain.SelectedIndex = 7
             form.cbPrinterCook.SelectedItem = printer.Setting
@@ -156,8 +140,8 @@ Public Class PrintingJobsTests
             Assert.Contains("Print test", jobs(0))
             Assert.Contains("Print test", jobs(1))
             Assert.Contains("Pollo", jobs(2))
-            Assert.Equal(printer.Setting, Sql(server, "SELECT kevalue FROM configWeb WHERE keyname = 'PrinterCook'"))
-            Assert.Equal(printer.Setting, Sql(server, "SELECT kevalue FROM configWeb WHERE keyname = 'PrinterA0'"))
+            Assert.Equal(printer.Setting, server.Scalar("SELECT kevalue FROM configWeb WHERE keyname = 'PrinterCook'"))
+            Assert.Equal(printer.Setting, server.Scalar("SELECT kevalue FROM configWeb WHERE keyname = 'PrinterA0'"))
         End Using
     End Sub
 
@@ -165,12 +149,12 @@ Public Class PrintingJobsTests
     Public Sub J49_TheQueueIsPrintedAndMarkedDoneAndCleared()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
             StartWithOrder(server, printer)
-            Sql(server, "INSERT INTO TaskList (Task) VALUES ('Reprint=1001')")
+            server.Exec("INSERT INTO TaskList (Task) VALUES ('Reprint=1001')")
             Dim form = MyProject.Forms.FormRes
             form.TabControlMain.SelectedIndex = 6
             form.打印服务器ToolStripMenuItem.PerformClick()
             Dim ticket = printer.WaitJobs(1).Single()
-            Dim done = OrderJobsProgram.WaitFor(Function() Convert.ToString(Sql(server, "SELECT Code FROM TaskList")) = "done")
+            Dim done = OrderJobsProgram.WaitFor(Function() Convert.ToString(server.Scalar("SELECT Code FROM TaskList")) = "done")
             form.打印服务器ToolStripMenuItem.PerformClick()
             Dim timer = AnswerTimer(100)
             AddHandler timer.Tick, Sub()
@@ -184,7 +168,7 @@ Public Class PrintingJobsTests
             form.Close()
             Assert.Contains("2   Arroz", ticket)
             Assert.True(done)
-            Assert.Equal(0, Sql(server, "SELECT COUNT(*) FROM TaskList"))
+            Assert.Equal(0, server.Scalar("SELECT COUNT(*) FROM TaskList"))
         End Using
     End Sub
 

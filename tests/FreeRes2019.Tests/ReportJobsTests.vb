@@ -19,14 +19,14 @@ Public Class ReportJobsTests
     Public Sub New(program As OrderJobsProgram)
         p = program
         For Each t In {"Orders", "[Order Details]", "Orders_hitory", "Orders_hitory_Details", "E_Invoice"}
-            p.Exec("DELETE FROM " & t)
+            p.Server.Exec("DELETE FROM " & t)
         Next
         Dim yesterday = Date.Today.AddDays(-1).ToString("yyyy-MM-dd")
-        p.Exec("INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, FacturaID, AlbaranID, TaxInclude, OrderDate, RequiredDate, SubTotal, PayMode, Cash, VISA, PayOthers, Vouchers, EInvoiceUUID) VALUES " &
+        p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, FacturaID, AlbaranID, TaxInclude, OrderDate, RequiredDate, SubTotal, PayMode, Cash, VISA, PayOthers, Vouchers, EInvoiceUUID) VALUES " &
                $"(100, '3', 'Mesa 3', '已结账', 4, 0, 1, '{yesterday} 21:00', '{yesterday} 21:00', 30, 'Cash', 30, 0, 0, 0, NULL)," &
                $"(101, '1', 'Mesa 1', '已结账', 5, 0, 1, '{today} 13:00', '{today} 13:00', 10, 'Cash', 10, 0, 0, 0, 'u101')," &
                $"(102, '2', 'Mesa 2', '已结账', 6, 0, 1, '{today} 14:00', '{today} 14:00', 22, 'VISA', 0, 22, 0, 0, 'u102')")
-        p.Exec("INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Tax) VALUES " &
+        p.Server.Exec("INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Tax) VALUES " &
                "(100, 1, 'A12', 'Paella', 3, 10, 0, 0.1), (101, 1, 'A12', 'Paella', 1, 10, 0, 0.1), (102, 2, 'B1', 'Agua', 2, 11, 0, 0.21)")
         For Each inv In {("u101", 10D, 9.09D, 0.91D, 10D), ("u102", 21D, 18.18D, 3.82D, 22D)}
             Dim answer As New FacturasRespone With {.ErrorCodigo = 0, .ivas = New List(Of FacturasRespone.Iva) From {
@@ -34,10 +34,6 @@ Public Class ReportJobsTests
             Startup.fsql.Insert(New E_Invoice With {.UUID = inv.Item1, .CustomerName = "", .ResponseTbai = answer}).ExecuteAffrows()
         Next
     End Sub
-
-    Private Function Row(sql As String) As String
-        Return String.Join(";", p.Rows(sql))
-    End Function
 
     ''' <summary>The rows of a report panel: title|table|amount|remark.</summary>
     Private Shared Function Shown(panel As FlowLayoutPanel) As String()
@@ -113,7 +109,7 @@ Public Class ReportJobsTests
         BtnClickII(row.ProductNameLb.Tag.ToString())
         Assert.Equal("102", G.Global_RePrintOrderID)
         Assert.Equal({"Agua|2|11.00|"}, Shown(p.Form.flpReportDayDetalis))
-        p.Exec($"INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, OrderDate, SubTotal) VALUES (103, '4', 'Mesa 4', '服务中', '{today} 15:00', 12.5)")
+        p.Server.Exec($"INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, OrderDate, SubTotal) VALUES (103, '4', 'Mesa 4', '服务中', '{today} 15:00', 12.5)")
         p.Form.TabControlMain.SelectedIndex = 3
         p.Form.btnOrderListOnPending.PerformClick()
         Assert.Equal({"103|Mesa 4|12.50 €|" & today}, Shown(p.Form.flpOrderList))
@@ -121,7 +117,7 @@ Public Class ReportJobsTests
 
     <Fact>
     Public Sub J28_ClosingTheDayMovesThePaidOrdersToTheHistoryAndKeepsTheNumbers()
-        p.Exec($"INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, OrderDate) VALUES (103, '4', 'Mesa 4', '服务中', '{today} 15:00')")
+        p.Server.Exec($"INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, OrderDate) VALUES (103, '4', 'Mesa 4', '服务中', '{today} 15:00')")
         Dim refusal = ""
         OrderJobsProgram.Answer(Of Dialog1)(Sub(d)
                                                 refusal = d.LabelInfo.Text
@@ -129,12 +125,12 @@ Public Class ReportJobsTests
                                             End Sub)
         CloseDay()
         Assert.Equal("请先把餐台账单先处理完毕！", refusal)
-        Assert.Equal({"4", ""}, {Row("SELECT count(*) FROM Orders"), Row("SELECT OrderID FROM Orders_hitory")})
-        p.Exec("DELETE FROM Orders WHERE OrderID = 103")
+        Assert.Equal({"4", ""}, {p.Server.Row("SELECT count(*) FROM Orders"), p.Server.Row("SELECT OrderID FROM Orders_hitory")})
+        p.Server.Exec("DELETE FROM Orders WHERE OrderID = 103")
         CloseDay()
-        Assert.Equal("4|4|30.0000;5|5|10.0000;6|6|22.0000", Row("SELECT OrderID, FacturaID, SubTotal FROM Orders_hitory ORDER BY OrderID"))
-        Assert.Equal("4|Paella|3|10.0000;5|Paella|1|10.0000;6|Agua|2|11.0000", Row("SELECT OrderID, ProductName, Quantity, UnitPrice FROM Orders_hitory_Details ORDER BY OrderID"))
-        Assert.Equal({"6|0|102|", ""}, {Row("SELECT FacturaID, AlbaranID, OrderID, Status FROM Orders"), Row("SELECT * FROM [Order Details]")})
+        Assert.Equal("4|4|30.0000;5|5|10.0000;6|6|22.0000", p.Server.Row("SELECT OrderID, FacturaID, SubTotal FROM Orders_hitory ORDER BY OrderID"))
+        Assert.Equal("4|Paella|3|10.0000;5|Paella|1|10.0000;6|Agua|2|11.0000", p.Server.Row("SELECT OrderID, ProductName, Quantity, UnitPrice FROM Orders_hitory_Details ORDER BY OrderID"))
+        Assert.Equal({"6|0|102|", ""}, {p.Server.Row("SELECT FacturaID, AlbaranID, OrderID, Status FROM Orders"), p.Server.Row("SELECT * FROM [Order Details]")})
         Assert.Equal("103", p.OpenTable("Mesa 5"))
     End Sub
 
@@ -165,8 +161,8 @@ Public Class ReportJobsTests
 
     <Fact>
     Public Sub J33_TheSalesRankingsAndTheirExport()
-        p.Exec("UPDATE Products SET UnitsOnOrder = 5 WHERE UserCode = 'A12'")
-        p.Exec("UPDATE Products SET UnitsOnOrder = 2 WHERE UserCode = 'B1'")
+        p.Server.Exec("UPDATE Products SET UnitsOnOrder = 5 WHERE UserCode = 'A12'")
+        p.Server.Exec("UPDATE Products SET UnitsOnOrder = 2 WHERE UserCode = 'B1'")
         p.Form.TabControlMain.SelectedIndex = 8
         p.Form.TextBoxAdminPW.Text = G.AdminPW
         p.Form.btnLogin.PerformClick()

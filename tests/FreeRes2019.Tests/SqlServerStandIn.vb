@@ -1,32 +1,16 @@
+Imports System.Data.SqlClient
 Imports System.IO
-Imports System.Net.Sockets
 
 ''' <summary>
 ''' Starts the SQL Server stand-in (stubs/SqlServer, built with the solution) on a free port with a new data
 ''' folder and the program's schema (res_data.sql), as the README's start command does.
 ''' </summary>
 Public NotInheritable Class SqlServerStandIn
-    Implements IDisposable
-
-    Private ReadOnly process As Process
-    Public ReadOnly Property Port As Integer
-    Public ReadOnly Property DataFolder As String
+    Inherits StandInProgram
 
     Public Sub New()
-        Port = FreePort()
-        DataFolder = Path.Combine(Path.GetTempPath(), "res-test-" & Guid.NewGuid().ToString("N"))
-        Dim schema = Path.Combine(RepositoryRoot(), "002_FreeRes2019", "src", "res_data.sql")
-        process = Start("SqlServer", $"--port {Port} --data ""{DataFolder}"" --init res_data=""{schema}""")
-        Dim until = Date.Now.AddSeconds(60)
-        Do
-            Try
-                Using New TcpClient("127.0.0.1", Port)
-                End Using
-                Exit Do
-            Catch ex As SocketException When Date.Now < until AndAlso Not process.HasExited
-                Threading.Thread.Sleep(200)
-            End Try
-        Loop
+        MyBase.New("SqlServer", "res-test-", Function(port, folder) $"--port {port} --data ""{folder}"" --init res_data=""{Path.Combine(RepositoryRoot(), "002_FreeRes2019", "src", "res_data.sql")}""")
+        WaitForPort(Port, process)
     End Sub
 
     ''' <summary>The connection string of database res_data on this server.</summary>
@@ -36,7 +20,38 @@ Public NotInheritable Class SqlServerStandIn
         End Get
     End Property
 
-    ''' <summary>Nothing: the server runs until the "Program state" tests end (StandIns).</summary>
-    Public Sub Dispose() Implements IDisposable.Dispose
+    ''' <summary>Runs the statements on res_data.</summary>
+    Public Sub Exec(sql As String)
+        Using cn As New SqlConnection(ConnectionString), cmd As New SqlCommand(sql, cn)
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
     End Sub
+
+    ''' <summary>The first column of the first row of a query, as read (Nothing if no row).</summary>
+    Public Function Scalar(sql As String) As Object
+        Using cn As New SqlConnection(ConnectionString), cmd As New SqlCommand(sql, cn)
+            cn.Open()
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    ''' <summary>The rows of a query, each as "a|b|c" (invariant culture).</summary>
+    Public Function Rows(sql As String) As List(Of String)
+        Dim result As New List(Of String)
+        Using cn As New SqlConnection(ConnectionString), cmd As New SqlCommand(sql, cn)
+            cn.Open()
+            Using r = cmd.ExecuteReader()
+                While r.Read()
+                    result.Add(String.Join("|", Enumerable.Range(0, r.FieldCount).Select(Function(i) Convert.ToString(r(i), Globalization.CultureInfo.InvariantCulture))))
+                End While
+            End Using
+        End Using
+        Return result
+    End Function
+
+    ''' <summary>The rows of a query as "a|b;c|d" ("" if none).</summary>
+    Public Function Row(sql As String) As String
+        Return String.Join(";", Rows(sql))
+    End Function
 End Class

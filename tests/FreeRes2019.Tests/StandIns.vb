@@ -36,6 +36,21 @@ Public Module StandIns
         Return Track(p)
     End Function
 
+    ''' <summary>Waits (60 s at most) until 127.0.0.1:port takes connections, or the process that should listen there has
+    ''' exited.</summary>
+    Public Sub WaitForPort(port As Integer, listener As Process)
+        Dim until = Date.Now.AddSeconds(60)
+        Do
+            Try
+                Using New TcpClient("127.0.0.1", port)
+                End Using
+                Exit Do
+            Catch ex As SocketException When Date.Now < until AndAlso Not listener.HasExited
+                Threading.Thread.Sleep(200)
+            End Try
+        Loop
+    End Sub
+
     ''' <summary>Stops the process with the stand-ins.</summary>
     Public Function Track(p As Process) As Process
         SyncLock started
@@ -55,6 +70,30 @@ Public Module StandIns
         End SyncLock
     End Sub
 End Module
+
+''' <summary>
+''' A stand-in program of stubs/ (built with the solution) started on a free port with a new folder of its own.
+''' </summary>
+Public MustInherit Class StandInProgram
+    Implements IDisposable
+
+    Protected ReadOnly process As Process
+    Public ReadOnly Property Port As Integer
+    ''' <summary>The folder of its files (the server's data, the printer's jobs), new at its start.</summary>
+    Public ReadOnly Property Folder As String
+
+    ''' <summary>Starts stubs/NAME with the arguments made of its port and folder (the folder named prefix and a new
+    ''' GUID, in the temporary folder).</summary>
+    Protected Sub New(name As String, folderPrefix As String, arguments As Func(Of Integer, String, String))
+        Port = FreePort()
+        Folder = Path.Combine(Path.GetTempPath(), folderPrefix & Guid.NewGuid().ToString("N"))
+        process = Start(name, arguments(Port, Folder))
+    End Sub
+
+    ''' <summary>Nothing: the stand-in runs until the "Program state" tests end (StandIns).</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+    End Sub
+End Class
 
 ''' <summary>Stops the stand-ins once the "Program state" tests are over.</summary>
 Public NotInheritable Class StandInsStopper

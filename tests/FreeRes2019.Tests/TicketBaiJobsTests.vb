@@ -21,10 +21,10 @@ Public Class TicketBaiJobsTests
         Dim port = FreePort()
         Start("TicketBai", $"--port {port}")
         For Each setting In {({"TicketBAI", "1"}), ({"NIF", Nif}), ({"ticketbaiApi", $"http://127.0.0.1:{port}"}), ({"ticketbaiApiKey", "clave-tienda"})}
-            PrintingJobsTests.Sql(server, $"INSERT INTO configWeb (keyname, kevalue, Descr) VALUES ('{setting(0)}', '{setting(1)}', '{setting(0)}')")
+            server.Exec($"INSERT INTO configWeb (keyname, kevalue, Descr) VALUES ('{setting(0)}', '{setting(1)}', '{setting(0)}')")
         Next
         PrintingJobsTests.StartWithOrder(server, printer, False)
-        PrintingJobsTests.Sql(server, "INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Tax, Action, PrnQty) VALUES (1001, 1, 'A1', 'Arroz', 2, 3.5, 0, 0.1, '', 0), (1001, 2, 'P1', 'Pollo', 1, 5, 0, 0.1, '', 0)")
+        server.Exec("INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Tax, Action, PrnQty) VALUES (1001, 1, 'A1', 'Arroz', 2, 3.5, 0, 0.1, '', 0), (1001, 2, 'P1', 'Pollo', 1, 5, 0, 0.1, '', 0)")
         ' The TicketBAI code, stored and kept in the settings (S) as the configuration page does.
         Dim service As New Rservice
         service.SetConfig(ConfigKey.TicketBAICode, "TB-1")
@@ -63,14 +63,14 @@ Public Class TicketBaiJobsTests
             UcPay1.ButtonPayOk.PerformClick()
             Assert.True(OrderJobsProgram.WaitFor(Function() printer.Jobs().Any(Function(j) j.Contains("Numero de factura"))))
             Dim ticket = printer.Jobs().Last(Function(j) j.Contains("Numero de factura"))
-            Assert.True(OrderJobsProgram.WaitFor(Function() Convert.ToString(PrintingJobsTests.Sql(server, "SELECT Status FROM Orders WHERE OrderID = 1001")) = "已结账"))
+            Assert.True(OrderJobsProgram.WaitFor(Function() Convert.ToString(server.Scalar("SELECT Status FROM Orders WHERE OrderID = 1001")) = "已结账"))
             MyProject.Forms.FormRes.Close()
-            Assert.Equal("T|1|Signed", PrintingJobsTests.Sql(server, "SELECT serie + '|' + numero + '|' + status FROM E_Invoice WHERE OrderID = 1001"))
+            Assert.Equal("T|1|Signed", server.Scalar("SELECT serie + '|' + numero + '|' + status FROM E_Invoice WHERE OrderID = 1001"))
             Assert.Contains("Numero de factura : T/1", ticket)
             Assert.Matches("10%\s+10\.91\s+1\.09\s+12\.00", ticket)
             Assert.Contains(ChrW(&H1D) & "(k", ticket)
             Assert.Contains($"/qr?id=TBAI-{Nif}-", ticket)
-            Assert.StartsWith($"TBAI-{Nif}-", Convert.ToString(PrintingJobsTests.Sql(server, "SELECT EInvoiceUUID FROM Orders WHERE OrderID = 1001")))
+            Assert.StartsWith($"TBAI-{Nif}-", Convert.ToString(server.Scalar("SELECT EInvoiceUUID FROM Orders WHERE OrderID = 1001")))
         End Using
     End Sub
 
@@ -78,8 +78,8 @@ Public Class TicketBaiJobsTests
     Public Sub J34_TheTicketBaiFormShowsTheMonthlyAndDailyVatAndExportsIt()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
             Dim service = StartWithTicketBai(server, printer)
-            PrintingJobsTests.Sql(server, $"INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, TaxInclude, OrderDate, RequiredDate) VALUES (1002, '1', 'Mesa 1', '服务中', 1, '{Date.Today:yyyy-MM-dd}', '{Date.Today:yyyy-MM-dd}')")
-            PrintingJobsTests.Sql(server, "INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Tax) VALUES (1002, 1, 'V1', 'Vino', 1, 12.1, 0, 0.21)")
+            server.Exec($"INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, TaxInclude, OrderDate, RequiredDate) VALUES (1002, '1', 'Mesa 1', '服务中', 1, '{Date.Today:yyyy-MM-dd}', '{Date.Today:yyyy-MM-dd}')")
+            server.Exec("INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Tax) VALUES (1002, 1, 'V1', 'Vino', 1, 12.1, 0, 0.21)")
             For Each id In {1001, 1002}
                 Dim registered = service.导出TicketBAI(id, Nif, 0)
                 Assert.True(OrderJobsProgram.WaitFor(Function() registered.IsCompleted))
