@@ -125,6 +125,18 @@ Public Class MasterDataJobsTests
             add.CompanyNameTb.Text = "Terraza 20"
             add.btnAdd.PerformClick()
             Assert.Equal("T20|Terraza 20|1", server.Rows("SELECT CustomerID, CompanyName, CusGroup FROM Customers").FirstOrDefault())
+            ' A second table under the same number is refused with the database's message; the first stays as it was.
+            Dim refused = False
+            OrderJobsProgram.Answer(Of Form)(Sub(box)
+                                                 refused = True
+                                                 box.DialogResult = DialogResult.OK
+                                             End Sub, Function(f) f.GetType().Name = "MessageBoxForm")
+            add = form.flpClients.Controls.OfType(Of UcCustomerEdit)().First(Function(c) c.Name = "CustomerEditAdd")
+            add.CustomerIDTb.Text = "T20"
+            add.CompanyNameTb.Text = "Terraza bis"
+            add.btnAdd.PerformClick()
+            Assert.True(refused)
+            Assert.Equal({"T20|Terraza 20"}, server.Rows("SELECT CustomerID, CompanyName FROM Customers"))
             Dim table = form.flpClients.Controls.OfType(Of UcCustomerEdit)().First(Function(c) c.Visible AndAlso c.Name <> "CustomerEditAdd" AndAlso c.EditCustomerID = "T20")
             table.btnSave.PerformClick()
             table.CheckBoxDel.Checked = True
