@@ -17,12 +17,16 @@ Public Module DialogAnswers
     End Sub
 End Module
 
-''' <summary>Stops the dialog answers of each test of the class when the test ends.</summary>
+''' <summary>Stops the dialog answers of each test of the class when the test ends, and finalizes what it let go.</summary>
 Public NotInheritable Class AnswersEndAttribute
     Inherits Xunit.Sdk.BeforeAfterTestAttribute
 
     Public Overrides Sub After(methodUnderTest As Reflection.MethodInfo)
         StopAnswers()
+        ' The drawing objects the test let go are finalized now, while no window draws: Mono's drawing library
+        ' (libgdiplus) is not safe to use from two threads at once.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
     End Sub
 End Class
 

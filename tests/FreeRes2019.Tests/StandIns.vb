@@ -101,6 +101,13 @@ Public NotInheritable Class StandInsStopper
 
     Public Sub Dispose() Implements IDisposable.Dispose
         StopAll()
+        ' The forms still open (a failed test's) are closed and everything let go finalized before the test host
+        ' ends, not by Mono's drawing library during its exit.
+        For Each f In Windows.Forms.Application.OpenForms.OfType(Of Windows.Forms.Form)().ToList()
+            f.Close()
+        Next
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
     End Sub
 End Class
 
