@@ -40,14 +40,6 @@ Public Class AdminJobsTests
                                          End Sub, Function(f) f.GetType() Is GetType(Form) AndAlso f.Controls.OfType(Of TextBox)().Any())
     End Sub
 
-    ''' <summary>Reads the next message box and closes it.</summary>
-    Private Shared Sub Read(got As Action(Of String))
-        OrderJobsProgram.Answer(Of Form)(Sub(f)
-                                             got(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                                             f.DialogResult = DialogResult.OK
-                                         End Sub, Function(f) f.GetType().Name = "MessageBoxForm")
-    End Sub
-
     ''' <summary>A click on a control without PerformClick (a label).</summary>
     Private Shared Sub Click(c As Control)
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
@@ -109,7 +101,7 @@ Public Class AdminJobsTests
         Assert.Equal("127.0.0.1,1", MySettings.Default.colordre)
         Dim message = ""
         Type("<DB_CONFIG_PASSWORD>")
-        Read(Sub(m) message = m)
+        OrderJobsProgram.ReadMessage(Sub(m) message = m)
         p.Form.btnCfgDb.PerformClick()
         Assert.Equal("请检查数据连接", message)
         MySettings.Default.colordre = ""
@@ -130,7 +122,7 @@ Public Class AdminJobsTests
         rows()(0).kevalue.Text = "12.5"
         Assert.Equal("12.5", p.Server.Row("SELECT kevalue FROM configWeb WHERE keyname = 'DefaultTax'"))
         Dim message = ""
-        Read(Sub(m) message = m)
+        OrderJobsProgram.ReadMessage(Sub(m) message = m)
         rows()(0).kevalue.Text = "12.55"
         rows()(0).ValidateChildren()
         OrderJobsProgram.WaitFor(Function() message <> "")

@@ -127,10 +127,7 @@ Public Class MasterDataJobsTests
             Assert.Equal("T20|Terraza 20|1", server.Rows("SELECT CustomerID, CompanyName, CusGroup FROM Customers").FirstOrDefault())
             ' A second table under the same number is refused with the database's message; the first stays as it was.
             Dim refused = False
-            OrderJobsProgram.Answer(Of Form)(Sub(box)
-                                                 refused = True
-                                                 box.DialogResult = DialogResult.OK
-                                             End Sub, Function(f) f.GetType().Name = "MessageBoxForm")
+            OrderJobsProgram.ReadMessage(Sub(m) refused = True)
             add = form.flpClients.Controls.OfType(Of UcCustomerEdit)().First(Function(c) c.Name = "CustomerEditAdd")
             add.CustomerIDTb.Text = "T20"
             add.CompanyNameTb.Text = "Terraza bis"

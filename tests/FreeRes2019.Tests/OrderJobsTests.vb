@@ -100,6 +100,14 @@ Public Class OrderJobsProgram
         Return False
     End Function
 
+    ''' <summary>Reads the next message box (MsgBox) and closes it.</summary>
+    Public Shared Sub ReadMessage(got As Action(Of String))
+        Answer(Of Form)(Sub(f)
+                            got(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                            f.DialogResult = DialogResult.OK
+                        End Sub, Function(f) f.GetType().Name = "MessageBoxForm")
+    End Sub
+
     ''' <summary>Answers the next dialog of type T (that matches, if given), once it is shown.</summary>
     Public Shared Sub Answer(Of T As Form)(act As Action(Of T), Optional match As Func(Of T, Boolean) = Nothing)
         Dim timer = AnswerTimer(100)

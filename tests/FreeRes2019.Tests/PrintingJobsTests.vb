@@ -156,14 +156,7 @@ Public Class PrintingJobsTests
             Dim ticket = printer.WaitJobs(1).Single()
             Dim done = OrderJobsProgram.WaitFor(Function() Convert.ToString(server.Scalar("SELECT Code FROM TaskList")) = "done")
             form.打印服务器ToolStripMenuItem.PerformClick()
-            Dim timer = AnswerTimer(100)
-            AddHandler timer.Tick, Sub()
-                                       Dim box = Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.Text = "询问")
-                                       If box Is Nothing Then Return
-                                       timer.Stop()
-                                       box.DialogResult = DialogResult.Yes
-                                   End Sub
-            timer.Start()
+            OrderJobsProgram.Answer(Of Form)(Sub(box) box.DialogResult = DialogResult.Yes, Function(f) f.Text = "询问")
             form.btnDelTaskList.PerformClick()
             form.Close()
             Assert.Contains("2   Arroz", ticket)

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports System.Windows.Forms
 Imports DORVOLIO.EnumsRes
 Imports DORVOLIO.Restaurant
@@ -35,20 +34,6 @@ Public Class TicketBaiJobsTests
     ''' <summary>The TicketBAI code of the settings (S) lasts beyond the program: the next tests start without it.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         S.TicketBAICode = Nothing
-    End Sub
-
-    ''' <summary>Closes the next message box once it is shown and adds its text to seen.</summary>
-    Private Shared Sub AnswerMessage(seen As List(Of String))
-        Dim timer = AnswerTimer(100)
-        AddHandler timer.Tick, Sub()
-                                   Dim f = Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm")
-                                   If f Is Nothing Then Return
-                                   timer.Stop()
-                                   seen.Add(String.Join("|", f.GetType().GetFields(BindingFlags.NonPublic Or BindingFlags.Instance).
-                                       Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f)))))
-                                   f.Close()
-                               End Sub
-        timer.Start()
     End Sub
 
     <Fact>
@@ -100,7 +85,7 @@ Public Class TicketBaiJobsTests
             IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(file))
             IO.File.Delete(file)
             Dim seen As New List(Of String)
-            AnswerMessage(seen)
+            OrderJobsProgram.ReadMessage(AddressOf seen.Add)
             Try
                 report.btn导出.PerformClick()
             Catch ex As System.ComponentModel.Win32Exception
@@ -126,7 +111,7 @@ Public Class TicketBaiJobsTests
             Dim form = MyProject.Forms.FormRes
             form.btnLeft7.PerformClick()
             Dim seen As New List(Of String)
-            AnswerMessage(seen)
+            OrderJobsProgram.ReadMessage(AddressOf seen.Add)
             form.btnFace2faceVerification.PerformClick()
             Assert.True(OrderJobsProgram.WaitFor(Function() seen.Count = 1))
             ' The setting is read when the main form starts: it is opened again.
@@ -136,7 +121,7 @@ Public Class TicketBaiJobsTests
             form.Show()
             Assert.True(OrderJobsProgram.WaitFor(Function() form.flpPay.Controls.OfType(Of Button)().Any(Function(b) b.Text = "《")))
             form.btnLeft7.PerformClick()
-            AnswerMessage(seen)
+            OrderJobsProgram.ReadMessage(AddressOf seen.Add)
             form.btnFace2faceVerification.PerformClick()
             Assert.True(OrderJobsProgram.WaitFor(Function() seen.Count = 2))
             form.Close()
