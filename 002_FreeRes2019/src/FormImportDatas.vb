@@ -109,6 +109,8 @@ Public Class FormImportDatas
                 Exit Sub
             End If
             Me.ItemsAll = ItemsAll
+            ' The grid is unbound while the list is filled, as in 清空 (显示数据和导出 binds it again).
+            Me.DgvProducts.DataSource = Nothing
             Items.Clear()
             For Each item In ItemsAll
                 Items.Add(item)
@@ -127,12 +129,16 @@ Public Class FormImportDatas
     End Sub
 
     Private Sub btn导出_Click(sender As Object, e As EventArgs) Handles btn导出.Click
-        Dim f = IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Desktop, "导出.xlsx")
-        ' The last argument overwrites an existing 导出.xlsx. Whatever the grid is bound to is
-        ' exported.
-        MiniExcel.SaveAs(f, Me.DgvProducts.DataSource, True, "Sheet1", ExcelType.UNKNOWN, Nothing, True)
-        MsgBox("导出到桌面成功")
-        f.Locatefile()
+        Try
+            Dim f = IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Desktop, "导出.xlsx")
+            ' The last argument overwrites an existing 导出.xlsx. Whatever the grid is bound to is
+            ' exported.
+            MiniExcel.SaveAs(f, Me.DgvProducts.DataSource, True, "Sheet1", ExcelType.UNKNOWN, Nothing, True)
+            MsgBox("导出到桌面成功")
+            f.Locatefile()
+        Catch ex As Exception
+            MsgBox("导出失败," & ex.Message)
+        End Try
     End Sub
 
     Async Sub 导入商品资料(Optional 不保留现有列表 As Boolean = False)
@@ -159,10 +165,13 @@ Public Class FormImportDatas
                 '智能合并,更新编辑后的列表和itemall重新导入的列表
                 mergedItems = SmartCombine(Me.Items, ItemsAll)
             End If
+            ' The grid is unbound while the list is filled, then bound back, as in 清空.
+            Me.DgvProducts.DataSource = Nothing
             Me.Items.Clear()
             For Each item In mergedItems
                 Me.Items.Add(item)
             Next
+            Me.DgvProducts.DataSource = Me.Items
             MsgBox("文件导入完毕")
         End If
     End Sub

@@ -10,7 +10,8 @@ Public Class FormMenuList
     Private Sub FormMenuList_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ClassDGV.InitGV("DgvProducts", False, Nothing, Nothing, G.dpirate, AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right, 41, 23,
                8, True, DgvProducts)
-        DgvProducts.DataSource = service.GetProducts(False, -1, Nothing, False)
+        Items = New BindingList(Of ResProducts)(service.GetProducts(False, -1, Nothing, False))
+        DgvProducts.DataSource = Items
     End Sub
 
     Private Sub btn保存_Click(sender As Object, e As EventArgs) Handles btn保存.Click
@@ -34,10 +35,10 @@ Public Class FormMenuList
         ' Rows that were never stored are skipped and stay in the grid.
         If model.ProductID = 0 Then Exit Sub
         If MsgBox("你确定删除商品吗?删除后不可恢复.", MsgBoxStyle.YesNo, "询问") = MsgBoxResult.Yes Then
-            ' The stored product is deleted first, and only after Yes. The grid row is removed
-            ' afterwards.
+            ' The stored product is deleted first, and only after Yes. Its item is then removed
+            ' from the bound list, which removes its grid row.
             service.DeleteProduct(model.ProductID)
-            DgvProducts.Rows.Remove(DgvProducts.CurrentRow)
+            Items.Remove(model)
         End If
     End Sub
 

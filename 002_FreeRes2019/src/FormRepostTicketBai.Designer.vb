@@ -31,7 +31,7 @@ Partial Class FormRepostTicketBai
         Me.DgvProducts = New System.Windows.Forms.DataGridView()
         Me.TextBoxTitle = New System.Windows.Forms.TextBox()
         Me.TextBoxLog = New System.Windows.Forms.TextBox()
-        Me.Flp1 = New System.Windows.Forms.FlowLayoutPanel()
+        Me.Flp1 = New FreeRes2019.FlpX()
         Me.DateStart = New System.Windows.Forms.DateTimePicker()
         Me.DateEnd = New System.Windows.Forms.DateTimePicker()
         Me.btn查询 = New System.Windows.Forms.Button()
@@ -232,7 +232,7 @@ Partial Class FormRepostTicketBai
 
     Friend WithEvents TabControl1 As TabControl
     Friend WithEvents TabPage1 As TabPage
-    Friend WithEvents Flp1 As FlowLayoutPanel
+    Friend WithEvents Flp1 As FlpX
     Friend WithEvents OpenFileDialog1 As OpenFileDialog
     Friend WithEvents TextBoxLog As TextBox
     Friend WithEvents DateStart As DateTimePicker

@@ -33,20 +33,24 @@ Public Class FormRepostTicketBai
     Dim report2 As New TicketBai_InformesDeIva
 
     Private Sub btn导出_Click(sender As Object, e As EventArgs) Handles btn导出.Click
-        Dim path As String = IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Desktop, "导出TB.xlsx")
-        Dim cfg = New OpenXmlConfiguration() With {.TableStyles = TableStyles.Default, .AutoFilter = False}
+        Try
+            Dim path As String = IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Desktop, "导出TB.xlsx")
+            Dim cfg = New OpenXmlConfiguration() With {.TableStyles = TableStyles.Default, .AutoFilter = False}
 
-        ' The export follows the visible tab, using the same index rule as the query. A tab that
-        ' has not been queried exports its empty initial list.
-        If Me.TabControl1.SelectedIndex = 0 Then
-            ' The fixed desktop file name plus the final True (overwrite) means each export
-            ' replaces the previous file.
-            MiniExcel.SaveAs(path, report, True, "Sheet1", ExcelType.UNKNOWN, cfg, True)
-        Else
-            MiniExcel.SaveAs(path, report2.Detalles, True, "Sheet1", ExcelType.UNKNOWN, cfg, True)
-        End If
-        MsgBox("导出到桌面成功", MsgBoxStyle.OkOnly, "FreeRes2025")
-        path.Locatefile()
+            ' The export follows the visible tab, using the same index rule as the query. A tab that
+            ' has not been queried exports its empty initial list.
+            If Me.TabControl1.SelectedIndex = 0 Then
+                ' The fixed desktop file name plus the final True (overwrite) means each export
+                ' replaces the previous file.
+                MiniExcel.SaveAs(path, report, True, "Sheet1", ExcelType.UNKNOWN, cfg, True)
+            Else
+                MiniExcel.SaveAs(path, report2.Detalles, True, "Sheet1", ExcelType.UNKNOWN, cfg, True)
+            End If
+            MsgBox("导出到桌面成功", MsgBoxStyle.OkOnly, "FreeRes2025")
+            path.Locatefile()
+        Catch ex As Exception
+            MsgBox("导出失败," & ex.Message)
+        End Try
     End Sub
 
     ''' <summary>

@@ -62,7 +62,8 @@ Public Class FormUsers
                           a.UserPW = "".PadLeft(If(a.UserPW, "").Length, "*"c)
                       End Sub)
 
-        DgvTaget.DataSource = Users
+        ' Bound through a BindingList so that the cells can be edited; users are added with 新加, not on a new-row line.
+        DgvTaget.DataSource = New System.ComponentModel.BindingList(Of ConfigNameRes)(Users) With {.AllowNew = False}
     End Sub
     Private Sub UcCmdButtonDel_Click(sender As Object, e As EventArgs) Handles UcCmdButtonDel.Click
         If MsgBox("确定删除吗?", vbYesNo, "提示") = MsgBoxResult.Yes Then

@@ -15,16 +15,16 @@ Public Class UcCusGroupName
     Dim item As New DORVOLIO.Models.Restaurant.CusGroupName
     Dim service As New Rservice
 
-    Friend WithEvents LabelCusGroupID As New Label With {.Location = New Point(3, 7), .Size = New Size(30, 20), .ForeColor = Color.DarkGray}
-    Friend WithEvents LabelCusGroupName As New Label With {.Location = New Point(36, 3), .Size = New Size(150, 26), .TextAlign = ContentAlignment.MiddleLeft, .Cursor = Cursors.Hand, .BackColor = Color.White}
-    Friend WithEvents CusGroupName As New TextBox With {.Location = New Point(36, 5), .Size = New Size(150, 24)}
-    Friend WithEvents CheckBoxUsePrice2 As New CheckBox With {.Location = New Point(192, 5), .Size = New Size(80, 24), .Text = "Precio 2"}
-    Friend WithEvents CheckBoxDel As New CheckBox With {.Location = New Point(275, 5), .Size = New Size(60, 24), .Text = "Del", .Visible = False}
-    Friend WithEvents btnSave As New Button With {.Location = New Point(340, 2), .Size = New Size(60, 28), .Text = "OK", .BackColor = Color.DarkGray, .ForeColor = Color.White, .FlatStyle = FlatStyle.Flat}
-    Friend WithEvents btnAdd As New Button With {.Location = New Point(340, 2), .Size = New Size(60, 28), .Text = "+", .BackColor = Color.OrangeRed, .ForeColor = Color.White, .FlatStyle = FlatStyle.Flat, .Visible = False}
+    Friend WithEvents LabelCusGroupID As New Label With {.Location = New Point(3, 7), .Size = New Size(24, 20), .ForeColor = Color.DarkGray}
+    Friend WithEvents LabelCusGroupName As New Label With {.Location = New Point(28, 3), .Size = New Size(120, 26), .TextAlign = ContentAlignment.MiddleLeft, .Cursor = Cursors.Hand, .BackColor = Color.White}
+    Friend WithEvents CusGroupName As New TextBox With {.Location = New Point(28, 5), .Size = New Size(120, 24)}
+    Friend WithEvents CheckBoxUsePrice2 As New CheckBox With {.Location = New Point(3, 33), .Size = New Size(72, 24), .Text = "Precio 2"}
+    Friend WithEvents CheckBoxDel As New CheckBox With {.Location = New Point(75, 33), .Size = New Size(40, 24), .Text = "Del", .Visible = False}
+    Friend WithEvents btnSave As New Button With {.Location = New Point(115, 31), .Size = New Size(33, 28), .Text = "OK", .BackColor = Color.DarkGray, .ForeColor = Color.White, .FlatStyle = FlatStyle.Flat}
+    Friend WithEvents btnAdd As New Button With {.Location = New Point(115, 31), .Size = New Size(33, 28), .Text = "+", .BackColor = Color.OrangeRed, .ForeColor = Color.White, .FlatStyle = FlatStyle.Flat, .Visible = False}
 
     Sub New()
-        Me.Size = New Size(405, 34)
+        Me.Size = New Size(155, 62)
         Me.BackColor = Color.White
         Me.BorderStyle = BorderStyle.FixedSingle
         Me.Controls.AddRange({LabelCusGroupName, LabelCusGroupID, CusGroupName, CheckBoxUsePrice2, CheckBoxDel, btnAdd, btnSave})

@@ -354,6 +354,8 @@ Public Class UcMenuEdit
                             Dim buf As Byte() = ms.ToArray
 
                             saveDB(buf, ProductID.ToString, md5)
+                            ' The item keeps the photo too, so that the next save writes it back with the row.
+                            item.Image = buf
 
                             ' product_images_index and product_images_byte are parallel lists. A
                             ' code and its bytes must always share the same index.

@@ -43,42 +43,6 @@ Public Class ImportMonitorJobsTests
         p = program
     End Sub
 
-    Private Shared replying As Timer
-
-    ''' <summary>
-    ''' Answers the program's next boxes in turn: a message box with the DialogResult given, an input box or the
-    ''' file dialog with the text given (typed, then accepted once the file dialog has listed its folder). Boxes
-    ''' past these get OK for a minute or until the next Reply.
-    ''' </summary>
-    Private Shared Sub Reply(ParamArray answers() As Object)
-        Dim queue As New Queue(Of Object)(answers)
-        Dim typed As Form = Nothing, typedAt As Date
-        Dim until = Date.Now.AddMinutes(1)
-        replying?.Stop()
-        Dim timer = AnswerTimer(200)
-        replying = timer
-        AddHandler timer.Tick,
-            Sub()
-                Dim f = Application.OpenForms.OfType(Of Form)().ToList().LastOrDefault(Function(x) x.Visible AndAlso x.Modal)
-                If queue.Count = 0 AndAlso typed Is Nothing AndAlso Date.Now > until Then timer.Stop()
-                If f Is Nothing Then Return
-                If f Is typed AndAlso Date.Now < typedAt.AddSeconds(1.5) Then
-                    Return
-                ElseIf f Is typed Then
-                    CType(f.AcceptButton, Button).PerformClick()
-                    typed = Nothing
-                ElseIf queue.Count = 0 OrElse TypeOf queue.Peek() Is DialogResult Then
-                    f.DialogResult = If(queue.Count = 0, DialogResult.OK, queue.Dequeue())
-                Else
-                    Dim box = f.Controls.OfType(Of Control)().First(Function(c) TypeOf c Is TextBox OrElse c.GetType() Is GetType(ComboBox) AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown)
-                    box.Text = queue.Dequeue().ToString()
-                    typed = f
-                    typedAt = Date.Now
-                End If
-            End Sub
-        timer.Start()
-    End Sub
-
     <Fact>
     Public Sub J51_ProductsFromExcelAndFromADalsaVexDatabaseSavedAndExported()
         Dim dalsavex As New MariaDbServer("CREATE DATABASE dalsavextaurant;
@@ -95,22 +59,19 @@ INSERT INTO dalsavextaurant.menu VALUES ('A12','Paella','Haixianfan',0,12.5,14,1
         p.Form.btnLeft7.PerformClick()
         p.Form.btnImportDatas.PerformClick()
         Dim f = Application.OpenForms.OfType(Of FormImportDatas)().Single()
-        ' Mono's DataGridView throws (MoveCurrentCell, ArgumentOutOfRange) when the empty bound list gets its
-        ' first row while the grid stands on its new-row line; here the grid offers no new-row line.
-        f.DgvProducts.AllowUserToAddRows = False
         Dim save = Sub(added As String)
                        f.TextBoxLog.Text = ""
                        f.btn保存编辑.PerformClick()
                        Assert.True(OrderJobsProgram.WaitFor(Function() f.TextBoxLog.Text.Contains("操作成功")), f.TextBoxLog.Text)
                        Assert.Contains($"添加 {added} ", f.TextBoxLog.Text)
                    End Sub
-        Reply(xlsx, DialogResult.OK)
+        OrderJobsProgram.Reply(xlsx, DialogResult.OK)
         f.btn导入Excel.PerformClick()
         Assert.True(OrderJobsProgram.WaitFor(Function() f.Items.Count = 3))
         save("2")
         Assert.Equal({"Flan|4.5000|Postres", "Tarta|5.0000|Postres"}, p.Server.Rows("SELECT ProductName, UnitPrice, CategoryName FROM Products p JOIN Categories c ON c.CategoryID = p.CategoryID WHERE UserCode LIKE 'P%' ORDER BY UserCode"))
 
-        Reply(DialogResult.No, $"127.0.0.1;Port={dalsavex.Port}", "dalsavextaurant", "caja", "clave", DialogResult.OK)
+        OrderJobsProgram.Reply(DialogResult.No, $"127.0.0.1;Port={dalsavex.Port}", "dalsavextaurant", "caja", "clave", DialogResult.OK)
         f.btn导入博浩.PerformClick()
         Assert.Equal({"A12|Paella|Carnes", "C2|Cordero|Carnes", "V1|Rioja|Vinos"}, CType(f.DgvProducts.DataSource, IEnumerable(Of DORVOLIO.Models.ProductsImportRes)).Select(Function(r) $"{r.UserCode}|{r.ProductName}|{r.CategoryName}").OrderBy(Function(s) s))
         ' Paella (A12) is on the menu already: it is matched and not added again.
@@ -121,9 +82,8 @@ INSERT INTO dalsavextaurant.menu VALUES ('A12','Paella','Haixianfan',0,12.5,14,1
         Dim desktop = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(desktop)
         Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", desktop)
-        Reply(DialogResult.OK)
-        ' The export shows the file in Explorer, which this system does not have.
-        Assert.Throws(Of System.ComponentModel.Win32Exception)(Sub() f.btn导出.PerformClick())
+        OrderJobsProgram.Reply(DialogResult.OK)
+        f.btn导出.PerformClick()
         Assert.Equal(3, MiniExcel.Query(Path.Combine(desktop, "导出.xlsx"), True).Count())
         f.Close()
     End Sub

@@ -53,7 +53,7 @@ Public Class MasterDataJobsTests
     End Sub
 
     <Fact>
-    Public Sub J36_MenuEditorAddsAProductToTheChosenCategory()
+    Public Sub J36_MenuEditorAddsEditsWithAPhotoAndDeletesAProduct()
         Using server As New SqlServerStandIn()
             Dim form = Start(server, Sub(s)
                                          s.AddCategories(New ResCategories With {.CategoryName = "Postres", .PrintCookTicket = True, .PrintCookTicket2 = False, .PrintCookTicketII = False, .PrintGroup = 0})
@@ -68,7 +68,25 @@ Public Class MasterDataJobsTests
             add.btnAdd.PerformClick()
             Assert.Equal("1|Agua|2", server.Rows("SELECT UserCode, ProductName, CategoryID FROM Products").FirstOrDefault())
             Assert.Equal(1.5D, CDec(server.Rows("SELECT UnitPrice FROM Products").FirstOrDefault()))
-            Assert.Contains(form.flpMenuEdit.Controls.OfType(Of UcMenuEdit)(), Function(m) m.Visible AndAlso m.btnSave.Visible AndAlso m.Controls.Find("ProductName", True).First().Text = "Agua")
+            ' The saved product shows 保存 alone; it is renamed with a photo picked, then deleted.
+            Dim agua = form.flpMenuEdit.Controls.OfType(Of UcMenuEdit)().Single(Function(m) m.Visible AndAlso m.btnSave.Visible AndAlso m.Controls.Find("ProductName", True).First().Text = "Agua")
+            Assert.False(agua.btnAdd.Visible)
+            Dim photo = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".png")
+            Using bmp As New Bitmap(4, 4)
+                bmp.Save(photo, Imaging.ImageFormat.Png)
+            End Using
+            agua.btnSave.PerformClick()
+            OrderJobsProgram.Reply(photo)
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(agua.LabelPhoto, {EventArgs.Empty})
+            agua.Controls.Find("ProductName", True).First().Text = "Agua fria"
+            agua.btnSave.PerformClick()
+            Assert.Equal({"Agua fria"}, server.Rows("SELECT ProductName FROM Products WHERE Image IS NOT NULL"))
+            agua.btnSave.PerformClick()
+            agua.CheckBoxDel.Checked = True
+            ConfirmNextDialog()
+            agua.btnSave.PerformClick()
+            Assert.Empty(server.Rows("SELECT ProductID FROM Products"))
+            File.Delete(photo)
             form.Close()
         End Using
     End Sub
@@ -96,19 +114,30 @@ Public Class MasterDataJobsTests
     End Sub
 
     <Fact>
-    Public Sub J38_ProductListSavesAPriceEditedInTheGrid()
+    Public Sub J38_ProductListSavesAPriceEditedInTheGridAndDeletesTheChosenProduct()
         Using server As New SqlServerStandIn()
-            Dim form = Start(server, Sub(s) s.AddProduct(New ResProducts With {.UserCode = "1", .BarCode = "1", .ProductName = "Flan", .UnitPrice = 4.5D, .Tax = 0.1D}), Function(f) True)
+            Dim form = Start(server, Sub(s)
+                                         s.AddProduct(New ResProducts With {.UserCode = "1", .BarCode = "1", .ProductName = "Flan", .UnitPrice = 4.5D, .Tax = 0.1D})
+                                         s.AddProduct(New ResProducts With {.UserCode = "2", .BarCode = "2", .ProductName = "Tarta", .UnitPrice = 5D, .Tax = 0.1D})
+                                     End Sub, Function(f) True)
             G.isAdmin = True
             form.btnLeft7.PerformClick()
             form.btnMenuList.PerformClick()
             Dim list = MyProject.Forms.FormMenuList
             Dim grid = list.DgvProducts
-            Assert.Equal(1, grid.Rows.Count)
-            grid.CurrentCell = grid.Rows(0).Cells(grid.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "UnitPrice").Index)
-            grid.CurrentCell.Value = 5.25D
+            Dim price = grid.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "UnitPrice").Index
+            grid.CurrentCell = grid.Rows(0).Cells(price)
+            Assert.True(grid.BeginEdit(True))
+            grid.EditingControl.Text = "5.25"
+            grid.EndEdit()
             list.btn保存.PerformClick()
-            Assert.Equal(5.25D, CDec(server.Rows("SELECT UnitPrice FROM Products").FirstOrDefault()))
+            Assert.Equal({"Flan|5.25", "Tarta|5"}, server.Rows("SELECT ProductName, UnitPrice FROM Products ORDER BY UserCode").Select(Function(r) r.TrimEnd("0"c).TrimEnd("."c)))
+            ' 删除 deletes the product of the current row, in the database and in the grid.
+            grid.CurrentCell = grid.Rows(1).Cells(price)
+            OrderJobsProgram.Answer(Of Form)(Sub(f) f.DialogResult = DialogResult.Yes, Function(f) f.GetType().Name = "MessageBoxForm")
+            list.btn删除.PerformClick()
+            Assert.Equal({"Flan"}, server.Rows("SELECT ProductName FROM Products"))
+            Assert.Equal({"Flan"}, grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CType(r.DataBoundItem, ResProducts).ProductName))
             list.Close()
             G.isAdmin = False
             form.Close()
@@ -116,7 +145,7 @@ Public Class MasterDataJobsTests
     End Sub
 
     <Fact>
-    Public Sub J39_TableEditorAddsAndDeletesATableAndAddsAGroup()
+    Public Sub J39_TableEditorAddsEditsAndDeletesATableAndAGroup()
         Using server As New SqlServerStandIn()
             Dim form = Start(server, Nothing, Function(f) f.flpClients.Controls.OfType(Of UcCustomerEdit)().Any(Function(c) c.Name = "CustomerEditAdd") AndAlso f.flpCusGroup.Controls.Count > 1)
             form.btnLeft5.PerformClick()
@@ -134,7 +163,13 @@ Public Class MasterDataJobsTests
             add.btnAdd.PerformClick()
             Assert.True(refused)
             Assert.Equal({"T20|Terraza 20"}, server.Rows("SELECT CustomerID, CompanyName FROM Customers"))
+            ' The saved table shows 保存 alone; it is renamed, then deleted.
             Dim table = form.flpClients.Controls.OfType(Of UcCustomerEdit)().First(Function(c) c.Visible AndAlso c.Name <> "CustomerEditAdd" AndAlso c.EditCustomerID = "T20")
+            Assert.False(table.btnAdd.Visible)
+            table.btnSave.PerformClick()
+            table.CompanyNameTb.Text = "Terraza veinte"
+            table.btnSave.PerformClick()
+            Assert.Equal("Terraza veinte", server.Scalar("SELECT CompanyName FROM Customers"))
             table.btnSave.PerformClick()
             table.CheckBoxDel.Checked = True
             ConfirmNextDialog()
@@ -145,7 +180,18 @@ Public Class MasterDataJobsTests
             group.CusGroupName.Text = "Terraza"
             group.btnAdd.PerformClick()
             Assert.NotNull(server.Rows("SELECT CusGroupID FROM CusGroupName WHERE CusGroupname = 'Terraza'").FirstOrDefault())
-            Assert.Contains(form.flpCusGroup.Controls.OfType(Of UcCusGroupName)(), Function(g) g.LabelCusGroupName.Text = "Terraza")
+            ' The new group's row keeps its buttons within the width of its panel; the group is renamed, then deleted.
+            group = form.flpCusGroup.Controls.OfType(Of UcCusGroupName)().Single(Function(g) g.LabelCusGroupName.Text = "Terraza")
+            Assert.All(group.Controls.Cast(Of Control)(), Sub(c) Assert.InRange(c.Right, 0, group.ClientSize.Width))
+            group.btnSave.PerformClick()
+            group.CusGroupName.Text = "Patio"
+            group.btnSave.PerformClick()
+            Assert.Equal("Patio", server.Scalar("SELECT CusGroupname FROM CusGroupName WHERE CusGroupID = " & group.CusGroupNameID))
+            group.btnSave.PerformClick()
+            group.CheckBoxDel.Checked = True
+            ConfirmNextDialog()
+            group.btnSave.PerformClick()
+            Assert.Null(server.Scalar("SELECT CusGroupID FROM CusGroupName WHERE CusGroupID = " & group.CusGroupNameID))
             form.Close()
         End Using
     End Sub
@@ -167,8 +213,6 @@ Public Class MasterDataJobsTests
             Dim saved As New List(Of String)
             For Each edit In {(name, "mari"), (password, "5678")}
                 grid.CurrentCell = edit.Item1
-                ' Mono marks the columns of a grid bound to a List read-only; .NET leaves them editable.
-                edit.Item1.OwningColumn.ReadOnly = False
                 grid.BeginEdit(True)
                 grid.EditingControl.Text = edit.Item2
                 grid.EndEdit()

@@ -120,6 +120,42 @@ Public Class OrderJobsProgram
         timer.Start()
     End Sub
 
+    Private Shared replying As Timer
+
+    ''' <summary>
+    ''' Answers the program's next boxes in turn: a message box with the DialogResult given, an input box or the
+    ''' file dialog with the text given (typed, then accepted once the file dialog has listed its folder). Boxes
+    ''' past these get OK for a minute or until the next Reply.
+    ''' </summary>
+    Public Shared Sub Reply(ParamArray answers() As Object)
+        Dim queue As New Queue(Of Object)(answers)
+        Dim typed As Form = Nothing, typedAt As Date
+        Dim until = Date.Now.AddMinutes(1)
+        replying?.Stop()
+        Dim timer = AnswerTimer(200)
+        replying = timer
+        AddHandler timer.Tick,
+            Sub()
+                Dim f = Application.OpenForms.OfType(Of Form)().ToList().LastOrDefault(Function(x) x.Visible AndAlso x.Modal)
+                If queue.Count = 0 AndAlso typed Is Nothing AndAlso Date.Now > until Then timer.Stop()
+                If f Is Nothing Then Return
+                If f Is typed AndAlso Date.Now < typedAt.AddSeconds(1.5) Then
+                    Return
+                ElseIf f Is typed Then
+                    CType(f.AcceptButton, Button).PerformClick()
+                    typed = Nothing
+                ElseIf queue.Count = 0 OrElse TypeOf queue.Peek() Is DialogResult Then
+                    f.DialogResult = If(queue.Count = 0, DialogResult.OK, queue.Dequeue())
+                Else
+                    Dim box = f.Controls.OfType(Of Control)().First(Function(c) TypeOf c Is TextBox OrElse c.GetType() Is GetType(ComboBox) AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown)
+                    box.Text = queue.Dequeue().ToString()
+                    typed = f
+                    typedAt = Date.Now
+                End If
+            End Sub
+        timer.Start()
+    End Sub
+
     ''' <summary>Opens a table by a click on its tile.</summary>
     Public Function OpenTable(name As String) As String
         Form.TabControlMain.SelectedIndex = 0

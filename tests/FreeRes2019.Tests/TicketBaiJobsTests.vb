@@ -84,13 +84,8 @@ Public Class TicketBaiJobsTests
             Dim file = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Desktop), "导出TB.xlsx")
             IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(file))
             IO.File.Delete(file)
-            Dim seen As New List(Of String)
-            OrderJobsProgram.ReadMessage(AddressOf seen.Add)
-            Try
-                report.btn导出.PerformClick()
-            Catch ex As System.ComponentModel.Win32Exception
-                ' The export then shows the file in Explorer, which this machine has not.
-            End Try
+            OrderJobsProgram.Reply(DialogResult.OK)
+            report.btn导出.PerformClick()
             Dim title = report.TextBoxTitle.Text
             report.Close()
             form.Close()
