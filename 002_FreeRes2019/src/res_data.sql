@@ -2,6 +2,8 @@
 -- Columns that ClassUpdateDB.updateDB / Rservice.UpdateDB add or create later (configWeb, CusGroupName,
 -- TaskList, OpeLog, E_Invoice, Orders.HisTotal, Config.webaut, ...) are left to that upgrade, which
 -- runs on the first start. Column types follow the C# models (003_DORVOLIO/src/DORVOLIO/Models).
+-- Orders.InvoiceLabel is here for its default: the main invoice series is the one whose label is empty
+-- (DATALENGTH(InvoiceLabel)=0); the upgrade's own ALTER TABLE ... ADD InvoiceLabel then finds it there.
 
 CREATE TABLE Orders (
     OrderID int NOT NULL PRIMARY KEY,
@@ -28,6 +30,7 @@ CREATE TABLE Orders (
     Remark nvarchar(max) NULL,
     ShipCity nvarchar(50) NULL,
     ShipType nvarchar(255) NULL,
+    InvoiceLabel nvarchar(100) NULL DEFAULT '',
     Mentions nvarchar(max) NULL,
     InvoiceLang nvarchar(50) NULL,
     PrintLang nvarchar(50) NULL,
@@ -271,3 +274,33 @@ CREATE TABLE configWeb (
 INSERT INTO configWeb (keyname, kevalue, Descr) VALUES ('Printer', '', '小票打印机'), ('PrinterCook', '', '厨单打印机'), ('PrinterBar', '', '吧台打印机'),
     ('PrinterA0', '', 'A0'), ('PrinterA1', '', 'A1'), ('PrinterA2', '', 'A2'), ('PrinterA3', '', 'A3'), ('PrinterA4', '', 'A4'), ('PrinterA5', '', 'A5'),
     ('PrintEnable', '0', '打印')
+
+-- The settings rows that the program reads and that no upgrade step inserts, as Rservice.AddBool / AddInt and the
+-- PrintStr* rows of ClassUpdateDB write them: switches off (KeyType 2), numbers at the value the code falls back to
+-- (KeyType 1), texts and addresses empty and labels with their label text (KeyType 0); Descr as ConfigKey describes it.
+INSERT INTO configWeb (keyname, kevalue, Descr, KeyType) VALUES ('AdminPW', '', 'Admin PW', 0), ('SiteName', '', 'Site Name', 0),
+    ('公司名称', '', '公司名称', 0), ('NIF', '', 'NIF', 0), ('TicketBAI', '', 'Ticket BAI', 0), ('TicketBAI_Serie', '0', 'Ticket BAI Serie', 1),
+    ('ticketbaiApi', '', 'ticketbai Api', 0), ('ticketbaiApiKey', '', 'ticketbai Api Key', 0), ('银豹云打印机序列号', '', '银豹云打印机序列号', 0),
+    ('Date', 'dd/MM/yyyy HH:mm:ss', 'Date', 0), ('DateTimePrint', 'Fecha: ', 'Date Time Print', 0), ('Bill', 'Factura : ', 'Bill', 0),
+    ('Invoice', 'Factura : ', 'Invoice', 0), ('DocumentNo', 'TICKET : ', 'Document No', 0), ('qty', 'Can', 'qty', 0),
+    ('Name', 'Descripcion', 'Name', 0), ('Price', 'Pre', 'Price', 0), ('Total', 'Total', 'Total', 0), ('Subtotal', 'Suma', 'Subtotal', 0),
+    ('Discounts', 'DTO       -', 'Discounts', 0), ('ToPay', 'TOTAL     ', 'To Pay', 0), ('CFG_RP_Mesa1', 'Mesa : ', 'CFG RP Mesa1', 0),
+    ('CFG_RP_Tel', 'Tel: ', 'CFG RP Tel', 0), ('CFG_Shop_name', '', 'CFG Shop name', 0), ('CFG_Payment_service', '', 'CFG Payment service', 0),
+    ('CFG_Ticket_thanks', '', 'CFG Ticket thanks', 0), ('CFG_Ticket_footer', '', 'CFG Ticket footer', 0), ('CFG_TicketAmt', '1', 'CFG Ticket Amt', 1),
+    ('KeyBoardHeight', '500', 'Key Board Height', 1), ('OrderCtrlWidth', '100', 'Order Ctrl Width', 1),
+    ('OrderDetalisListWidth', '240', 'Order Detalis List Width', 1), ('IvaPercentageDefault', '10', 'Iva Percentage Default', 1),
+    ('APP_ReportIVA', '10', 'APP Report IVA', 1), ('ShowOrderLeftNumPad', 'false', 'Show Order Left Num Pad', 2),
+    ('OrderLeftNumPadQuickConfirm', 'false', 'Order Left Num Pad Quick Confirm', 2), ('CFG_UseGBK', 'false', 'CFG Use GBK', 2),
+    ('PrintInvoicePaperNV', 'false', 'Print Invoice Paper NV', 2), ('InvoiceA5', 'false', 'Invoice A5', 2), ('Fr', 'false', 'Fr', 2),
+    ('Copy', 'false', 'Copy', 2), ('PrintKitchenNo1', 'false', 'Print Kitchen No1', 2), ('PrintTaxRates', 'false', 'Print Tax Rates', 2),
+    ('CFG_NoPrintBarcodePhone', 'false', 'CFG No Print Barcode Phone', 2), ('CFG_takeaway_phoneKey', 'false', 'CFG takeaway phone Key', 2),
+    ('renamePrinter', 'false', 'rename Printer', 2), ('PrintForeign', 'false', 'Print Foreign', 2),
+    ('PrintCookTicketOnlyFirstPart', 'false', 'Print Cook Ticket Only First Part', 2), ('PrintCookTicketOnlyLastPart', 'false', 'Print Cook Ticket Only Last Part', 2),
+    ('OrderMenu', 'false', 'Order Menu', 2), ('OrderbyCategoryName', 'false', 'Orderby Category Name', 2), ('passPrecator', 'false', 'pass Precator', 2),
+    ('更改产品名称formString', 'false', '更改产品名称form String', 2), ('开启厨单复制到出菜口', 'false', '开启厨单复制到出菜口', 2),
+    ('菜品显示名称的拼音排序', 'false', '菜品显示名称的拼音排序', 2), ('菜品显示收集打印机顺序', 'false', '菜品显示收集打印机顺序', 2)
+
+-- The pay modes of the order page's pay buttons: link is the PayFormats box a payment goes to, btnname the
+-- caption (btnname_es / btnname_en in those languages).
+INSERT INTO paymode (link, btnname, btnname_en, btnname_es, [enable], sorting) VALUES ('Cash', '现金', 'Cash', 'Efectivo', 1, 1),
+    ('VISA', '刷卡', 'Card', 'Tarjeta', 1, 2), ('PayOthers', '其他', 'Others', 'Otros', 1, 3), ('Vouchers', '饭票', 'Vouchers', 'Cheque de co', 1, 4)

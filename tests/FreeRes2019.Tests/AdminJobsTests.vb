@@ -11,9 +11,7 @@ Public NotInheritable Class AdminJobsProgram
                        For i = 1 To 3
                            p.Server.Exec($"INSERT INTO Customers (CustomerID, CompanyName, CusGroup) VALUES ('{i}','Mesa {i}',1)")
                        Next
-                       ' No schema upgrade adds the AdminPW row: a shop that locks the admin pages has it.
-                       p.Server.Exec("INSERT INTO configWeb (keyname, kevalue, Descr) VALUES ('AdminPW', '1234', 'Admin PW')")
-                       p.Server.Exec("INSERT INTO paymode (link, btnname, btnname_en, btnname_es, [enable], sorting) VALUES ('cash', '现金', 'Cash', 'Efectivo', 1, 1)")
+                       p.Server.Exec("UPDATE configWeb SET kevalue = '1234' WHERE keyname = 'AdminPW'")
                        p.Server.Exec("UPDATE configWeb SET kevalue = 'True' WHERE keyname = 'FreekeyTimer'")
                        G.isAdmin = False
                    End Sub, Function(f) f.flpConfig.Controls.OfType(Of UcConfig)().Any(Function(c) c.Descr.Text <> "" AndAlso c.item.ID > 0))
@@ -155,10 +153,10 @@ Public Class AdminJobsTests
         OpenConfigPage()
         p.Form.btnES.PerformClick()
         Assert.True(OrderJobsProgram.WaitFor(Function() File.ReadAllText(ini).Contains("""Language"":""es""")))
-        Assert.Equal({"Mesas", "Efectivo", "Efectivo"}, {p.Form.btnLeft1.Text, p.Form.flpPay.Controls.OfType(Of Button)().First(Function(b) b.Name = "flpPaycash").Text, UcPay1.LabelCash.Text})
+        Assert.Equal({"Mesas", "Efectivo", "Efectivo"}, {p.Form.btnLeft1.Text, p.Form.flpPay.Controls.OfType(Of Button)().First(Function(b) b.Name = "flpPayCash").Text, UcPay1.LabelCash.Text})
         Assert.Equal("Imprimir factura", UcInvoiceInfo1.ButtonPrnInvoice.Text)
         p.Form.btnCHN.PerformClick()
-        Assert.Equal({"餐桌", "现金"}, {p.Form.btnLeft1.Text, p.Form.flpPay.Controls.OfType(Of Button)().First(Function(b) b.Name = "flpPaycash").Text})
+        Assert.Equal({"餐桌", "现金"}, {p.Form.btnLeft1.Text, p.Form.flpPay.Controls.OfType(Of Button)().First(Function(b) b.Name = "flpPayCash").Text})
         Assert.Equal({"现金", "打印发票"}, {UcPay1.LabelCash.Text, UcInvoiceInfo1.ButtonPrnInvoice.Text})
     End Sub
 

@@ -51,7 +51,6 @@ Public Class OrderJobsProgram
                    p.Server.Exec("UPDATE CusGroupName SET UsePrice2 = 1 WHERE CusGroupID = 2")
                    p.Server.Exec("INSERT INTO Categories (CategoryName, PrintCookTicket, PrintCookTicket2, Visible) VALUES ('Cocina',1,0,1),('Bebidas',0,1,1)")
                    p.Server.Exec("INSERT INTO Products (UserCode, ProductName, UnitPrice, UnitPrice2, CategoryID) VALUES ('A12','Paella',12.5,14,1),('B1','Agua',2,2.5,2)")
-                   p.Server.Exec("INSERT INTO paymode (link, btnname) VALUES ('Cash','Efectivo'), ('VISA','Tarjeta')")
                    setup?.Invoke(p)
                End Sub, Nothing)
     End Sub

@@ -122,15 +122,15 @@ Public Class PaymentJobsTests
     <Fact>
     Public Sub J18_InvoiceNumberOnTheSecondButtonThenChangedRefusingADuplicate()
         svc.SetConfig(ConfigKey.ModInvoiceNoEnable, "1")
-        ' An invoice of the main series printed with customer data: its label is stored empty.
-        p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, Status, FacturaID, InvoiceLabel) VALUES (703, '99', '已结账', 119, '')")
+        ' An earlier invoice of the main series: its label is the schema's default, empty.
+        p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, Status, FacturaID) VALUES (703, '99', '已结账', 119)")
         Dim id = Order3("Mesa 4")
         Dim count = printer.Jobs().Count
         BtnClickII("btnInvoice2")
         Dim first = p.Server.Row($"SELECT FacturaID FROM Orders WHERE OrderID={id}")
         Assert.Equal(p.Server.Row("SELECT MAX(FacturaID) FROM Orders"), first)
         Assert.Contains(first, Ticket(count, "27.00"))
-        Assert.True(OrderJobsProgram.WaitFor(Function() p.Form.LabelOrderID.Text = $"{id}-{first}"))
+        Assert.True(OrderJobsProgram.WaitFor(Function() p.Form.LabelOrderID.Text = $"{id}- []{first}"))
         Dim refusal = ""
         OrderJobsProgram.Answer(Of DialogChangeInvoiceNo)(
             Sub(d)
@@ -146,7 +146,7 @@ Public Class PaymentJobsTests
             End Sub)
         BtnClickII("ChangeInvoiceNo")
         Assert.StartsWith("发票号已存在", refusal)
-        Assert.Equal({"150", $"{id}-150"}, {p.Server.Row($"SELECT FacturaID FROM Orders WHERE OrderID={id}"), p.Form.LabelOrderID.Text})
+        Assert.Equal({"150", $"{id}- []150"}, {p.Server.Row($"SELECT FacturaID FROM Orders WHERE OrderID={id}"), p.Form.LabelOrderID.Text})
     End Sub
 
     ''' <summary>Under the miniFace share an order gets the next invoice number; at or over it the next delivery-note number.</summary>

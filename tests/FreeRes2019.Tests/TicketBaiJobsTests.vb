@@ -20,7 +20,7 @@ Public Class TicketBaiJobsTests
         Dim port = FreePort()
         Start("TicketBai", $"--port {port}")
         For Each setting In {({"TicketBAI", "1"}), ({"NIF", Nif}), ({"ticketbaiApi", $"http://127.0.0.1:{port}"}), ({"ticketbaiApiKey", "clave-tienda"})}
-            server.Exec($"INSERT INTO configWeb (keyname, kevalue, Descr) VALUES ('{setting(0)}', '{setting(1)}', '{setting(0)}')")
+            server.Exec($"UPDATE configWeb SET kevalue = '{setting(1)}' WHERE keyname = '{setting(0)}'")
         Next
         PrintingJobsTests.StartWithOrder(server, printer, False)
         server.Exec("INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Tax, Action, PrnQty) VALUES (1001, 1, 'A1', 'Arroz', 2, 3.5, 0, 0.1, '', 0), (1001, 2, 'P1', 'Pollo', 1, 5, 0, 0.1, '', 0)")
