@@ -104,12 +104,18 @@ Public Class AdminJobsTests
         OrderJobsProgram.ReadMessage(Sub(m) message = m)
         p.Form.btnCfgDb.PerformClick()
         Assert.Equal("请检查数据连接", message)
-        MySettings.Default.colordre = ""
-        MySettings.Default.Reload()
-        Assert.Equal("127.0.0.1,1", MySettings.Default.colordre)
+        ' A new start (an application domain of its own, which reads the settings anew) gets the saved server.
+        Dim start = AppDomain.CreateDomain("start", Nothing, AppDomain.CurrentDomain.SetupInformation)
+        start.DoCallBack(AddressOf ReadServer)
+        Assert.Equal("127.0.0.1,1", start.GetData("colordre"))
+        AppDomain.Unload(start)
         MySettings.Default.colordre = "127.0.0.1," & p.Server.Port
         MySettings.Default.Save()
         Call New FormInit().TestDbConnection()
+    End Sub
+
+    Private Shared Sub ReadServer()
+        AppDomain.CurrentDomain.SetData("colordre", MySettings.Default.colordre)
     End Sub
 
     <Fact>
