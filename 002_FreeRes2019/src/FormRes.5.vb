@@ -100,7 +100,7 @@ Partial Public Class FormRes
     End Sub
 
     ''' <summary>Marks the left button of the page opened and refreshes the page: the tables (and their timer),
-    ''' the open order, the open orders list, the day report.</summary>
+    ''' the open order, the open orders list, the day report (of today, with the app-only and history filters off).</summary>
     Private Sub TabControlMain_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabControlMain.SelectedIndexChanged
         For Each b In {btnLeft1, btnLeft2, btnLeft3, btnLeft4, btnLeft5, btnLeft6, btnLeft7, btnLeft8}
             b.BackColor = If(CInt(b.Tag) = TabControlMain.SelectedIndex, Color.OrangeRed, Color.DimGray)
@@ -111,7 +111,7 @@ Partial Public Class FormRes
             Case 0 : ClassMesas.Desk_refresh(flpDesk, G.selectCusGroup, G.IsSelectCusGroup2, G.DeskSearch)
             Case 1 : BtnClickII("refreshOrder")
             Case 3 : LoadOrderList()
-            Case 5 : If Not G.isReportBusy Then ClassReport.loadReportDay(flpReportDay, ComboBox1.Text, DateTimePicker1.Value.Date, "")
+            Case 5 : If Not G.isReportBusy Then loadReportDayList()
         End Select
     End Sub
 

@@ -218,6 +218,7 @@ CREATE TABLE Orders_hitory (
     RequiredDate datetime NULL,
     ShippedDate datetime NULL,
     CustomerID nvarchar(255) NULL,
+    ShipCity nvarchar(255) NULL,
     ShipCustomerID nvarchar(255) NULL,
     FacturaID int NULL,
     SubTotal decimal(19,4) NULL,

@@ -1,13 +1,14 @@
 Imports System.IO
 Imports System.Windows.Forms
 Imports DORVOLIO.Models.Entity
+Imports DORVOLIO.Models.Restaurant
 Imports DORVOLIO.Restaurant
 Imports DORVOLIO.TicketBAI
 
 ''' <summary>
 ''' The report and day-closing jobs (J25–J28, J31–J33) from the program's start. Each test begins on the same
 ''' day: yesterday order 100 (Factura 4, Mesa 3, 30.00 cash), today 101 (Factura 5, Mesa 1, 10.00 cash, VAT
-''' 10 %) and 102 (Factura 6, Mesa 2, 22.00 by card, VAT 21 %), all paid, no table open.
+''' 10 %, invoiced to ACME SL) and 102 (Factura 6, Mesa 2, 22.00 by card, VAT 21 %), all paid, no table open.
 ''' </summary>
 <Collection("Program state"), AnswersEnd>
 Public Class ReportJobsTests
@@ -15,17 +16,19 @@ Public Class ReportJobsTests
 
     Private ReadOnly p As OrderJobsProgram
     Private ReadOnly today As String = Date.Today.ToString("yyyy-MM-dd")
+    ''' <summary>Order 101's invoice data as the invoice panel saves it, and the title the reports give it.</summary>
+    Private Const Acme = "ACME SL:B12345678:Calle Mayor 1:28001:600111222:Madrid", AcmeTitle = "->ACME SL (NIF B12345678)"
 
     Public Sub New(program As OrderJobsProgram)
         p = program
-        For Each t In {"Orders", "[Order Details]", "Orders_hitory", "Orders_hitory_Details", "E_Invoice"}
+        For Each t In {"Orders", "[Order Details]", "Orders_hitory", "Orders_hitory_Details", "E_Invoice", "ResAppOrders"}
             p.Server.Exec("DELETE FROM " & t)
         Next
         Dim yesterday = Date.Today.AddDays(-1).ToString("yyyy-MM-dd")
-        p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, FacturaID, AlbaranID, TaxInclude, OrderDate, RequiredDate, SubTotal, PayMode, Cash, VISA, PayOthers, Vouchers, EInvoiceUUID) VALUES " &
-               $"(100, '3', 'Mesa 3', '已结账', 4, 0, 1, '{yesterday} 21:00', '{yesterday} 21:00', 30, 'Cash', 30, 0, 0, 0, NULL)," &
-               $"(101, '1', 'Mesa 1', '已结账', 5, 0, 1, '{today} 13:00', '{today} 13:00', 10, 'Cash', 10, 0, 0, 0, 'u101')," &
-               $"(102, '2', 'Mesa 2', '已结账', 6, 0, 1, '{today} 14:00', '{today} 14:00', 22, 'VISA', 0, 22, 0, 0, 'u102')")
+        p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, FacturaID, AlbaranID, TaxInclude, OrderDate, RequiredDate, SubTotal, PayMode, Cash, VISA, PayOthers, Vouchers, EInvoiceUUID, txtInvoice) VALUES " &
+               $"(100, '3', 'Mesa 3', '已结账', 4, 0, 1, '{yesterday} 21:00', '{yesterday} 21:00', 30, 'Cash', 30, 0, 0, 0, NULL, NULL)," &
+               $"(101, '1', 'Mesa 1', '已结账', 5, 0, 1, '{today} 13:00', '{today} 13:00', 10, 'Cash', 10, 0, 0, 0, 'u101', '{Acme}')," &
+               $"(102, '2', 'Mesa 2', '已结账', 6, 0, 1, '{today} 14:00', '{today} 14:00', 22, 'VISA', 0, 22, 0, 0, 'u102', NULL)")
         p.Server.Exec("INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Tax) VALUES " &
                "(100, 1, 'A12', 'Paella', 3, 10, 0, 0.1), (101, 1, 'A12', 'Paella', 1, 10, 0, 0.1), (102, 2, 'B1', 'Agua', 2, 11, 0, 0.21)")
         For Each inv In {("u101", 10D, 9.09D, 0.91D, 10D), ("u102", 21D, 18.18D, 3.82D, 22D)}
@@ -74,7 +77,7 @@ Public Class ReportJobsTests
     <Fact>
     Public Sub J25_TheDayReportByDateAndStatusWithItsTotalsAndVat()
         ReportOf(Date.Today)
-        Assert.Equal({"5|Mesa 1|10.00 €|" & today, "6|Mesa 2|22.00 €|" & today}, Shown(p.Form.flpReportDay))
+        Assert.Equal({$"5{AcmeTitle}|Mesa 1|10.00 €|{today}", "6|Mesa 2|22.00 €|" & today}, Shown(p.Form.flpReportDay))
         Dim total = CType(p.Form.DataGridViewSum.DataSource, DataTable).Rows(0)
         Assert.Equal("2|0|32|10|22|0|0", String.Join("|", total.ItemArray))
         Assert.Contains(" 10%    9.09    0.91     10.00", p.Form.LabelIvaDetalis.Text)
@@ -97,7 +100,7 @@ Public Class ReportJobsTests
         Assert.Equal(days, Shown(p.Form.flpReportDay))
         p.Form.btnHistoryByDay.PerformClick()
         p.Form.btnReportMouth.PerformClick()
-        Assert.Equal({"5||10.00 €|" & today, "6||22.00 €|" & today}, Shown(p.Form.flpReportDay))
+        Assert.Equal({$"5{AcmeTitle}|Mesa 1|10.00 €|{today}", "6|Mesa 2|22.00 €|" & today}, Shown(p.Form.flpReportDay))
         BtnClickII(p.Form.flpReportDay.Controls.OfType(Of UcReportDay)().Last().ProductNameLb.Tag.ToString())
         Assert.Equal({"Agua|2|11.00|"}, Shown(p.Form.flpReportDayDetalis))
     End Sub
@@ -113,6 +116,9 @@ Public Class ReportJobsTests
         p.Form.TabControlMain.SelectedIndex = 3
         p.Form.btnOrderListOnPending.PerformClick()
         Assert.Equal({"103|Mesa 4|12.50 €|" & today}, Shown(p.Form.flpOrderList))
+        Startup.fsql.Insert(New ResAppOrders With {.OrderID = 900, .CustomerID = "5", .Status = OrderStatus.服务中, .OrderDate = Date.Today.AddHours(16), .SubTotal = 8}).ExecuteAffrows()
+        p.Form.btnOrderListOnlyApp.PerformClick()
+        Assert.Equal({"900||8.00 €|" & today}, Shown(p.Form.flpOrderList))
     End Sub
 
     <Fact>
@@ -128,7 +134,7 @@ Public Class ReportJobsTests
         Assert.Equal({"4", ""}, {p.Server.Row("SELECT count(*) FROM Orders"), p.Server.Row("SELECT OrderID FROM Orders_hitory")})
         p.Server.Exec("DELETE FROM Orders WHERE OrderID = 103")
         CloseDay()
-        Assert.Equal("4|4|30.0000;5|5|10.0000;6|6|22.0000", p.Server.Row("SELECT OrderID, FacturaID, SubTotal FROM Orders_hitory ORDER BY OrderID"))
+        Assert.Equal($"4|4|30.0000|Mesa 3|;5|5|10.0000|Mesa 1|{Acme};6|6|22.0000|Mesa 2|", p.Server.Row("SELECT OrderID, FacturaID, SubTotal, ShipCity, txtInvoice FROM Orders_hitory ORDER BY OrderID"))
         Assert.Equal("4|Paella|3|10.0000;5|Paella|1|10.0000;6|Agua|2|11.0000", p.Server.Row("SELECT OrderID, ProductName, Quantity, UnitPrice FROM Orders_hitory_Details ORDER BY OrderID"))
         Assert.Equal({"6|0|102|", ""}, {p.Server.Row("SELECT FacturaID, AlbaranID, OrderID, Status FROM Orders"), p.Server.Row("SELECT * FROM [Order Details]")})
         Assert.Equal("103", p.OpenTable("Mesa 5"))
@@ -156,7 +162,7 @@ Public Class ReportJobsTests
         Assert.Equal("日报表.xlsx 导出到桌面成功", messages.First())
         Dim rows = MiniExcelLibs.MiniExcel.Query(Path.Combine(desktop, "日报表.xlsx"), True).Cast(Of IDictionary(Of String, Object))().ToList()
         Assert.Equal({"Date", "Title", "Factura", "Mesa", "SubTotal", "Cash", "VISA", "PayOthers", "Vouchers"}, rows(0).Keys.ToArray())
-        Assert.Equal({"5|Mesa 1|10", "6|Mesa 2|22", "|TOTAL|32"}, rows.Select(Function(r) $"{r("Factura")}|{r("Mesa")}|{r("SubTotal")}").ToArray())
+        Assert.Equal({$"{AcmeTitle}|5|Mesa 1|10", "|6|Mesa 2|22", "||TOTAL|32"}, rows.Select(Function(r) $"{r("Title")}|{r("Factura")}|{r("Mesa")}|{r("SubTotal")}").ToArray())
     End Sub
 
     <Fact>

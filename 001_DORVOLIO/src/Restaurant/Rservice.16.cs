@@ -97,12 +97,16 @@ namespace DORVOLIO.Restaurant
         /// reused by position and UcOrderCtrl.SetItem shows those of the category chosen.</summary>
         public List<ResOrdersMenu> OrdersMenu(int? orderID, int? categoryID, string SearchText = null) => GetOrdersMenu(orderID, categoryID, SearchText, true);
 
-        /// <summary>Today's report (OrderDateStart, default today; by month with IsReportMounth) from Orders, one ticket a row.</summary>
+        /// <summary>Today's report (OrderDateStart, default today; by month with IsReportMounth) from Orders, one ticket a row;
+        /// with IsOrderListOnlyApp from the app's orders (ResAppOrders) alone.</summary>
         public List<ResReport> LoadReportDay(out List<string> uUIDs, ReportOptions o)
         {
             var (start, end) = ReportRange(o);
             var status = o.Status;
-            var list = fsql.Select<ResOrders>()
+            var list = o.IsOrderListOnlyApp
+                ? fsql.Select<ResAppOrders>().Where(a => a.OrderDate >= start && a.OrderDate < end).WhereIf(status != null, a => a.Status == status)
+                    .OrderBy(a => a.OrderDate).ToList(a => new ResReport { TicketCount = 1 })
+                : fsql.Select<ResOrders>()
                 .Where(a => a.OrderDate >= start && a.OrderDate < end)
                 .WhereIf(status != null, a => a.Status == status)
                 .OrderBy(a => a.OrderDate)

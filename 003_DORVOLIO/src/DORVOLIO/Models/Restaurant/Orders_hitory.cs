@@ -56,6 +56,18 @@ public class Orders_hitory :DataTableBase
     }
 
     private string _CustomerID;
+
+    /// <summary>The table's name, as the day's order (Orders.ShipCity) had it.</summary>
+    [AutoGenerateColumn(Visible = false)]
+    [JsonProperty]
+    [Column(StringLength = 255)]
+    public string ShipCity
+    {
+        set => SetProperty(ref _ShipCity, value);
+        get => _ShipCity;
+    }
+
+    private string _ShipCity;
      
     [DisplayName("发票")]
     [JsonProperty]

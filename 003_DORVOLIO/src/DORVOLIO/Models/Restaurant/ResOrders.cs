@@ -90,6 +90,10 @@ public class ResOrders : ResOrdersLite
     [JsonProperty, Column(DbType = "decimal(19,4)")]
     public decimal? Vouchers { get => vouchers; set => SetProperty(ref vouchers, value); }
 
+    /// <summary>The invoice's customer as the invoice panel saves it, "name:NIF:address:postcode:phone:city".</summary>
+    [JsonProperty, Column(StringLength = 150)]
+    public string txtInvoice { get => _txtInvoice; set => SetProperty(ref _txtInvoice, value); }
+
     [JsonProperty, Column(StringLength = -1)]
     public string Remark { get => remark; set => SetProperty(ref remark, value); }
 
@@ -131,7 +135,7 @@ public class ResOrders : ResOrdersLite
     public string InvoiceTempFilePath { get => invoiceTempFilePath; set => SetProperty(ref invoiceTempFilePath, value); }
 
     int orderID;
-    string customerID, customerName, payMode, paymentType, remark, shipCity, shipCustomerID, shipType, invoiceLabel;
+    string customerID, customerName, payMode, paymentType, _txtInvoice, remark, shipCity, shipCustomerID, shipType, invoiceLabel;
     string eInvoiceUUID, eInvoiceNote, eInvoiceNumber, mentions, invoiceLang, printLang, invoiceFilePath, invoiceTempFilePath;
     ResCustomersLite customers;
     int? albaranID, body, printTimes;
