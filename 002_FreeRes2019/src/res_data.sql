@@ -277,17 +277,18 @@ INSERT INTO configWeb (keyname, kevalue, Descr) VALUES ('Printer', '', '小票�
 
 -- The settings rows that the program reads and that no upgrade step inserts, as Rservice.AddBool / AddInt and the
 -- PrintStr* rows of ClassUpdateDB write them: switches off (KeyType 2), numbers at the value the code falls back to
--- (KeyType 1; empty where that is 0, which the upgrade would turn into a switch), texts and addresses empty, labels
--- with their label text (KeyType 0); Descr as ConfigKey describes it.
+-- (KeyType 1), texts and addresses empty, labels with their label text (KeyType 0); Descr as ConfigKey describes it.
+-- The two numbers whose fallback is 0 ship empty as texts: the upgrade makes a row of '0' a switch, and the settings
+-- page holds an empty number row until a number is typed; the first read (GetConfigInt) rewrites each as a number.
 INSERT INTO configWeb (keyname, kevalue, Descr, KeyType) VALUES ('AdminPW', '', 'Admin PW', 0), ('SiteName', '', 'Site Name', 0),
-    ('公司名称', '', '公司名称', 0), ('NIF', '', 'NIF', 0), ('TicketBAI', '', 'Ticket BAI', 0), ('TicketBAI_Serie', '', 'Ticket BAI Serie', 1),
+    ('公司名称', '', '公司名称', 0), ('NIF', '', 'NIF', 0), ('TicketBAI', '', 'Ticket BAI', 0), ('TicketBAI_Serie', '', 'Ticket BAI Serie', 0),
     ('ticketbaiApi', '', 'ticketbai Api', 0), ('ticketbaiApiKey', '', 'ticketbai Api Key', 0), ('银豹云打印机序列号', '', '银豹云打印机序列号', 0),
     ('Date', 'dd/MM/yyyy HH:mm:ss', 'Date', 0), ('DateTimePrint', 'Fecha: ', 'Date Time Print', 0), ('Bill', 'Factura : ', 'Bill', 0),
     ('Invoice', 'Factura : ', 'Invoice', 0), ('DocumentNo', 'TICKET : ', 'Document No', 0), ('qty', 'Can', 'qty', 0),
     ('Name', 'Descripcion', 'Name', 0), ('Price', 'Pre', 'Price', 0), ('Total', 'Total', 'Total', 0), ('Subtotal', 'Suma', 'Subtotal', 0),
     ('Discounts', 'DTO       -', 'Discounts', 0), ('ToPay', 'TOTAL     ', 'To Pay', 0), ('CFG_RP_Mesa1', 'Mesa : ', 'CFG RP Mesa1', 0),
     ('CFG_RP_Tel', 'Tel: ', 'CFG RP Tel', 0), ('CFG_Shop_name', '', 'CFG Shop name', 0), ('CFG_Payment_service', '', 'CFG Payment service', 0),
-    ('CFG_Ticket_thanks', '', 'CFG Ticket thanks', 0), ('CFG_Ticket_footer', '', 'CFG Ticket footer', 0), ('CFG_TicketAmt', '', 'CFG Ticket Amt', 1),
+    ('CFG_Ticket_thanks', '', 'CFG Ticket thanks', 0), ('CFG_Ticket_footer', '', 'CFG Ticket footer', 0), ('CFG_TicketAmt', '', 'CFG Ticket Amt', 0),
     ('KeyBoardHeight', '500', 'Key Board Height', 1), ('OrderCtrlWidth', '100', 'Order Ctrl Width', 1),
     ('OrderDetalisListWidth', '240', 'Order Detalis List Width', 1), ('IvaPercentageDefault', '10', 'Iva Percentage Default', 1),
     ('APP_ReportIVA', '10', 'APP Report IVA', 1), ('ShowOrderLeftNumPad', 'false', 'Show Order Left Num Pad', 2),
