@@ -81,7 +81,7 @@ Partial Public Class FormRes
     Private Async Sub init6Config()
         ' Each printer combo lists the printers configWeb holds, so one can be chosen for another role.
         Dim printers = {"Printer", "PrinterCook", "PrinterCookII", "PrinterBar", "PrinterInvoice", "PrinterA0", "PrinterA1", "PrinterA2", "PrinterA3", "PrinterA4", "PrinterA5"}.
-            Select(Function(k) DORVOLIO.StringAndNumberExtensions.Decrypt(service.GetConfig(k))).Where(Function(p) p <> "").Distinct().ToArray()
+            Select(Function(k) service.GetConfig(k)).Where(Function(p) p <> "").Distinct().ToArray()
         For Each cb In {PrinterDirectPrint, cbPrinterCook, cbPrinterCookII, cbPrinterBar, cbPrinterInvoice, cbPrnA0, cbPrnA1, cbPrnA2, cbPrnA3, cbPrnA4, cbPrnA5}
             cb.Items.Clear()
             cb.Items.AddRange(printers)

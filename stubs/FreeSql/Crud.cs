@@ -8,7 +8,6 @@ using System.Linq.Expressions;
 using System.Reflection;
 using System.Threading;
 using System.Threading.Tasks;
-using FreeSql.Aop;
 using LinqToDB;
 using LinqToDB.Data;
 using LinqToDB.Linq;
@@ -29,7 +28,7 @@ namespace FreeSql
         public int ExecuteAffrows()
         {
             using (var db = _f.Db())
-                return _data.Sum(e => { Audit(_f, e, AuditValueType.Insert); return db.Insert(e, tableName: _table); });
+                return _data.Sum(e => db.Insert(e, tableName: _table));
         }
         public Task<int> ExecuteAffrowsAsync(CancellationToken cancellationToken = default) => Task.Run(() => ExecuteAffrows());
         /// <summary>Inserts the rows and returns the identity value of the last one.</summary>
@@ -41,7 +40,6 @@ namespace FreeSql
         }
         internal long InsertOne(T1 e, bool writeBack)
         {
-            Audit(_f, e, AuditValueType.Insert);
             var idCol = _f.Map.Columns(typeof(T1)).FirstOrDefault(c => c.Attr.IsIdentity);
             using (var db = _f.Db())
             {
@@ -54,23 +52,10 @@ namespace FreeSql
         /// <summary>All rows in multi-row INSERT statements.</summary>
         public void ExecuteSqlBulkCopy()
         {
-            _data.ForEach(e => Audit(_f, e, AuditValueType.Insert));
             using (var db = _f.Db())
                 db.BulkCopy(new BulkCopyOptions().WithBulkCopyType(BulkCopyType.MultipleRows).WithTableName(_table), _data);
         }
         public Task ExecuteSqlBulkCopyAsync() => Task.Run(() => ExecuteSqlBulkCopy());
-
-        internal static void Audit(IFreeSql f, object e, AuditValueType type)
-        {
-            if (!f.Aop.HasAudit) return;
-            var args = new AuditValueEventArgs { AuditValueType = type };
-            foreach (var c in f.Map.Columns(e.GetType()))
-            {
-                args.Property = c.Prop; args.Init(c.Prop.GetValue(e));
-                f.Aop.OnAudit(f, args);
-                if (args.ValueIsChanged) c.Prop.SetValue(e, args.Value);
-            }
-        }
     }
 
     public class IUpdate<T1> where T1 : class
@@ -105,11 +90,7 @@ namespace FreeSql
             using (var db = _f.Db())
             {
                 if (_source.Count > 0)
-                    return _source.Sum(e =>
-                    {
-                        IInsert<T1>.Audit(_f, e, AuditValueType.Update);
-                        return db.Update(e, (x, c) => !_ignore.Contains(c.MemberName) && (_only == null || _only.Contains(c.MemberName)));
-                    });
+                    return _source.Sum(e => db.Update(e, (x, c) => !_ignore.Contains(c.MemberName) && (_only == null || _only.Contains(c.MemberName))));
                 if (_where.Count == 0 || _sets.Count == 0) return 0;
                 IQueryable<T1> q = db.GetTable<T1>();
                 foreach (var w in _where) q = q.Where(w);

@@ -1,10 +1,7 @@
 // Stand-in for the Densen.DataAcces library (the maker's own library, not served anywhere): FsqlCloud, which
-// hands out one IFreeSql per connection string, and the FsqlCloudExtensions Aop handlers that
-// Startup.getfsql subscribes. The library's handlers are not in the checkout and nothing in the program
-// reads an effect of them, so here they leave every value as it is.
+// hands out one IFreeSql per connection string.
 using System.Collections.Concurrent;
 using FreeSql;
-using FreeSql.Aop;
 
 namespace Densen.DataAcces
 {
@@ -21,15 +18,3 @@ namespace Densen.DataAcces
         });
     }
 }
-
-namespace Densen.DataAcces.NewFolder
-{
-    public static class FsqlCloudExtensions
-    {
-        public static void AuditValue(object sender, AuditValueEventArgs e) { }
-        public static void ConfigEntityProperty(object sender, ConfigEntityPropertyEventArgs e) { }
-    }
-}
-
-// Imported by two service files, which use nothing from it (a namespace exists only with a type in it).
-namespace Densen.Extension { static class Ns { } }

@@ -41,24 +41,6 @@ namespace FreeSql
             public CommandBeforeEventArgs(DbCommand command) { Command = command; }
             public DbCommand Command { get; }
         }
-        public enum AuditValueType { Insert, Update }
-        /// <summary>Raised for every column value of an entity being inserted or updated; Value may be replaced.</summary>
-        public class AuditValueEventArgs : EventArgs
-        {
-            public AuditValueType AuditValueType { get; set; }
-            public PropertyInfo Property { get; set; }
-            public object Value { get => _value; set { _value = value; ValueIsChanged = true; } }
-            object _value;
-            internal bool ValueIsChanged;
-            internal void Init(object v) { _value = v; ValueIsChanged = false; }
-        }
-        /// <summary>Raised once for every mapped property when an entity's mapping is first built; ModifyResult may be changed.</summary>
-        public class ConfigEntityPropertyEventArgs : EventArgs
-        {
-            public Type EntityType { get; set; }
-            public PropertyInfo Property { get; set; }
-            public DataAnnotations.ColumnAttribute ModifyResult { get; set; }
-        }
     }
 
     namespace SqlServer { public class SqlServerProvider<TMark> { } }
@@ -100,12 +82,7 @@ namespace FreeSql
     public class IAop
     {
         public event EventHandler<CommandBeforeEventArgs> CommandBefore;
-        public event EventHandler<AuditValueEventArgs> AuditValue;
-        public event EventHandler<ConfigEntityPropertyEventArgs> ConfigEntityProperty;
         internal void OnCommand(object s, CommandBeforeEventArgs e) => CommandBefore?.Invoke(s, e);
-        internal bool HasAudit => AuditValue != null;
-        internal void OnAudit(object s, AuditValueEventArgs e) => AuditValue?.Invoke(s, e);
-        internal void OnConfig(object s, ConfigEntityPropertyEventArgs e) => ConfigEntityProperty?.Invoke(s, e);
     }
 
     public class IAdo

@@ -70,9 +70,6 @@ namespace FreeSql
                          .OrderBy(p => Depth(p.DeclaringType)))
             {
                 var a = p.GetCustomAttribute<ColumnAttribute>() ?? new ColumnAttribute();
-                var e = new Aop.ConfigEntityPropertyEventArgs { EntityType = t, Property = p, ModifyResult = a };
-                _f.Aop.OnConfig(_f, e);
-                a = e.ModifyResult;
                 if (a.IsIgnore || p.GetCustomAttribute<NavigateAttribute>() != null) continue;
                 var kind = ColKind.Plain;
                 if (p.GetCustomAttribute<JsonMapAttribute>() != null) { if (!_f.JsonMap) continue; kind = ColKind.Json; }

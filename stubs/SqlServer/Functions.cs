@@ -99,7 +99,6 @@ static class Fn
             null or DBNull => null, byte[] b => (object)(long)b.Length, string s => 2L * s.Length, long => 4L, _ => 8L
         }, true);
         c.CreateFunction("getdate", () => DtStr(DateTime.Now));
-        c.CreateFunction("getutcdate", () => DtStr(DateTime.UtcNow));
         c.CreateFunction("db_name", () => db);
         c.CreateFunction("newid", () => Guid.NewGuid().ToString().ToUpperInvariant());
         c.CreateFunction("tsql_add", (object a, object b) => Add(a, b), true);
@@ -115,10 +114,6 @@ static class Fn
             return (object)(long)(s.IndexOf(Str(a[0]), start, StringComparison.OrdinalIgnoreCase) + 1);
         }, true);
         c.CreateFunction("isnumeric", (object a) => Num(a, out _) ? 1L : 0L, true);
-        c.CreateFunction("tsql_ceiling", (double a) => Math.Ceiling(a), true);
-        c.CreateFunction("tsql_power", (double a, double b) => Math.Pow(a, b), true);
-        c.CreateFunction("tsql_log", (double a) => Math.Log(a), true);
-        c.CreateFunction("square", (double a) => a * a, true);
         c.CreateFunction("year", (object a) => ParseDt(a) is DateTime d ? d.Year : (object)null, true);
         c.CreateFunction("month", (object a) => ParseDt(a) is DateTime d ? d.Month : (object)null, true);
         c.CreateFunction("day", (object a) => ParseDt(a) is DateTime d ? d.Day : (object)null, true);

@@ -29,8 +29,7 @@ sealed class Rewriter
             if (x.K == K.Param && x.S.StartsWith("@@"))
             {
                 var u = x.S.ToUpperInvariant();
-                r.Add(u == "@@IDENTITY" ? R("last_insert_rowid()") : u == "@@ROWCOUNT" ? R("changes()") : u == "@@VERSION" ? new Tok(K.Str, "Microsoft SQL Server 2019 (stand-in)") : R("0"));
-                continue;
+                if (u == "@@IDENTITY" || u == "@@ROWCOUNT") { r.Add(R(u == "@@IDENTITY" ? "last_insert_rowid()" : "changes()")); continue; }
             }
             r.Add(x);
         }
@@ -310,9 +309,9 @@ sealed class Rewriter
     static readonly Dictionary<string, string> Rename = new(StringComparer.OrdinalIgnoreCase)
     {
         ["ISNULL"] = "ifnull", ["GETDATE"] = "getdate", ["SYSDATETIME"] = "getdate", ["CURRENT_TIMESTAMP"] = "getdate",
-        ["GETUTCDATE"] = "getutcdate", ["SYSUTCDATETIME"] = "getutcdate", ["SCOPE_IDENTITY"] = "last_insert_rowid",
+        ["SCOPE_IDENTITY"] = "last_insert_rowid",
         ["JSON_VALUE"] = "json_extract", ["LEFT"] = "tsql_left", ["RIGHT"] = "tsql_right", ["SUBSTRING"] = "substr",
-        ["COUNT_BIG"] = "count", ["CEILING"] = "tsql_ceiling", ["POWER"] = "tsql_power", ["LOG"] = "tsql_log",
+        ["COUNT_BIG"] = "count",
     };
 
     string Func(Tok f, List<Tok> t, int a, int b)

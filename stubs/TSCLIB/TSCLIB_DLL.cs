@@ -1,6 +1,6 @@
 // Plain stand-in for the TSC label printer (WindowsFormsPrint.TSCLIB_DLL over the Windows-only TSCLIB.dll), a device.
 // Only the member the VB app calls: printBarCode. Each label goes as one tab-separated line
-// (name, barcode, price, quantity, remark) to tsc_labels.txt in the folder named by the environment variable
+// (printer, empty for the default one, then name, barcode, price, quantity, remark) to tsc_labels.txt in the folder named by the environment variable
 // TSCLIB_OUT, or in the temporary folder.
 using System;
 using System.IO;

@@ -4,7 +4,7 @@
 // registers in memory (and in the --data JSON file when given), and answers the JSON shapes the
 // DORVOLIO.TicketBAI types read. Every answer is HTTP 200 with ErrorCodigo (0 = done) and
 // ErrorDescripcion. The issuer's API key (titular.codigo) is the account: numbering, look-ups and
-// reports are per key; --key K1,K2 limits the keys accepted (by default any non-empty key).
+// reports are per key (any non-empty key).
 // Registrations are not sent to any tax office, so they carry entorno "Prueba".
 using System.Globalization;
 using System.Net;
@@ -16,12 +16,10 @@ using System.Text.Json.Nodes;
 
 int port = 5244;
 string dataFile = null;
-var keys = new HashSet<string>();
 for (int i = 0; i + 1 < args.Length; i += 2)
 {
     if (args[i] == "--port") port = int.Parse(args[i + 1]);
     else if (args[i] == "--data") dataFile = args[i + 1];
-    else if (args[i] == "--key") keys.UnionWith(args[i + 1].Split(',', StringSplitOptions.RemoveEmptyEntries));
 }
 var ci = CultureInfo.InvariantCulture;
 var json = new JsonSerializerOptions { IncludeFields = true, Encoder = JavaScriptEncoder.UnsafeRelaxedJsonEscaping };
@@ -96,7 +94,6 @@ object Alta(JsonObject r)
     if (r["detalles"] is not JsonArray ds || ds.Count == 0) throw new Fail(8, "Factura sin líneas (detalles)");
 
     bool conIva = I(f?["detalles_con_iva"]) == 1;
-    bool re = !simpl && I(dest?["re"]) == 1;
     var lineas = ds.Select(d =>
     {
         var l = new Linea
@@ -109,15 +106,14 @@ object Alta(JsonObject r)
         if (l.iva_tipo < 0 || l.iva_tipo > 100) throw new Fail(8, $"Tipo de IVA no válido: {l.iva_tipo}");
         return l;
     }).ToList();
-    // Totals by VAT rate. Amounts include VAT (and the equivalence surcharge) when detalles_con_iva is 1.
+    // Totals by VAT rate. Amounts include VAT when detalles_con_iva is 1.
     var ivas = lineas.GroupBy(l => l.iva_tipo).OrderBy(g => g.Key).Select(g =>
     {
-        decimal rate = g.Key, tipoRe = re ? Recargo(rate) : 0, sum = g.Sum(l => l.importe_total);
-        var v = new Iva { tipo_iva = rate, tipo_re = tipoRe };
-        v.@base = conIva ? Math.Round(sum / (1 + (rate + tipoRe) / 100), 2) : sum;
-        v.cuota_re = Math.Round(v.@base * tipoRe / 100, 2);
-        v.cuota_iva = conIva ? sum - v.@base - v.cuota_re : Math.Round(v.@base * rate / 100, 2);
-        v.total = v.@base + v.cuota_iva + v.cuota_re;
+        decimal rate = g.Key, sum = g.Sum(l => l.importe_total);
+        var v = new Iva { tipo_iva = rate };
+        v.@base = conIva ? Math.Round(sum / (1 + rate / 100), 2) : sum;
+        v.cuota_iva = conIva ? sum - v.@base : Math.Round(v.@base * rate / 100, 2);
+        v.total = v.@base + v.cuota_iva;
         return v;
     }).ToList();
 
@@ -241,7 +237,7 @@ object Rejecting(JsonObject r, Func<JsonObject, object> op)
 (string nif, string codigo) Titular(JsonObject r)
 {
     string nif = S(r["titular"]?["nif"]), codigo = S(r["titular"]?["codigo"]);
-    if (string.IsNullOrWhiteSpace(codigo) || keys.Count > 0 && !keys.Contains(codigo))
+    if (string.IsNullOrWhiteSpace(codigo))
         throw new Fail(2, "Autenticación fallida: código (API key) del titular desconocido");
     if (string.IsNullOrWhiteSpace(nif)) throw new Fail(3, "Falta el NIF del titular");
     return (nif, codigo);
@@ -282,7 +278,6 @@ static decimal D(JsonNode n) => n is not JsonValue v ? 0 : v.TryGetValue<decimal
 static int I(JsonNode n) => (int)D(n);
 
 // Equivalence surcharge rate for a VAT rate.
-static decimal Recargo(decimal iva) => iva switch { 21 => 5.2m, 10 => 1.4m, 5 => 0.62m, 4 => 0.5m, _ => 0 };
 
 static string Crc8(string s)
 {

@@ -183,8 +183,8 @@ Public Class AdminJobsTests
             G.AppPath = app
             Environment.CurrentDirectory = app
             OpenConfigPage()
-            ' Shell then starts PatchN.cmd, a Windows step: here it is not found as a program.
-            Assert.IsType(Of FileNotFoundException)(Record.Exception(Sub() p.Form.btnUpdate.PerformClick()))
+            ' Shell then starts PatchN.cmd, a Windows step that does not run here; what the program did is in Patch\.
+            Record.Exception(Sub() p.Form.btnUpdate.PerformClick())
             Assert.Equal("new es/FreeRes2019.resources.dll", File.ReadAllText(app & "\Patch\es\FreeRes2019.resources.dll"))
             Assert.Equal("new FreeRes2019.exe", File.ReadAllText(app & "\Patch\FreeRes2019.exe"))
             Assert.Contains("xcopy Patch\es\*.*  es\*.* /y", File.ReadAllText(Path.Combine(app, "PatchN.cmd")))

@@ -1,7 +1,6 @@
 using DORVOLIO.EnumsRes;
 using DORVOLIO.Models.Restaurant;
 using Densen.DataAcces;
-using Densen.DataAcces.NewFolder;
 using FreeSql;
 using Microsoft.Win32;
 using Newtonsoft.Json;
@@ -102,8 +101,6 @@ namespace DORVOLIO.Restaurant
             // Every command gets a 300 second timeout, overriding the 30 second connect timeout
             // for long queries.
             fs.Aop.CommandBefore += (_, e) => { e.Command.CommandTimeout = 300; };
-            fs.Aop.AuditValue += FsqlCloudExtensions.AuditValue;
-            fs.Aop.ConfigEntityProperty += FsqlCloudExtensions.ConfigEntityProperty;
 
             return fs;
         }

@@ -2,7 +2,6 @@ using DORVOLIO.Models;
 using DORVOLIO.Models.Restaurant;
 using DORVOLIO.Services;
 using DORVOLIO.TicketBAI;
-using Densen.Extension;
 using FreeSql;
 using Newtonsoft.Json;
 using System;

@@ -1,6 +1,5 @@
 using DORVOLIO.Models;
 using DORVOLIO.Models.Restaurant;
-using Densen.Extension;
 using FreeSql.Internal.CommonProvider;
 using Newtonsoft.Json;
 using Newtonsoft.Json.Linq;

@@ -202,9 +202,9 @@ namespace DORVOLIO.API
         }
 
         /// <summary>
-        /// Sends data (GET: none) with the content type. A token is sent in the header tokenName
-        /// and as "Authorization: scheme token". A non-success answer throws unless
-        /// returnErrorBody; log writes request and answer to the console.
+        /// Sends data (GET: none) with the content type. A non-success answer throws unless
+        /// returnErrorBody; log writes request and answer to the console. The callers pass no token,
+        /// no accept header and no JSON check, so those parameters add nothing.
         /// </summary>
         public async Task<string> fetch(string url, string data = null, string method = "GET", string contentType = "application/json",
             string tokenName = null, string token = null, string scheme = "Bearer", string accept = null,
@@ -212,12 +212,6 @@ namespace DORVOLIO.API
         {
             using (var request = new HttpRequestMessage(new HttpMethod(method ?? "GET"), url))
             {
-                if (!string.IsNullOrEmpty(token))
-                {
-                    if (!string.IsNullOrEmpty(tokenName)) request.Headers.TryAddWithoutValidation(tokenName, token);
-                    request.Headers.Authorization = new AuthenticationHeaderValue(string.IsNullOrEmpty(scheme) ? "Bearer" : scheme, token);
-                }
-                if (!string.IsNullOrEmpty(accept)) request.Headers.TryAddWithoutValidation("Accept", accept);
                 if (data != null && !string.Equals(method, "GET", StringComparison.OrdinalIgnoreCase))
                     request.Content = new StringContent(data, Encoding.UTF8, string.IsNullOrEmpty(contentType) ? "application/json" : contentType);
                 if (log) Console.WriteLine($"{method} {url} {data}");
@@ -227,8 +221,6 @@ namespace DORVOLIO.API
                     if (log) Console.WriteLine($"{(int)response.StatusCode} {body}");
                     if (!response.IsSuccessStatusCode && !returnErrorBody)
                         throw new HttpRequestException($"{(int)response.StatusCode} {response.ReasonPhrase}: {body}");
-                    if (ensureJson && !string.IsNullOrEmpty(body) && !body.TrimStart().StartsWith("{") && !body.TrimStart().StartsWith("["))
-                        throw new HttpRequestException("no JSON: " + body);
                     return body;
                 }
             }
