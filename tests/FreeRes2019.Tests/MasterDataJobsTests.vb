@@ -186,12 +186,12 @@ Public Class MasterDataJobsTests
             group.btnSave.PerformClick()
             group.CusGroupName.Text = "Patio"
             group.btnSave.PerformClick()
-            Assert.Equal("Patio", server.Scalar("SELECT CusGroupname FROM CusGroupName WHERE CusGroupID = " & group.CusGroupNameID))
+            Assert.Equal({"Patio"}, server.Rows("SELECT CusGroupname FROM CusGroupName WHERE CusGroupname IN ('Terraza', 'Patio')"))
             group.btnSave.PerformClick()
             group.CheckBoxDel.Checked = True
             ConfirmNextDialog()
             group.btnSave.PerformClick()
-            Assert.Null(server.Scalar("SELECT CusGroupID FROM CusGroupName WHERE CusGroupID = " & group.CusGroupNameID))
+            Assert.Empty(server.Rows("SELECT CusGroupID FROM CusGroupName WHERE CusGroupname = 'Patio'"))
             form.Close()
         End Using
     End Sub
