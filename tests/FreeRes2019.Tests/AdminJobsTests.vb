@@ -9,7 +9,7 @@ Public NotInheritable Class AdminJobsProgram
     Public Sub New()
         MyBase.New(Sub(p)
                        For i = 1 To 3
-                           p.Server.Exec($"INSERT INTO Customers (CustomerID, CompanyName, CusGroup) VALUES ('{i}','Mesa {i}',1)")
+                           p.Server.Exec("INSERT INTO Customers (CustomerID, CompanyName, CusGroup) VALUES (@p0,@p1,1)", i, $"Mesa {i}")
                        Next
                        p.Server.Exec("UPDATE configWeb SET kevalue = '1234' WHERE keyname = 'AdminPW'")
                        p.Server.Exec("UPDATE configWeb SET kevalue = 'True' WHERE keyname = 'FreekeyTimer'")

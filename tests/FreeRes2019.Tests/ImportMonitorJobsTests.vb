@@ -103,7 +103,7 @@ INSERT INTO dalsavextaurant.menu VALUES ('A12','Paella','Haixianfan',0,12.5,14,1
         Assert.Equal({"Mesa 7 X 1", "Mesa 8 X 1"}, tables.Select(Function(t) t.ProductNameTb.Text & t.ProductName2.Text).OrderBy(Function(s) s))
         Dim click = GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         click.Invoke(tables.First(Function(t) t.ProductNameTb.Text = "Mesa 7"), {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
-        Assert.Equal({$"{one}|", $"{two}|Cook"}, p.Server.Rows($"SELECT OrderID, Action FROM [Order Details] WHERE OrderID IN ({one},{two}) ORDER BY OrderID"))
+        Assert.Equal({$"{one}|", $"{two}|Cook"}, p.Server.Rows("SELECT OrderID, Action FROM [Order Details] WHERE OrderID IN (@p0,@p1) ORDER BY OrderID", one, two))
         Assert.True(OrderJobsProgram.WaitFor(Function() shown(monitor.flpOrderDetalis).SequenceEqual({"Paella 1"})))
     End Sub
 End Class

@@ -22,7 +22,7 @@ Public Class PrintingJobsTests
                 service.SetConfig(ConfigKey.PrintEnable, "1")
                 G.CFG_Printer = Nothing
                 server.Exec("INSERT INTO Customers (CustomerID, CompanyName) VALUES ('1', 'Mesa 1')")
-                server.Exec($"INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, TaxInclude, OrderDate, RequiredDate) VALUES (1001, '1', 'Mesa 1', '服务中', 1, '{Date.Today:yyyy-MM-dd}', '{Date.Today:yyyy-MM-dd}')")
+                server.Exec("INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, TaxInclude, OrderDate, RequiredDate) VALUES (1001, '1', 'Mesa 1', '服务中', 1, @p0, @p0)", Date.Today.ToString("yyyy-MM-dd"))
                 server.Exec("INSERT INTO Categories (CategoryName, PrintCookTicket, Visible) VALUES ('Platos', 0, 1), ('Cocina', 1, 1)")
                 server.Exec("INSERT INTO Products (UserCode, ProductName, UnitPrice, CategoryID) VALUES ('A1', 'Arroz', 3.5, 1), ('P1', 'Pollo', 5, 2)")
                 If withLines Then

@@ -26,9 +26,10 @@ Public Class ReportJobsTests
         Next
         Dim yesterday = Date.Today.AddDays(-1).ToString("yyyy-MM-dd")
         p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, FacturaID, AlbaranID, TaxInclude, OrderDate, RequiredDate, SubTotal, PayMode, Cash, VISA, PayOthers, Vouchers, EInvoiceUUID, txtInvoice) VALUES " &
-               $"(100, '3', 'Mesa 3', '已结账', 4, 0, 1, '{yesterday} 21:00', '{yesterday} 21:00', 30, 'Cash', 30, 0, 0, 0, NULL, NULL)," &
-               $"(101, '1', 'Mesa 1', '已结账', 5, 0, 1, '{today} 13:00', '{today} 13:00', 10, 'Cash', 10, 0, 0, 0, 'u101', '{Acme}')," &
-               $"(102, '2', 'Mesa 2', '已结账', 6, 0, 1, '{today} 14:00', '{today} 14:00', 22, 'VISA', 0, 22, 0, 0, 'u102', NULL)")
+               "(100, '3', 'Mesa 3', '已结账', 4, 0, 1, @p0, @p0, 30, 'Cash', 30, 0, 0, 0, NULL, NULL)," &
+               "(101, '1', 'Mesa 1', '已结账', 5, 0, 1, @p1, @p1, 10, 'Cash', 10, 0, 0, 0, 'u101', @p3)," &
+               "(102, '2', 'Mesa 2', '已结账', 6, 0, 1, @p2, @p2, 22, 'VISA', 0, 22, 0, 0, 'u102', NULL)",
+               $"{yesterday} 21:00", $"{today} 13:00", $"{today} 14:00", Acme)
         p.Server.Exec("INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Tax) VALUES " &
                "(100, 1, 'A12', 'Paella', 3, 10, 0, 0.1), (101, 1, 'A12', 'Paella', 1, 10, 0, 0.1), (102, 2, 'B1', 'Agua', 2, 11, 0, 0.21)")
         For Each inv In {("u101", 10D, 9.09D, 0.91D, 10D), ("u102", 21D, 18.18D, 3.82D, 22D)}
@@ -112,7 +113,7 @@ Public Class ReportJobsTests
         BtnClickII(row.ProductNameLb.Tag.ToString())
         Assert.Equal("102", G.Global_RePrintOrderID)
         Assert.Equal({"Agua|2|11.00|"}, Shown(p.Form.flpReportDayDetalis))
-        p.Server.Exec($"INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, OrderDate, SubTotal) VALUES (103, '4', 'Mesa 4', '服务中', '{today} 15:00', 12.5)")
+        p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, OrderDate, SubTotal) VALUES (103, '4', 'Mesa 4', '服务中', @p0, 12.5)", $"{today} 15:00")
         p.Form.TabControlMain.SelectedIndex = 3
         p.Form.btnOrderListOnPending.PerformClick()
         Assert.Equal({"103|Mesa 4|12.50 €|" & today}, Shown(p.Form.flpOrderList))
@@ -123,7 +124,7 @@ Public Class ReportJobsTests
 
     <Fact>
     Public Sub J28_ClosingTheDayMovesThePaidOrdersToTheHistoryAndKeepsTheNumbers()
-        p.Server.Exec($"INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, OrderDate) VALUES (103, '4', 'Mesa 4', '服务中', '{today} 15:00')")
+        p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, OrderDate) VALUES (103, '4', 'Mesa 4', '服务中', @p0)", $"{today} 15:00")
         Dim refusal = ""
         OrderJobsProgram.Answer(Of Dialog1)(Sub(d)
                                                 refusal = d.LabelInfo.Text

@@ -20,27 +20,33 @@ Public NotInheritable Class SqlServerStandIn
         End Get
     End Property
 
-    ''' <summary>Runs the statements on res_data.</summary>
-    Public Sub Exec(sql As String)
-        Using cn As New SqlConnection(ConnectionString), cmd As New SqlCommand(sql, cn)
-            cn.Open()
+    ''' <summary>A command on res_data, open, whose parameters @p0, @p1, ... take the values in order.</summary>
+    Private Function Command(sql As String, values As Object()) As SqlCommand
+        Command = New SqlCommand(sql, New SqlConnection(ConnectionString))
+        For i = 0 To values.Length - 1
+            Command.Parameters.AddWithValue("@p" & i, values(i))
+        Next
+        Command.Connection.Open()
+    End Function
+
+    ''' <summary>Runs the statements on res_data (values: the parameters @p0, @p1, ...).</summary>
+    Public Sub Exec(sql As String, ParamArray values As Object())
+        Using cmd = Command(sql, values), cn = cmd.Connection
             cmd.ExecuteNonQuery()
         End Using
     End Sub
 
     ''' <summary>The first column of the first row of a query, as read (Nothing if no row).</summary>
-    Public Function Scalar(sql As String) As Object
-        Using cn As New SqlConnection(ConnectionString), cmd As New SqlCommand(sql, cn)
-            cn.Open()
+    Public Function Scalar(sql As String, ParamArray values As Object()) As Object
+        Using cmd = Command(sql, values), cn = cmd.Connection
             Return cmd.ExecuteScalar()
         End Using
     End Function
 
     ''' <summary>The rows of a query, each as "a|b|c" (invariant culture).</summary>
-    Public Function Rows(sql As String) As List(Of String)
+    Public Function Rows(sql As String, ParamArray values As Object()) As List(Of String)
         Dim result As New List(Of String)
-        Using cn As New SqlConnection(ConnectionString), cmd As New SqlCommand(sql, cn)
-            cn.Open()
+        Using cmd = Command(sql, values), cn = cmd.Connection
             Using r = cmd.ExecuteReader()
                 While r.Read()
                     result.Add(String.Join("|", Enumerable.Range(0, r.FieldCount).Select(Function(i) Convert.ToString(r(i), Globalization.CultureInfo.InvariantCulture))))
@@ -51,7 +57,7 @@ Public NotInheritable Class SqlServerStandIn
     End Function
 
     ''' <summary>The rows of a query as "a|b;c|d" ("" if none).</summary>
-    Public Function Row(sql As String) As String
-        Return String.Join(";", Rows(sql))
+    Public Function Row(sql As String, ParamArray values As Object()) As String
+        Return String.Join(";", Rows(sql, values))
     End Function
 End Class

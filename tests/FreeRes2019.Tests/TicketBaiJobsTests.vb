@@ -20,7 +20,7 @@ Public Class TicketBaiJobsTests
         Dim port = FreePort()
         Start("TicketBai", $"--port {port}")
         For Each setting In {({"TicketBAI", "1"}), ({"NIF", Nif}), ({"ticketbaiApi", $"http://127.0.0.1:{port}"}), ({"ticketbaiApiKey", "clave-tienda"})}
-            server.Exec($"UPDATE configWeb SET kevalue = '{setting(1)}' WHERE keyname = '{setting(0)}'")
+            server.Exec("UPDATE configWeb SET kevalue = @p0 WHERE keyname = @p1", setting(1), setting(0))
         Next
         PrintingJobsTests.StartWithOrder(server, printer, False)
         server.Exec("INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Tax, Action, PrnQty) VALUES (1001, 1, 'A1', 'Arroz', 2, 3.5, 0, 0.1, '', 0), (1001, 2, 'P1', 'Pollo', 1, 5, 0, 0.1, '', 0)")
@@ -63,7 +63,7 @@ Public Class TicketBaiJobsTests
     Public Sub J34_TheTicketBaiFormShowsTheMonthlyAndDailyVatAndExportsIt()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
             Dim service = StartWithTicketBai(server, printer)
-            server.Exec($"INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, TaxInclude, OrderDate, RequiredDate) VALUES (1002, '1', 'Mesa 1', '服务中', 1, '{Date.Today:yyyy-MM-dd}', '{Date.Today:yyyy-MM-dd}')")
+            server.Exec("INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, TaxInclude, OrderDate, RequiredDate) VALUES (1002, '1', 'Mesa 1', '服务中', 1, @p0, @p0)", Date.Today.ToString("yyyy-MM-dd"))
             server.Exec("INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Tax) VALUES (1002, 1, 'V1', 'Vino', 1, 12.1, 0, 0.21)")
             For Each id In {1001, 1002}
                 Dim registered = service.导出TicketBAI(id, Nif, 0)
