@@ -65,6 +65,21 @@ Partial Public Class FormRes
         ClassLanguageHelper.ChangeLanguage(Me, gstrAppCulture)
         log($"btnPrn.Size: {btnPrn.Size}", "")
 
+        initPayToolbar()
+        Me.ResumeLayout()
+
+        log($"{Environment.NewLine} 转换耗时:{stopwatch.ElapsedMilliseconds}毫秒 ", "")
+
+        ' The user controls are relabelled after ResumeLayout and get the mapped culture, not the
+        ' raw "zh".
+        UcPay1.lang(gstrAppCulture)
+        UcInvoiceInfo1.lang(gstrAppCulture)
+
+    End Sub
+
+    ''' <summary>The order toolbar after the designer's buttons (flpPayCtrlConut of them): the buttons its settings
+    ''' show, the pay modes in the current language and Back2Desk; built at start (initMain) and on a language switch.</summary>
+    Private Sub initPayToolbar()
         '删除 
         For i As Integer = flpPay.Controls.Count - 1 To flpPayCtrlConut Step -1
             log($"删除控件: {flpPay.Controls.Item(i).Text}", "")
@@ -85,15 +100,6 @@ Partial Public Class FormRes
         ' Back2Desk is added after the pay modes, so it always ends up as the last button in
         ' flpPay.
         ClassOrders.initPaymode(flpPay, "SELECT 'Back2Desk','《'", btnPrn.Size, G.colorBtn, "#000000", "Back2Desk", btnPrn.Margin)
-        Me.ResumeLayout()
-
-        log($"{Environment.NewLine} 转换耗时:{stopwatch.ElapsedMilliseconds}毫秒 ", "")
-
-        ' The user controls are relabelled after ResumeLayout and get the mapped culture, not the
-        ' raw "zh".
-        UcPay1.lang(gstrAppCulture)
-        UcInvoiceInfo1.lang(gstrAppCulture)
-
     End Sub
     Private Sub btnCHN_Click(sender As Object, e As EventArgs) Handles btnCHN.Click, btnCHN2.Click
         chg_lang("")

@@ -5,34 +5,60 @@ Imports DORVOLIO.Services
 Partial Public Class FormRes
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>The quantity saves run one at a time, so that two quick presses on a dish keep it on one line.</summary>
+    Private Shared ReadOnly saveLock As New Object
+
     ''' <summary>
-    ''' Saves a quantity change made on the order screen (AddToOrders, UcOrderDetailsRemark). The difference
-    ''' Quantity - QuantityOrg goes into [Order Details] as one more line of the product (lines of a product
-    ''' are summed), still to be printed (PrnQty) for the kitchen or bar its category prints to; the order
-    ''' total is then recomputed. Runs on its own thread.
+    ''' Saves a quantity change made on the order screen (AddToOrders, UcOrderDetailsRemark). A dish is one line
+    ''' of the order: the first time it is added with its product's name, price, tax and the kitchen or bar its
+    ''' category prints to; later its Quantity and PrnQty (still to print) change by the difference Quantity -
+    ''' QuantityOrg, and a line sent already (no routing left) is routed again for the change. A line back at 0
+    ''' with nothing to print is dropped. The order total is then recomputed and the order page shows the
+    ''' lines and the total as 刷新 does. Runs on its own thread.
     ''' </summary>
     Public Shared Sub ThreadProcess(o As Object)
         Dim q = CType(o, Rservice.AddOrderQty)
         Dim diff As Integer = q.Quantity - q.QuantityOrg
         If diff = 0 Then Exit Sub
         Dim price As Decimal? = If(q.UnitPrice, ClassOrders.OrdersMenuCache?.FirstOrDefault(Function(m) m.UserCode = q.UserCode)?.UnitPrice)
-        Dim sql = "INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, PrnQty, Action) " &
-            "SELECT TOP 1 @OrderID, p.ProductID, p.UserCode, p.ProductName, @Qty, ISNULL(@Price, p.UnitPrice), 0, @Qty, " &
-            "CASE WHEN c.PrintCookTicket = 1 THEN 'Cook' WHEN c.PrintCookTicketII = 1 THEN 'Cook2' WHEN c.PrintCookTicket2 = 1 THEN 'Bar' ELSE '' END " &
-            "FROM Products p LEFT OUTER JOIN Categories c ON p.CategoryID = c.CategoryID WHERE p.UserCode = @UserCode"
+        Dim routing = "(SELECT TOP 1 CASE WHEN c.PrintCookTicket = 1 THEN 'Cook' WHEN c.PrintCookTicketII = 1 THEN 'Cook2' WHEN c.PrintCookTicket2 = 1 THEN 'Bar' ELSE '' END " &
+            "FROM Products p LEFT OUTER JOIN Categories c ON p.CategoryID = c.CategoryID WHERE p.UserCode = @UserCode)"
+        Dim update = "UPDATE [Order Details] SET Quantity = Quantity + @Qty, PrnQty = ISNULL(PrnQty, 0) + @Qty, " &
+            $"[Action] = CASE WHEN ISNULL([Action], '') = '' THEN {routing} ELSE [Action] END WHERE OrderID = @OrderID AND UserCode = @UserCode"
+        Dim insert = "INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Tax, PrnQty, Action) " &
+            $"SELECT TOP 1 @OrderID, p.ProductID, p.UserCode, p.ProductName, @Qty, ISNULL(@Price, p.UnitPrice), 0, p.Tax, @Qty, {routing} " &
+            "FROM Products p WHERE p.UserCode = @UserCode"
+        Dim drop = "DELETE FROM [Order Details] WHERE OrderID = @OrderID AND UserCode = @UserCode AND Quantity = 0 AND ISNULL(PrnQty, 0) = 0"
         Try
-            Using cn As New SqlClient.SqlConnection(G.ConnectionString), cmd As New SqlClient.SqlCommand(sql, cn)
-                cmd.Parameters.AddWithValue("@OrderID", q.OrderID)
-                cmd.Parameters.AddWithValue("@Qty", diff)
-                cmd.Parameters.AddWithValue("@Price", If(price, CObj(DBNull.Value)))
-                cmd.Parameters.AddWithValue("@UserCode", If(q.UserCode, ""))
-                cn.Open()
-                cmd.ExecuteNonQuery()
-            End Using
-            Call New Rservice().OrderTotal(q.OrderID, True)
+            SyncLock saveLock
+                Using cn As New SqlClient.SqlConnection(G.ConnectionString)
+                    cn.Open()
+                    Dim run = Function(sql As String)
+                                  Using cmd As New SqlClient.SqlCommand(sql, cn)
+                                      cmd.Parameters.AddWithValue("@OrderID", q.OrderID)
+                                      cmd.Parameters.AddWithValue("@Qty", diff)
+                                      cmd.Parameters.AddWithValue("@Price", If(price, CObj(DBNull.Value)))
+                                      cmd.Parameters.AddWithValue("@UserCode", If(q.UserCode, ""))
+                                      Return cmd.ExecuteNonQuery()
+                                  End Using
+                              End Function
+                    If run(update) = 0 Then run(insert)
+                    run(drop)
+                End Using
+                Dim total = New Rservice().OrderTotal(q.OrderID, True)
+                Dim form = Application.OpenForms.OfType(Of FormRes)().FirstOrDefault()
+                form?.BeginInvoke(Sub() form.ShowSavedOrder(q.OrderID.ToString(), total))
+            End SyncLock
         Catch ex As Exception
             log("ThreadProcess: " & ex.Message, q.UserCode)
         End Try
+    End Sub
+
+    ''' <summary>After a save: the order's lines and 合计, as 刷新 shows them, while that order is the one open.</summary>
+    Private Sub ShowSavedOrder(orderID As String, total As Decimal)
+        If orderID <> G.Global_LastOrderID Then Exit Sub
+        ClassOrders.refreshOrderDetalis(orderID, page2_L_panel_flpOrderDetalis, Nothing)
+        LabelTotal.Text = FormatNumber(total, 2)
     End Sub
 
     ''' <summary>Shows the pages only an administrator may open (menu, customers, report, functions); the
@@ -50,13 +76,11 @@ Partial Public Class FormRes
     End Sub
 
     ''' <summary>Start-up work of the order page and reports, run on its own thread and done on the UI thread:
-    ''' the pay-mode buttons after the designer's ones in flpPay (as chg_lang rebuilds them) and the day report.</summary>
+    ''' the order toolbar after the designer's buttons in flpPay, as a language switch builds it, and the day report.</summary>
     Private Sub initMain()
         Me.Invoke(Sub()
                       flpPayCtrlConut = flpPay.Controls.Count
-                      Dim sqlPre As String = If(String.IsNullOrEmpty(S.Language), "", $"case when btnname_{S.Language} is null then btnname else btnname_{S.Language} end as ")
-                      ClassOrders.initPaymode(flpPay, $"SELECT link,{sqlPre}btnname ,ID,successCode,unsuccessCode,enable,sorting  FROM  paymode", btnPrn.Size, G.colorBtnBagth, G.colorBtn, "test", btnPrn.Margin)
-                      ClassOrders.initPaymode(flpPay, "SELECT 'Back2Desk','《'", btnPrn.Size, G.colorBtn, "#000000", "Back2Desk", btnPrn.Margin)
+                      initPayToolbar()
                       loadReportDayList()
                   End Sub)
         log("初始化线程Main完成", (Now - starttime).TotalMilliseconds.ToString())

@@ -62,12 +62,15 @@ Public Class FormSplitTicket
             End Using
             For Each r In moves
                 Dim qty As Integer = Math.Min(CInt(r("拆出")), CInt(r("Quantity")))
-                ' The line leaves the old order (-qty) and comes to the new one (+qty), with nothing left to print.
-                For Each target In {(oldID, -qty), (newID, qty)}
-                    Using cmd As New SqlClient.SqlCommand("INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, PrnQty, Action, Remark) " &
-                        "SELECT TOP 1 @OrderID, ProductID, UserCode, ProductName, @Qty, UnitPrice, Discount, 0, Action, Remark FROM [Order Details] WHERE OrderID = @OldID AND UserCode = @UserCode", cn)
-                        cmd.Parameters.AddWithValue("@OrderID", target.Item1)
-                        cmd.Parameters.AddWithValue("@Qty", target.Item2)
+                ' The dish comes to the new order as its line (nothing left to print) and leaves the old order's line,
+                ' which is dropped at 0 when it has nothing to print: a dish is one line of an order (FormRes.ThreadProcess).
+                For Each statement In {"INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Tax, PrnQty, Action, Remark) " &
+                        "SELECT TOP 1 @NewID, ProductID, UserCode, ProductName, @Qty, UnitPrice, Discount, Tax, 0, Action, Remark FROM [Order Details] WHERE OrderID = @OldID AND UserCode = @UserCode",
+                        "UPDATE [Order Details] SET Quantity = Quantity - @Qty WHERE OrderID = @OldID AND UserCode = @UserCode",
+                        "DELETE FROM [Order Details] WHERE OrderID = @OldID AND UserCode = @UserCode AND Quantity = 0 AND ISNULL(PrnQty, 0) = 0"}
+                    Using cmd As New SqlClient.SqlCommand(statement, cn)
+                        cmd.Parameters.AddWithValue("@NewID", newID)
+                        cmd.Parameters.AddWithValue("@Qty", qty)
                         cmd.Parameters.AddWithValue("@OldID", oldID)
                         cmd.Parameters.AddWithValue("@UserCode", r("UserCode").ToString)
                         cmd.ExecuteNonQuery()

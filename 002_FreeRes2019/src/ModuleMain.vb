@@ -553,6 +553,11 @@ Module ModuleMain
                     ClassOrders.refreshOrderDetalis(FacturaID, FormRes.page2_L_panel_flpOrderDetalis, Nothing)
                     Dim refreshTotal As Decimal = svc1.OrderTotal(FacturaID.ToInt, True)
                     FormRes.LabelTotal.Text = FormatNumber(refreshTotal, 2)
+                    ' The order's own discount and diners.
+                    Dim refreshID = FacturaID.ToInt
+                    Dim refreshOrder = Startup.fsql.Select(Of ResOrders)().Where(Function(a) a.OrderID = refreshID).First()
+                    FormRes.LabelDiscountReal.Text = If(refreshOrder?.Discount, 0).ToString
+                    FormRes.LabelPers.Text = If(refreshOrder?.Body, 0).ToString
                 End If
 
             Case EnumsRes.BtnFunction.ChangeDesk

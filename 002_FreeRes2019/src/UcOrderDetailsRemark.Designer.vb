@@ -211,7 +211,7 @@ Partial Class UcOrderDetailsRemark
         'UcOrderDetailsRemark
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.Controls.Add(Me.btnMinusmenu10)
         Me.Controls.Add(Me.ButtonAddMenu10)

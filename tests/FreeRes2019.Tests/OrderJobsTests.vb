@@ -50,7 +50,7 @@ Public Class OrderJobsProgram
                    p.Server.Exec("INSERT INTO Customers (CustomerID, CompanyName, CusGroup) VALUES ('T1','Terraza 1',2)")
                    p.Server.Exec("UPDATE CusGroupName SET UsePrice2 = 1 WHERE CusGroupID = 2")
                    p.Server.Exec("INSERT INTO Categories (CategoryName, PrintCookTicket, PrintCookTicket2, Visible) VALUES ('Cocina',1,0,1),('Bebidas',0,1,1)")
-                   p.Server.Exec("INSERT INTO Products (UserCode, ProductName, UnitPrice, UnitPrice2, CategoryID) VALUES ('A12','Paella',12.5,14,1),('B1','Agua',2,2.5,2)")
+                   p.Server.Exec("INSERT INTO Products (UserCode, ProductName, UnitPrice, UnitPrice2, CategoryID, Tax) VALUES ('A12','Paella',12.5,14,1,0.1),('B1','Agua',2,2.5,2,0.21)")
                    p.Server.Exec("INSERT INTO paymode (link, btnname) VALUES ('Cash','Efectivo'), ('VISA','Tarjeta')")
                    setup?.Invoke(p)
                End Sub, Nothing)
@@ -130,13 +130,13 @@ Public Class OrderJobsProgram
         Return G.Global_LastOrderID
     End Function
 
-    ''' <summary>Presses + (or -) on a dish tile and waits for the line and the order total the program saves.</summary>
+    ''' <summary>Presses + (or -) on a dish tile and waits for the quantity the tile shows to be saved and the total of the
+    ''' lines saved to show in 合计.</summary>
     Public Sub Press(code As String, Optional minus As Boolean = False)
         Dim tile = Form.flpOrdersMenu.Controls.OfType(Of UcOrderCtrl)().First(Function(c) c.Name = "OrdersMenu" & code)
-        Dim count = Server.Rows("SELECT * FROM [Order Details]").Count
         BtnClickII(If(minus, tile.btnMinusmenu, tile.btnAddmenu).Tag.ToString())
-        Assert.True(WaitFor(Function() Server.Rows("SELECT * FROM [Order Details]").Count > count AndAlso
-            Server.Rows($"SELECT OrderID FROM Orders o WHERE OrderID={G.Global_LastOrderID} AND SubTotal = (SELECT SUM(Quantity * UnitPrice) FROM [Order Details] d WHERE d.OrderID = o.OrderID)").Count = 1))
+        Assert.True(WaitFor(Function() CDec(Server.Scalar($"SELECT ISNULL(SUM(Quantity), 0) FROM [Order Details] WHERE OrderID={G.Global_LastOrderID} AND UserCode='{code}'")) = CDec(tile.Quantity.Text) AndAlso
+            Form.LabelTotal.Text = FormatNumber(Server.Scalar($"SELECT ISNULL(SUM(Quantity * UnitPrice), 0) FROM [Order Details] WHERE OrderID={G.Global_LastOrderID}"), 2)))
     End Sub
 
     ''' <summary>What the order page lists: name|quantity|remark of each line shown.</summary>
@@ -165,15 +165,21 @@ Public Class OrderJobsTests
         p = program
     End Sub
 
+    ''' <summary>The order page opens with the toolbar its settings give (发票2, 标签, 分组统计 off in a new database).</summary>
     <Fact>
-    Public Sub J1_AFreeTableGetsTheNextOrderAndABusyOneResumesIt()
+    Public Sub J1_AFreeTableGetsTheNextOrderABusyOneResumesItAndACancelledOneIsFree()
         Dim last = p.Server.Row("SELECT max(OrderID) FROM Orders")
         Dim id = p.OpenTable("Mesa 1")
         Assert.Equal(If(last = "", CInt(Format(Now.Date, "yyMMdd")) * 100 + 1, CInt(last) + 1).ToString(), id)
         Assert.Equal("1|服务中", p.Server.Row($"SELECT CustomerID, Status FROM Orders WHERE OrderID={id}"))
         Assert.Equal({1, "Mesa 1"}, {p.Form.TabControlMain.SelectedIndex, p.Form.LabelDeskNo.Text})
+        Assert.Equal({False, False, False}, {p.Form.btnInvoice2.Visible, p.Form.btnTscLabel.Visible, p.Form.btnCalcReport.Visible})
         Assert.Equal(id, p.OpenTable("Mesa 1"))
         Assert.Equal(id, p.Server.Row("SELECT OrderID FROM Orders WHERE CustomerID='1'"))
+        p.Server.Exec($"UPDATE Orders SET Status = '已取消' WHERE OrderID={id}")
+        Dim again = p.OpenTable("Mesa 1")
+        Assert.Equal("", p.Form.flpDesk.Controls.OfType(Of UcDesk)().First(Function(d) d.DeskName.Text = "Mesa 1").DeskStatus.Text)
+        Assert.Equal("1|服务中", p.Server.Row($"SELECT CustomerID, Status FROM Orders WHERE OrderID={again} AND OrderID > {id}"))
     End Sub
 
     <Fact>
@@ -204,16 +210,22 @@ Public Class OrderJobsTests
         Assert.Equal({"OrdersMenuA12", "OrdersMenuB1"}, p.Tiles(p.Form.flpOrdersMenu))
     End Sub
 
+    ''' <summary>A dish is one line of the order, with its product's tax; the lines and 合计 show as saved, with no 刷新.
+    ''' A dish back at 0 that has nothing left to print leaves the order.</summary>
     <Fact>
-    Public Sub J4_DishesAddedAndRemovedAreSavedWithTheirRoutingAndTheTotal()
+    Public Sub J4_DishesAddedAndRemovedAreOneLineEachWithRoutingTaxAndTheTotal()
         Dim id = p.OpenTable("Mesa 3")
         p.Press("A12")
         p.Press("A12")
         p.Press("B1")
+        p.Press("A12")
         p.Press("A12", minus:=True)
-        Assert.Equal("A12|1|12.5000|Cook|1;B1|1|2.0000|Bar|1", p.Server.Row($"SELECT UserCode, SUM(Quantity), UnitPrice, Action, SUM(PrnQty) FROM [Order Details] WHERE OrderID={id} GROUP BY UserCode, UnitPrice, Action ORDER BY UserCode"))
-        Assert.Equal("14.5000", p.Server.Row($"SELECT SubTotal FROM Orders WHERE OrderID={id}"))
-        Assert.Equal("1", p.Form.flpCategory.Controls.OfType(Of UcCategories)().First(Function(c) c.Name = "flpCategory1").Quantity.Text)
+        Assert.Equal("A12|2.00|12.5000|10|Cook|2.00;B1|1.00|2.0000|21|Bar|1.00", p.Server.Row($"SELECT UserCode, Quantity, UnitPrice, CAST(ROUND(Tax * 100, 0) AS int), Action, PrnQty FROM [Order Details] WHERE OrderID={id} ORDER BY UserCode"))
+        Assert.Equal("27.0000", p.Server.Row($"SELECT SubTotal FROM Orders WHERE OrderID={id}"))
+        Assert.Equal({"27.00", "2"}, {p.Form.LabelTotal.Text, p.Form.flpCategory.Controls.OfType(Of UcCategories)().First(Function(c) c.Name = "flpCategory1").Quantity.Text})
+        Assert.Equal({"Agua|1|Bar x 1", "Paella|2|Cook x 2"}, p.Lines())
+        p.Press("B1", minus:=True)
+        Assert.Equal("A12", p.Server.Row($"SELECT UserCode FROM [Order Details] WHERE OrderID={id}"))
         id = p.OpenTable("Terraza 1")
         p.Press("A12")
         Assert.Equal("14.0000", p.Server.Row($"SELECT UnitPrice FROM [Order Details] WHERE OrderID={id}"))
@@ -228,21 +240,26 @@ Public Class OrderJobsTests
         Assert.True(OrderJobsProgram.WaitFor(Function() p.Server.Row($"SELECT UserCode, Quantity FROM [Order Details] WHERE OrderID={id}") = "A12|3.00"))
     End Sub
 
+    ''' <summary>The price is edited in the box a click on it opens, within the panel's width; a quantity changed here
+    ''' stays on the line with its remark.</summary>
     <Fact>
-    Public Sub J6_EditingALineSavesRemarkRoutingAndPrice()
+    Public Sub J6_EditingALineSavesRemarkRoutingPriceAndQuantity()
         Dim id = p.OpenTable("Mesa 5")
         p.Press("A12")
-        BtnClickII("refreshOrder")
         Dim line = p.Form.page2_L_panel_flpOrderDetalis.Controls.OfType(Of UcOrderDetails)().First(Function(c) c.Visible)
         BtnClickII(line.Tag.ToString())
         Dim editor = UcOrderDetailsRemark1
         Assert.Equal({"True", "Paella", "1"}, {editor.Visible.ToString(), editor.ProductNameLb.Text, editor.Quantity.Text})
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(editor.UnitPrice, {EventArgs.Empty})
+        Assert.True(editor.UnitPriceChg.Visible AndAlso editor.UnitPriceChg.Right <= editor.ClientSize.Width, $"{editor.UnitPriceChg.Bounds} in {editor.ClientSize}")
         editor.Remark.Text = "sin sal"
         editor.Action.SelectedIndex = 2
         editor.UnitPriceChg.Value = 11
+        editor.ButtonAddMenu.PerformClick()
         editor.btnOK.PerformClick()
-        Assert.Equal("sin sal|cook|11.0000", p.Server.Row($"SELECT Remark, Action, UnitPrice FROM [Order Details] WHERE OrderID={id}"))
-        Assert.Equal({"Paella|1|sin salcook x 1"}, p.Lines())
+        Assert.True(OrderJobsProgram.WaitFor(Function() p.Lines().SequenceEqual({"Paella|2|sin salcook x 2"})), String.Join(";", p.Lines()))
+        Assert.Equal("sin sal|cook|11.0000|2.00", p.Server.Row($"SELECT Remark, Action, UnitPrice, Quantity FROM [Order Details] WHERE OrderID={id}"))
+        Assert.Equal("22.00", p.Form.LabelTotal.Text)
     End Sub
 
     <Fact>
@@ -254,8 +271,11 @@ Public Class OrderJobsTests
         Assert.Equal({"Paella|1|Cook x 1"}, p.Lines())
         BtnClickII("preTicket:Bar")
         Assert.Equal({"Agua|1|Bar x 1"}, p.Lines())
+        BtnClickII("preTicket:")
+        Assert.Equal({"Agua|1|Bar x 1", "Paella|1|Cook x 1"}, p.Lines())
     End Sub
 
+    ''' <summary>Each order shows its own discount and diners when its page opens.</summary>
     <Fact>
     Public Sub J8_OrderDiscountInPercentAndInAmount()
         Dim id = p.OpenTable("Mesa 7")
@@ -269,6 +289,12 @@ Public Class OrderJobsTests
         p.Form.NumericUpDownDiscount.Value = 5
         BtnClickII("OrderDiscountOK")
         Assert.Equal({"20.00", "5|20.0000"}, {p.Form.LabelTotal.Text, p.Server.Row($"SELECT Discount, SubTotal FROM Orders WHERE OrderID={id}")})
+        p.Server.Exec($"UPDATE Orders SET Body = 3 WHERE OrderID={id}")
+        p.OpenTable("Mesa 2")
+        BtnClickII("OrderDiscount")
+        Assert.Equal({"0", "0", "0"}, {p.Form.LabelDiscountReal.Text, p.Form.LabelPers.Text, p.Form.NumericUpDownDiscount.Value.ToString()})
+        p.OpenTable("Mesa 7")
+        Assert.Equal({"5", "3"}, {p.Form.LabelDiscountReal.Text, p.Form.LabelPers.Text})
     End Sub
 
     <Fact>

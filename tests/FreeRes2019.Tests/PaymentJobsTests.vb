@@ -32,12 +32,11 @@ Public Class PaymentJobsTests
         Return at.Jobs().Skip(count).FirstOrDefault(Function(j) j.Contains(text))
     End Function
 
-    ''' <summary>Opens the table, orders 2*A12 on the pad and B1 on its tile, the kitchen and bar tickets taken as sent (J16).</summary>
+    ''' <summary>Opens the table, orders A12 twice and B1 on their tiles, the kitchen and bar tickets taken as sent (J16).</summary>
     Private Function Order3(table As String) As String
         Dim id = p.OpenTable(table)
-        p.Form.page2_L_panel_NumPad.TextBoxInput.Text = "2*A12"
-        p.Form.page2_L_panel_NumPad.EnterKey()
-        Assert.True(OrderJobsProgram.WaitFor(Function() p.Server.Row($"SELECT d.Quantity, o.SubTotal FROM [Order Details] d JOIN Orders o ON o.OrderID = d.OrderID WHERE d.OrderID={id}") = "2.00|25.0000"))
+        p.Press("A12")
+        p.Press("A12")
         p.Press("B1")
         p.Server.Exec($"UPDATE [Order Details] SET Action = '', PrnQty = 0 WHERE OrderID={id}")
         Return id
@@ -51,6 +50,7 @@ Public Class PaymentJobsTests
         Return UcPay1
     End Function
 
+    ''' <summary>The sales count (the ranking's) adds each dish's quantity once; the paid table is free and opens a new order.</summary>
     <Fact>
     Public Sub J20_PayingInCashMarksTheOrderPaidCountsTheDishesOpensTheDrawerAndFreesTheTable()
         Dim before = p.Server.Row("SELECT UnitsOnOrder FROM Products ORDER BY UserCode").Split(";"c).Select(Function(x) CDec(x)).ToArray()
@@ -77,8 +77,10 @@ Public Class PaymentJobsTests
         Assert.Contains("27.00", Ticket(count, "Paella", own))
         Assert.NotNull(Ticket(count, ChrW(27) & "p", own))
         Assert.Equal(0, p.Form.TabControlMain.SelectedIndex)
-        BtnClickII("CusGroupSelect:All")
-        Assert.NotEqual("服务中", p.Form.flpDesk.Controls.OfType(Of UcDesk)().First(Function(d) d.DeskName.Text = "Mesa 1").DeskStatus.Text)
+        Dim again = p.OpenTable("Mesa 1")
+        Dim tile = p.Form.flpDesk.Controls.OfType(Of UcDesk)().First(Function(d) d.DeskName.Text = "Mesa 1")
+        Assert.Equal({"", ""}, {tile.DeskStatus.Text, tile.DeskTotal.Text})
+        Assert.Equal("1|服务中", p.Server.Row($"SELECT CustomerID, Status FROM Orders WHERE OrderID={again} AND OrderID > {id}"))
     End Sub
 
     ''' <summary>A split payment names each means in PayMode and keeps each amount; card gives an invoice number.</summary>
@@ -174,6 +176,7 @@ Public Class PaymentJobsTests
         Assert.Equal("5|12.5000", p.Server.Row($"SELECT CustomerID, SubTotal FROM Orders WHERE OrderID={newId}"))
         Assert.Equal("A12|1", p.Server.Row($"SELECT UserCode, CAST(SUM(Quantity) AS int) FROM [Order Details] WHERE OrderID={newId} GROUP BY UserCode"))
         Assert.Equal("14.5000", p.Server.Row($"SELECT SubTotal FROM Orders WHERE OrderID={id}"))
+        Assert.Equal("A12|1.00;B1|1.00", p.Server.Row($"SELECT UserCode, Quantity FROM [Order Details] WHERE OrderID={id} ORDER BY UserCode"))
         Assert.Equal("14.50", p.Form.LabelTotal.Text)
     End Sub
 

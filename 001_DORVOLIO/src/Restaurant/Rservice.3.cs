@@ -114,8 +114,8 @@ namespace DORVOLIO.Restaurant
         public DeskRes DeskInit(MesasOptions _reportOptions)
         {
             var webSql = fsql.Select<ResOrders>()
-                .WhereIf(!_reportOptions.IsSelectCusGroup2, a => !(a.Status == OrderStatus.Deleted || a.Status == OrderStatus.Close))
-                .WhereIf(_reportOptions.IsSelectCusGroup2, a => !(a.Status == OrderStatus.Deleted || a.Status == OrderStatus.Close))
+                .WhereIf(!_reportOptions.IsSelectCusGroup2, a => !(a.Status == OrderStatus.Deleted || a.Status == OrderStatus.Close || a.Status == OrderStatus.已结账 || a.Status == OrderStatus.已取消))
+                .WhereIf(_reportOptions.IsSelectCusGroup2, a => !(a.Status == OrderStatus.Deleted || a.Status == OrderStatus.Close || a.Status == OrderStatus.已结账 || a.Status == OrderStatus.已取消))
                 .ToList(a => new
                 {
                     a.CustomerID,
@@ -128,6 +128,8 @@ namespace DORVOLIO.Restaurant
                 });
 
             var lst = GetCustomers(_reportOptions);
+            // The cached list still holds the orders of an earlier call: a table whose order has closed since is free.
+            lst.ForEach(a => { a.Status = null; a.OrderID = null; a.SubTotal = 0; a.ShipCustomerID = null; a.ShipCustomerStr = null; });
 
             // A customer with several open orders keeps only the fields of the last one in this
             // loop.
@@ -198,8 +200,7 @@ namespace DORVOLIO.Restaurant
             if (cache.Get(cacheKey) != null)
             {
                 // The cached list instance itself is returned, and DeskInit writes order fields
-                // onto its items, so those writes are visible to later callers that hit the same
-                // key.
+                // onto its items (clearing those of an earlier call first).
                 lst =cache.Get(cacheKey) as List<ResCustomersDto>;
             }
             else

@@ -55,10 +55,10 @@ namespace DORVOLIO.Restaurant
             var groupby = "";
             // "Cook" matches by prefix, so any Action starting with Cook is included, while other
             // print types must match exactly. With any print type the summed column switches from
-            // Quantity to PrnQty, the amount still to print.
+            // Quantity to PrnQty, the amount still to print. An empty print type (全部) is no filter.
             if (prntype != null && prntype == "Cook")
             { wherestr = $" and [Action] like '{prntype}%'"; Quantity = "PrnQty"; }
-            else if (prntype != null)
+            else if (!string.IsNullOrEmpty(prntype))
             { wherestr = " and [Action]=@prntype"; Quantity = "PrnQty"; }
             // The search filter is added to the WHERE clause through the @searchText parameter,
             // even though the variable is named groupby.
