@@ -33,10 +33,12 @@ Public Class PrintingJobsTests
         G.Global_LastOrderID = "1001"
     End Sub
 
+    ''' <summary>The kitchen gets what a line still has to send (one Pollo of the two the line holds).</summary>
     <Fact>
     Public Sub J16_PrintSendsTheKitchenLinesThenTheBill()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
             StartWithOrder(server, printer)
+            server.Exec("UPDATE [Order Details] SET Quantity = 2 WHERE UserCode = 'P1'")
             BtnClickII("printTicket:auto")
             Dim kitchen = printer.WaitJobs(1)
             BtnClickII("printTicket:auto")
@@ -46,12 +48,12 @@ Public Class PrintingJobsTests
                 Application.DoEvents()
             Loop
             MyProject.Forms.FormRes.Close()
-            Assert.Equal(12D, Convert.ToDecimal(server.Scalar("SELECT HisTotal FROM Orders WHERE OrderID = 1001")))
-            Assert.Contains("Pollo", kitchen.Single())
+            Assert.Equal(17D, Convert.ToDecimal(server.Scalar("SELECT HisTotal FROM Orders WHERE OrderID = 1001")))
+            Assert.Contains("1 Pollo", kitchen.Single())
             Assert.DoesNotContain("Arroz", kitchen.Single())
             Assert.Contains("2   Arroz", jobs(1))
-            Assert.Contains("1   Pollo", jobs(1))
-            Assert.Contains("12.00", jobs(1))
+            Assert.Contains("2   Pollo", jobs(1))
+            Assert.Contains("17.00", jobs(1))
             Assert.Equal(0D, Convert.ToDecimal(server.Scalar("SELECT PrnQty FROM [Order Details] WHERE UserCode = 'P1'")))
         End Using
     End Sub

@@ -32,8 +32,9 @@ namespace DORVOLIO.Restaurant
         }
 
         /// <summary>
-        /// Kitchen/bar ticket of one print type: the lines marked with that type, sent to the
-        /// printer of the type; the marks are then cleared.
+        /// Kitchen/bar ticket of one print type: the lines marked with that type, each with what it
+        /// still has to send (PrnQty: a dish is one line of the order), sent to the printer of the
+        /// type; the marks are then cleared.
         /// </summary>
         public async Task<List<PrintCommand>> PrintoneBig(PrintType prntype, PrintOptions somethins, Func<string, string, string, bool> 打印预览, bool cmdsOnly = false)
         {
@@ -43,7 +44,7 @@ namespace DORVOLIO.Restaurant
             var lines = GetTicketCookDetails(somethins.OrderID, prntype, GetConfigBool(ConfigKey.OrderByPrintGroup));
             if (lines.Count == 0) return new List<PrintCommand>();
             var title = $"{GetConfig("PrintStrDesk")}{somethins.CustomerInfo?.CompanyName}{Environment.NewLine}{DateTime.Now:dd/MM/yyyy HH:mm}{Environment.NewLine}";
-            var printtxt = string.Join(Environment.NewLine, lines.Select(a => $"{a.Quantity ?? 0:0.##} {a.ProductName}")) + Environment.NewLine;
+            var printtxt = string.Join(Environment.NewLine, lines.Select(a => $"{a.PrnQty ?? 0:0.##} {a.ProductName}")) + Environment.NewLine;
             var foot = string.IsNullOrWhiteSpace(somethins.Remark) ? "" : somethins.Remark + Environment.NewLine;
             var cmds = new List<PrintCommand>();
             if (打印预览 != null && 打印预览(title + printtxt + foot, PrintTypeStr, Printer))
