@@ -45,7 +45,7 @@ Public Class OrderJobsProgram
     Protected Sub New(setup As Action(Of OrderJobsProgram))
         Me.New(Sub(p)
                    For i = 1 To 16
-                       p.Server.Exec($"INSERT INTO Customers (CustomerID, CompanyName, CusGroup) VALUES ('{i}','Mesa {i}',1)")
+                       p.Server.Exec("INSERT INTO Customers (CustomerID, CompanyName, CusGroup) VALUES (@p0,@p1,1)", i, $"Mesa {i}")
                    Next
                    p.Server.Exec("INSERT INTO Customers (CustomerID, CompanyName, CusGroup) VALUES ('T1','Terraza 1',2)")
                    p.Server.Exec("UPDATE CusGroupName SET UsePrice2 = 1 WHERE CusGroupID = 2")
@@ -170,8 +170,8 @@ Public Class OrderJobsProgram
     Public Sub Press(code As String, Optional minus As Boolean = False)
         Dim tile = Form.flpOrdersMenu.Controls.OfType(Of UcOrderCtrl)().First(Function(c) c.Name = "OrdersMenu" & code)
         BtnClickII(If(minus, tile.btnMinusmenu, tile.btnAddmenu).Tag.ToString())
-        Assert.True(WaitFor(Function() CDec(Server.Scalar($"SELECT ISNULL(SUM(Quantity), 0) FROM [Order Details] WHERE OrderID={G.Global_LastOrderID} AND UserCode='{code}'")) = CDec(tile.Quantity.Text) AndAlso
-            Form.LabelTotal.Text = FormatNumber(Server.Scalar($"SELECT ISNULL(SUM(Quantity * UnitPrice), 0) FROM [Order Details] WHERE OrderID={G.Global_LastOrderID}"), 2)))
+        Assert.True(WaitFor(Function() CDec(Server.Scalar("SELECT ISNULL(SUM(Quantity), 0) FROM [Order Details] WHERE OrderID=@p0 AND UserCode=@p1", G.Global_LastOrderID, code)) = CDec(tile.Quantity.Text) AndAlso
+            Form.LabelTotal.Text = FormatNumber(Server.Scalar("SELECT ISNULL(SUM(Quantity * UnitPrice), 0) FROM [Order Details] WHERE OrderID=@p0", G.Global_LastOrderID), 2)))
     End Sub
 
     ''' <summary>What the order page lists: name|quantity|remark of each line shown.</summary>
@@ -206,15 +206,15 @@ Public Class OrderJobsTests
         Dim last = p.Server.Row("SELECT max(OrderID) FROM Orders")
         Dim id = p.OpenTable("Mesa 1")
         Assert.Equal(If(last = "", CInt(Format(Now.Date, "yyMMdd")) * 100 + 1, CInt(last) + 1).ToString(), id)
-        Assert.Equal("1|服务中", p.Server.Row($"SELECT CustomerID, Status FROM Orders WHERE OrderID={id}"))
+        Assert.Equal("1|服务中", p.Server.Row("SELECT CustomerID, Status FROM Orders WHERE OrderID=@p0", id))
         Assert.Equal({1, "Mesa 1"}, {p.Form.TabControlMain.SelectedIndex, p.Form.LabelDeskNo.Text})
         Assert.Equal({False, False, False}, {p.Form.btnInvoice2.Visible, p.Form.btnTscLabel.Visible, p.Form.btnCalcReport.Visible})
         Assert.Equal(id, p.OpenTable("Mesa 1"))
         Assert.Equal(id, p.Server.Row("SELECT OrderID FROM Orders WHERE CustomerID='1'"))
-        p.Server.Exec($"UPDATE Orders SET Status = '已取消' WHERE OrderID={id}")
+        p.Server.Exec("UPDATE Orders SET Status = '已取消' WHERE OrderID=@p0", id)
         Dim again = p.OpenTable("Mesa 1")
         Assert.Equal("", p.Form.flpDesk.Controls.OfType(Of UcDesk)().First(Function(d) d.DeskName.Text = "Mesa 1").DeskStatus.Text)
-        Assert.Equal("1|服务中", p.Server.Row($"SELECT CustomerID, Status FROM Orders WHERE OrderID={again} AND OrderID > {id}"))
+        Assert.Equal("1|服务中", p.Server.Row("SELECT CustomerID, Status FROM Orders WHERE OrderID=@p0 AND OrderID > @p1", again, id))
     End Sub
 
     <Fact>
@@ -255,15 +255,15 @@ Public Class OrderJobsTests
         p.Press("B1")
         p.Press("A12")
         p.Press("A12", minus:=True)
-        Assert.Equal("A12|2.00|12.5000|10|Cook|2.00;B1|1.00|2.0000|21|Bar|1.00", p.Server.Row($"SELECT UserCode, Quantity, UnitPrice, CAST(ROUND(Tax * 100, 0) AS int), Action, PrnQty FROM [Order Details] WHERE OrderID={id} ORDER BY UserCode"))
-        Assert.Equal("27.0000", p.Server.Row($"SELECT SubTotal FROM Orders WHERE OrderID={id}"))
+        Assert.Equal("A12|2.00|12.5000|10|Cook|2.00;B1|1.00|2.0000|21|Bar|1.00", p.Server.Row("SELECT UserCode, Quantity, UnitPrice, CAST(ROUND(Tax * 100, 0) AS int), Action, PrnQty FROM [Order Details] WHERE OrderID=@p0 ORDER BY UserCode", id))
+        Assert.Equal("27.0000", p.Server.Row("SELECT SubTotal FROM Orders WHERE OrderID=@p0", id))
         Assert.Equal({"27.00", "2"}, {p.Form.LabelTotal.Text, p.Form.flpCategory.Controls.OfType(Of UcCategories)().First(Function(c) c.Name = "flpCategory1").Quantity.Text})
         Assert.Equal({"Agua|1|Bar x 1", "Paella|2|Cook x 2"}, p.Lines())
         p.Press("B1", minus:=True)
-        Assert.Equal("A12", p.Server.Row($"SELECT UserCode FROM [Order Details] WHERE OrderID={id}"))
+        Assert.Equal("A12", p.Server.Row("SELECT UserCode FROM [Order Details] WHERE OrderID=@p0", id))
         id = p.OpenTable("Terraza 1")
         p.Press("A12")
-        Assert.Equal("14.0000", p.Server.Row($"SELECT UnitPrice FROM [Order Details] WHERE OrderID={id}"))
+        Assert.Equal("14.0000", p.Server.Row("SELECT UnitPrice FROM [Order Details] WHERE OrderID=@p0", id))
     End Sub
 
     <Fact>
@@ -272,7 +272,7 @@ Public Class OrderJobsTests
         p.Form.page2_L_panel_NumPad.TextBoxInput.Text = "3*A12"
         Assert.Equal("xPaella(12.50)", p.Form.page2_L_panel_NumPad.Info.Text)
         p.Form.page2_L_panel_NumPad.EnterKey()
-        Assert.True(OrderJobsProgram.WaitFor(Function() p.Server.Row($"SELECT UserCode, Quantity FROM [Order Details] WHERE OrderID={id}") = "A12|3.00"))
+        Assert.True(OrderJobsProgram.WaitFor(Function() p.Server.Row("SELECT UserCode, Quantity FROM [Order Details] WHERE OrderID=@p0", id) = "A12|3.00"))
     End Sub
 
     ''' <summary>The price is edited in the box a click on it opens, within the panel's width; a quantity changed here
@@ -293,7 +293,7 @@ Public Class OrderJobsTests
         editor.ButtonAddMenu.PerformClick()
         editor.btnOK.PerformClick()
         Assert.True(OrderJobsProgram.WaitFor(Function() p.Lines().SequenceEqual({"Paella|2|sin salcook x 2"})), String.Join(";", p.Lines()))
-        Assert.Equal("sin sal|cook|11.0000|2.00", p.Server.Row($"SELECT Remark, Action, UnitPrice, Quantity FROM [Order Details] WHERE OrderID={id}"))
+        Assert.Equal("sin sal|cook|11.0000|2.00", p.Server.Row("SELECT Remark, Action, UnitPrice, Quantity FROM [Order Details] WHERE OrderID=@p0", id))
         Assert.Equal("22.00", p.Form.LabelTotal.Text)
     End Sub
 
@@ -319,12 +319,12 @@ Public Class OrderJobsTests
         BtnClickII("OrderDiscount")
         p.Form.NumericUpDownDiscountPercent.Value = 10
         BtnClickII("OrderDiscountPercentOK")
-        Assert.Equal({"22.50", "2.5|22.5000"}, {p.Form.LabelTotal.Text, p.Server.Row($"SELECT Discount, SubTotal FROM Orders WHERE OrderID={id}")})
+        Assert.Equal({"22.50", "2.5|22.5000"}, {p.Form.LabelTotal.Text, p.Server.Row("SELECT Discount, SubTotal FROM Orders WHERE OrderID=@p0", id)})
         BtnClickII("OrderDiscount")
         p.Form.NumericUpDownDiscount.Value = 5
         BtnClickII("OrderDiscountOK")
-        Assert.Equal({"20.00", "5|20.0000"}, {p.Form.LabelTotal.Text, p.Server.Row($"SELECT Discount, SubTotal FROM Orders WHERE OrderID={id}")})
-        p.Server.Exec($"UPDATE Orders SET Body = 3 WHERE OrderID={id}")
+        Assert.Equal({"20.00", "5|20.0000"}, {p.Form.LabelTotal.Text, p.Server.Row("SELECT Discount, SubTotal FROM Orders WHERE OrderID=@p0", id)})
+        p.Server.Exec("UPDATE Orders SET Body = 3 WHERE OrderID=@p0", id)
         p.OpenTable("Mesa 2")
         BtnClickII("OrderDiscount")
         Assert.Equal({"0", "0", "0"}, {p.Form.LabelDiscountReal.Text, p.Form.LabelPers.Text, p.Form.NumericUpDownDiscount.Value.ToString()})
@@ -335,7 +335,7 @@ Public Class OrderJobsTests
     <Fact>
     Public Sub J9_RefreshShowsTheOrderAsStored()
         Dim id = p.OpenTable("Mesa 8")
-        p.Server.Exec($"INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, PrnQty, Action) SELECT {id}, ProductID, 'B1', 'Agua', 2, 2, 0, 0, '' FROM Products WHERE UserCode = 'B1'")
+        p.Server.Exec("INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, PrnQty, Action) SELECT @p0, ProductID, 'B1', 'Agua', 2, 2, 0, 0, '' FROM Products WHERE UserCode = 'B1'", id)
         BtnClickII("refreshOrder")
         Assert.Equal({id & "-", "4.00"}, {p.Form.LabelOrderID.Text, p.Form.LabelTotal.Text})
         Assert.Equal({"Agua|2|"}, p.Lines())
@@ -348,7 +348,7 @@ Public Class OrderJobsTests
         BtnClickII("Pers")
         p.Form.NumericUpDownPers.Value = 4
         BtnClickII("PersOK")
-        Assert.Equal({"4", "4"}, {p.Form.LabelPers.Text, p.Server.Row($"SELECT Body FROM Orders WHERE OrderID={id}")})
+        Assert.Equal({"4", "4"}, {p.Form.LabelPers.Text, p.Server.Row("SELECT Body FROM Orders WHERE OrderID=@p0", id)})
     End Sub
 
     <Fact>
@@ -370,7 +370,7 @@ Public Class OrderJobsTests
             End Sub)
         BtnClickII("ChangeDesk")
         Assert.StartsWith("餐桌已经在服务中", refusal)
-        Assert.Equal({"Mesa 12", "12"}, {p.Form.LabelDeskNo.Text, p.Server.Row($"SELECT CustomerID FROM Orders WHERE OrderID={id}")})
+        Assert.Equal({"Mesa 12", "12"}, {p.Form.LabelDeskNo.Text, p.Server.Row("SELECT CustomerID FROM Orders WHERE OrderID=@p0", id)})
     End Sub
 
     <Fact>
@@ -379,7 +379,7 @@ Public Class OrderJobsTests
         p.Press("A12")
         OrderJobsProgram.Answer(Of Dialog1)(Sub(d) d.btnOK.PerformClick())
         BtnClickII("CleanOrder")
-        Assert.Equal("", p.Server.Row($"SELECT * FROM [Order Details] WHERE OrderID={id}"))
+        Assert.Equal("", p.Server.Row("SELECT * FROM [Order Details] WHERE OrderID=@p0", id))
         Assert.Equal("0.00", p.Form.LabelTotal.Text)
         Assert.Empty(p.Lines())
     End Sub
@@ -391,19 +391,19 @@ Public Class OrderJobsTests
         OrderJobsProgram.Answer(Of Dialog1)(Sub(d) d.btnOK.PerformClick())
         BtnClickII("CancelDesk")
         Assert.Equal(0, p.Form.TabControlMain.SelectedIndex)
-        Assert.Equal("", p.Server.Row($"SELECT OrderID FROM Orders WHERE OrderID={id} UNION SELECT OrderID FROM [Order Details] WHERE OrderID={id}"))
+        Assert.Equal("", p.Server.Row("SELECT OrderID FROM Orders WHERE OrderID=@p0 UNION SELECT OrderID FROM [Order Details] WHERE OrderID=@p0", id))
     End Sub
 
     <Fact>
     Public Sub J14_BackToTheTablesDropsAnEmptyOrderAndKeepsTheTotal()
         Dim empty = p.OpenTable("Mesa 15")
         p.Form.flpPay.Controls.OfType(Of Button)().First(Function(b) b.Text = "《").PerformClick()
-        Assert.Equal({"0", ""}, {p.Form.TabControlMain.SelectedIndex.ToString(), p.Server.Row($"SELECT OrderID FROM Orders WHERE OrderID={empty}")})
+        Assert.Equal({"0", ""}, {p.Form.TabControlMain.SelectedIndex.ToString(), p.Server.Row("SELECT OrderID FROM Orders WHERE OrderID=@p0", empty)})
         Dim id = p.OpenTable("Mesa 15")
         p.Press("B1")
-        p.Server.Exec($"UPDATE Orders SET SubTotal = NULL WHERE OrderID={id}")
+        p.Server.Exec("UPDATE Orders SET SubTotal = NULL WHERE OrderID=@p0", id)
         BtnClickII("Back2Desk")
-        Assert.Equal("2.0000", p.Server.Row($"SELECT SubTotal FROM Orders WHERE OrderID={id}"))
+        Assert.Equal("2.0000", p.Server.Row("SELECT SubTotal FROM Orders WHERE OrderID=@p0", id))
     End Sub
 
     <Fact>

@@ -38,7 +38,7 @@ Public Class PaymentJobsTests
         p.Press("A12")
         p.Press("A12")
         p.Press("B1")
-        p.Server.Exec($"UPDATE [Order Details] SET Action = '', PrnQty = 0 WHERE OrderID={id}")
+        p.Server.Exec("UPDATE [Order Details] SET Action = '', PrnQty = 0 WHERE OrderID=@p0", id)
         Return id
     End Function
 
@@ -66,12 +66,12 @@ Public Class PaymentJobsTests
         panel.TextBoxCash.Text = "20"
         Assert.Equal({"-7.00", "7.00"}, {panel.TextBoxChange.Text, panel.TextBoxNeedPay.Text})
         panel.ButtonPayOk.PerformClick()
-        Assert.Equal("服务中", p.Server.Row($"SELECT Status FROM Orders WHERE OrderID={id}"))
+        Assert.Equal("服务中", p.Server.Row("SELECT Status FROM Orders WHERE OrderID=@p0", id))
         panel.TextBoxCash.Text = "50"
         Assert.Equal("23.00", panel.TextBoxChange.Text)
         panel.ButtonPayOk.PerformClick()
         Assert.True(OrderJobsProgram.WaitFor(Function() Not panel.ButtonPayOk.Enabled))
-        Assert.Equal("已结账|Dinero.|27|0", p.Server.Row($"SELECT Status, PayMode, CAST(Cash AS int), CAST(VISA AS int) FROM Orders WHERE OrderID={id}"))
+        Assert.Equal("已结账|Dinero.|27|0", p.Server.Row("SELECT Status, PayMode, CAST(Cash AS int), CAST(VISA AS int) FROM Orders WHERE OrderID=@p0", id))
         Dim after = p.Server.Row("SELECT UnitsOnOrder FROM Products ORDER BY UserCode").Split(";"c).Select(Function(x) CDec(x)).ToArray()
         Assert.Equal({before(0) + 2, before(1) + 1}, after)
         Assert.Contains("27.00", Ticket(count, "Paella", own))
@@ -80,7 +80,7 @@ Public Class PaymentJobsTests
         Dim again = p.OpenTable("Mesa 1")
         Dim tile = p.Form.flpDesk.Controls.OfType(Of UcDesk)().First(Function(d) d.DeskName.Text = "Mesa 1")
         Assert.Equal({"", ""}, {tile.DeskStatus.Text, tile.DeskTotal.Text})
-        Assert.Equal("1|服务中", p.Server.Row($"SELECT CustomerID, Status FROM Orders WHERE OrderID={again} AND OrderID > {id}"))
+        Assert.Equal("1|服务中", p.Server.Row("SELECT CustomerID, Status FROM Orders WHERE OrderID=@p0 AND OrderID > @p1", again, id))
     End Sub
 
     ''' <summary>A split payment names each means in PayMode and keeps each amount; card gives an invoice number.</summary>
@@ -93,7 +93,7 @@ Public Class PaymentJobsTests
         Assert.Equal({"0.00", "0.00"}, {panel.TextBoxChange.Text, panel.TextBoxNeedPay.Text})
         panel.ButtonPayOk.PerformClick()
         Assert.True(OrderJobsProgram.WaitFor(Function() Not panel.ButtonPayOk.Enabled))
-        Assert.Equal("已结账|Dinero.VISA.|10|17|True", p.Server.Row($"SELECT Status, PayMode, CAST(Cash AS int), CAST(VISA AS int), CASE WHEN FacturaID > 0 THEN 'True' END FROM Orders WHERE OrderID={id}"))
+        Assert.Equal("已结账|Dinero.VISA.|10|17|True", p.Server.Row("SELECT Status, PayMode, CAST(Cash AS int), CAST(VISA AS int), CASE WHEN FacturaID > 0 THEN 'True' END FROM Orders WHERE OrderID=@p0", id))
     End Sub
 
     <Fact>
@@ -107,7 +107,7 @@ Public Class PaymentJobsTests
         inv.PhoneTextBox.Text = "600111222"
         inv.ButtonOK.PerformClick()
         Assert.Equal("600111222|ACME|B123", p.Server.Row("SELECT CustomerID, CompanyName, TaxNumber FROM Customers WHERE Phone='600111222'"))
-        Assert.Equal("ACME:B123:::600111222:|600111222", p.Server.Row($"SELECT txtInvoice, ShipCustomerID FROM Orders WHERE OrderID={id}"))
+        Assert.Equal("ACME:B123:::600111222:|600111222", p.Server.Row("SELECT txtInvoice, ShipCustomerID FROM Orders WHERE OrderID=@p0", id))
         inv.TextBoxSerch.Text = "B123"
         Assert.Equal(1, inv.DataGridView1.Rows.Count)
         inv.CompanyNameTextBox.Text = "ACME SL"
@@ -118,7 +118,7 @@ Public Class PaymentJobsTests
         Dim bill = Ticket(count, "Cliente:")
         Assert.Contains("ACME SL", bill)
         Assert.Contains("CIF: B123", bill)
-        Assert.NotEqual("", p.Server.Row($"SELECT FacturaID FROM Orders WHERE OrderID={id} AND FacturaID > 0"))
+        Assert.NotEqual("", p.Server.Row("SELECT FacturaID FROM Orders WHERE OrderID=@p0 AND FacturaID > 0", id))
     End Sub
 
     <Fact>
@@ -129,7 +129,7 @@ Public Class PaymentJobsTests
         Dim id = Order3("Mesa 4")
         Dim count = printer.Jobs().Count
         BtnClickII("btnInvoice2")
-        Dim first = p.Server.Row($"SELECT FacturaID FROM Orders WHERE OrderID={id}")
+        Dim first = p.Server.Row("SELECT FacturaID FROM Orders WHERE OrderID=@p0", id)
         Assert.Equal(p.Server.Row("SELECT MAX(FacturaID) FROM Orders"), first)
         Assert.Contains(first, Ticket(count, "27.00"))
         Assert.True(OrderJobsProgram.WaitFor(Function() p.Form.LabelOrderID.Text = $"{id}- []{first}"))
@@ -148,13 +148,13 @@ Public Class PaymentJobsTests
             End Sub)
         BtnClickII("ChangeInvoiceNo")
         Assert.StartsWith("发票号已存在", refusal)
-        Assert.Equal({"150", $"{id}- []150"}, {p.Server.Row($"SELECT FacturaID FROM Orders WHERE OrderID={id}"), p.Form.LabelOrderID.Text})
+        Assert.Equal({"150", $"{id}- []150"}, {p.Server.Row("SELECT FacturaID FROM Orders WHERE OrderID=@p0", id), p.Form.LabelOrderID.Text})
     End Sub
 
     ''' <summary>Under the miniFace share an order gets the next invoice number; at or over it the next delivery-note number.</summary>
     <Fact>
     Public Sub NextFacturaAndAlbaranByTheMiniFaceShare()
-        p.Server.Exec($"INSERT INTO Orders (OrderID, CustomerID, Status, SubTotal, AlbaranID, RequiredDate) VALUES (802, '99', '已结账', 100000, 30, '{Date.Today:yyyy-MM-dd}'), (803, '99', '已结账', 10, NULL, '{Date.Today:yyyy-MM-dd}'), (804, '99', '已结账', 10, NULL, '{Date.Today:yyyy-MM-dd}')")
+        p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, Status, SubTotal, AlbaranID, RequiredDate) VALUES (802, '99', '已结账', 100000, 30, @p0), (803, '99', '已结账', 10, NULL, @p0), (804, '99', '已结账', 10, NULL, @p0)", Date.Today.ToString("yyyy-MM-dd"))
         Dim maxF = CInt(p.Server.Row("SELECT isnull(MAX(FacturaID), 0) FROM Orders"))
         Assert.True(svc.PrintAuto(803, False, False, 50))
         Assert.Equal((maxF + 1).ToString(), p.Server.Row("SELECT FacturaID FROM Orders WHERE OrderID=803"))
@@ -173,10 +173,10 @@ Public Class PaymentJobsTests
             End Sub)
         BtnClickII("btnSplitTicket")
         Dim newId = G.Global_OrderID_SplitTicket
-        Assert.Equal("5|12.5000", p.Server.Row($"SELECT CustomerID, SubTotal FROM Orders WHERE OrderID={newId}"))
-        Assert.Equal("A12|1", p.Server.Row($"SELECT UserCode, CAST(SUM(Quantity) AS int) FROM [Order Details] WHERE OrderID={newId} GROUP BY UserCode"))
-        Assert.Equal("14.5000", p.Server.Row($"SELECT SubTotal FROM Orders WHERE OrderID={id}"))
-        Assert.Equal("A12|1.00;B1|1.00", p.Server.Row($"SELECT UserCode, Quantity FROM [Order Details] WHERE OrderID={id} ORDER BY UserCode"))
+        Assert.Equal("5|12.5000", p.Server.Row("SELECT CustomerID, SubTotal FROM Orders WHERE OrderID=@p0", newId))
+        Assert.Equal("A12|1", p.Server.Row("SELECT UserCode, CAST(SUM(Quantity) AS int) FROM [Order Details] WHERE OrderID=@p0 GROUP BY UserCode", newId))
+        Assert.Equal("14.5000", p.Server.Row("SELECT SubTotal FROM Orders WHERE OrderID=@p0", id))
+        Assert.Equal("A12|1.00;B1|1.00", p.Server.Row("SELECT UserCode, Quantity FROM [Order Details] WHERE OrderID=@p0 ORDER BY UserCode", id))
         Assert.Equal("14.50", p.Form.LabelTotal.Text)
     End Sub
 
