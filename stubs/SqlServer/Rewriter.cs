@@ -26,10 +26,10 @@ sealed class Rewriter
             if (x.IsName && (x.S.Equals("INFORMATION_SCHEMA", StringComparison.OrdinalIgnoreCase) || x.S.Equals("sys", StringComparison.OrdinalIgnoreCase))
                 && nx?.K == K.Dot && i + 2 < t.Count && t[i + 2].IsName)
             { r.Add(W(x.S.ToUpperInvariant() == "SYS" ? "sys_" + t[i + 2].S : "INFORMATION_SCHEMA_" + t[i + 2].S.ToUpperInvariant())); i += 2; continue; }
-            if (x.K == K.Param && x.S.StartsWith("@@"))
+            if (x.K == K.Param && x.S.ToUpperInvariant() is var u && (u == "@@IDENTITY" || u == "@@ROWCOUNT"))
             {
-                var u = x.S.ToUpperInvariant();
-                if (u == "@@IDENTITY" || u == "@@ROWCOUNT") { r.Add(R(u == "@@IDENTITY" ? "last_insert_rowid()" : "changes()")); continue; }
+                r.Add(R(u == "@@IDENTITY" ? "last_insert_rowid()" : "changes()"));
+                continue;
             }
             r.Add(x);
         }
