@@ -10,7 +10,7 @@ Public Class FormMenuList
     Private Sub FormMenuList_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ClassDGV.InitGV("DgvProducts", False, Nothing, Nothing, G.dpirate, AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right, 41, 23,
                8, True, DgvProducts)
-        Items = New BindingList(Of ResProducts)(service.GetProducts(False, -1, Nothing, False))
+        Items = New BindingList(Of ResProducts)(service.GetProducts(False, -1, Nothing, False)) With {.AllowNew = False}
         DgvProducts.DataSource = Items
     End Sub
 

@@ -125,6 +125,8 @@ Public Class MasterDataJobsTests
             form.btnMenuList.PerformClick()
             Dim list = MyProject.Forms.FormMenuList
             Dim grid = list.DgvProducts
+            ' The listed products only: no new-row line (products are added on the 菜单 page).
+            Assert.Equal(2, grid.Rows.Count)
             Dim price = grid.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "UnitPrice").Index
             grid.CurrentCell = grid.Rows(0).Cells(price)
             Assert.True(grid.BeginEdit(True))
@@ -137,7 +139,7 @@ Public Class MasterDataJobsTests
             OrderJobsProgram.Answer(Of Form)(Sub(f) f.DialogResult = DialogResult.Yes, Function(f) f.GetType().Name = "MessageBoxForm")
             list.btn删除.PerformClick()
             Assert.Equal({"Flan"}, server.Rows("SELECT ProductName FROM Products"))
-            Assert.Equal({"Flan"}, grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CType(r.DataBoundItem, ResProducts).ProductName))
+            Assert.Equal({"Flan"}, grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CType(r.DataBoundItem, ResProducts).ProductName))
             list.Close()
             G.isAdmin = False
             form.Close()
