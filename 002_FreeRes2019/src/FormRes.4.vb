@@ -124,6 +124,8 @@ start """" ""FreeRes2019.exe"" "
         FreekeyTimer.Interval = DORVOLIO.ObjectExtensions.ToInt(System.TimeSpan.FromSeconds(30).TotalMilliseconds)
         ' The FreeRes key rotates when the configWeb setting FreekeyTimer is on.
         FreekeyTimer.Enabled = service.GetConfigBool(ConfigKey.FreekeyTimer)
+        ' The printers of configWeb into G, so that the first drawer pulse or print after the start finds them.
+        service.LazyInit()
 
         Try
             Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(S.Language, False)

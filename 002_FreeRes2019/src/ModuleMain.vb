@@ -791,7 +791,6 @@ Module ModuleMain
 
             Case EnumsRes.BtnFunction.Cajon
                 If svc1.GetConfigBool(EnumsRes.ConfigKey.PrintCajonEnable2) Then
-                    If G.CFG_Printer Is Nothing Then svc1.LazyInit()
                     DORVOLIO.Services.Printer_ESC_POS.Prn_pulse(G.CFG_Printer)
                 End If
 

@@ -78,15 +78,22 @@ Public Class PrintingJobsTests
         End Using
     End Sub
 
+    ''' <summary>钱箱 right after the start, then the cash payment, each pulse the drawer of the receipt printer.</summary>
     <Fact>
     Public Sub J21_TheDrawerPulseGoesToTheReceiptPrinter()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
             StartWithOrder(server, printer)
-            MyProject.Forms.FormRes.TabControlMain.SelectedIndex = 1
-            MyProject.Forms.FormRes.btnCajon.PerformClick()
-            Dim jobs = printer.WaitJobs(1)
-            MyProject.Forms.FormRes.Close()
-            Assert.Equal(ChrW(27) & "p" & ChrW(0) & ChrW(25), jobs.Single().Substring(0, 4))
+            server.Exec("UPDATE [Order Details] SET Action = '', PrnQty = 0")
+            Dim form = MyProject.Forms.FormRes
+            form.TabControlMain.SelectedIndex = 1
+            form.btnCajon.PerformClick()
+            Dim pulse = ChrW(27) & "p" & ChrW(0) & ChrW(25)
+            Assert.StartsWith(pulse, printer.WaitJobs(1).Single())
+            form.flpPay.Controls.OfType(Of Button)().First(Function(b) b.Tag.ToString() = "flpPay:Cash").PerformClick()
+            Assert.True(OrderJobsProgram.WaitFor(Function() UcPay1.Visible AndAlso UcPay1.TextBoxCash.Text = "12.00"))
+            UcPay1.ButtonPayOk.PerformClick()
+            Assert.True(OrderJobsProgram.WaitFor(Function() printer.Jobs().Skip(1).Any(Function(j) j.StartsWith(pulse))))
+            form.Close()
         End Using
     End Sub
 
