@@ -279,8 +279,10 @@ INSERT INTO configWeb (keyname, kevalue, Descr) VALUES ('Printer', '', '小票�
 -- The settings rows that the program reads and that no upgrade step inserts, as Rservice.AddBool / AddInt and the
 -- PrintStr* rows of ClassUpdateDB write them: switches off (KeyType 2), numbers at the value the code falls back to
 -- (KeyType 1), texts and addresses empty, labels with their label text (KeyType 0); Descr as ConfigKey describes it.
--- The two numbers whose fallback is 0 ship empty as texts: the upgrade makes a row of '0' a switch, and the settings
+-- The three numbers whose fallback is 0 ship empty as texts: the upgrade makes a row of '0' a switch, and the settings
 -- page holds an empty number row until a number is typed; the first read (GetConfigInt) rewrites each as a number.
+-- The history reprint's CFG_RP_* labels hold the texts of the PrintStr* rows of the same caption (date, invoice, receipt,
+-- quantity, description, price, subtotal, total, delivery), KitchenNo and CFG_RP_ShortOrderNo that of PrintPickupNumberStr.
 INSERT INTO configWeb (keyname, kevalue, Descr, KeyType) VALUES ('AdminPW', '', 'Admin PW', 0), ('SiteName', '', 'Site Name', 0),
     ('公司名称', '', '公司名称', 0), ('NIF', '', 'NIF', 0), ('TicketBAI', '', 'Ticket BAI', 0), ('TicketBAI_Serie', '', 'Ticket BAI Serie', 0),
     ('ticketbaiApi', '', 'ticketbai Api', 0), ('ticketbaiApiKey', '', 'ticketbai Api Key', 0), ('银豹云打印机序列号', '', '银豹云打印机序列号', 0),
@@ -301,7 +303,25 @@ INSERT INTO configWeb (keyname, kevalue, Descr, KeyType) VALUES ('AdminPW', '', 
     ('PrintCookTicketOnlyFirstPart', 'false', 'Print Cook Ticket Only First Part', 2), ('PrintCookTicketOnlyLastPart', 'false', 'Print Cook Ticket Only Last Part', 2),
     ('OrderMenu', 'false', 'Order Menu', 2), ('OrderbyCategoryName', 'false', 'Orderby Category Name', 2), ('passPrecator', 'false', 'pass Precator', 2),
     ('更改产品名称formString', 'false', '更改产品名称form String', 2), ('开启厨单复制到出菜口', 'false', '开启厨单复制到出菜口', 2),
-    ('菜品显示名称的拼音排序', 'false', '菜品显示名称的拼音排序', 2), ('菜品显示收集打印机顺序', 'false', '菜品显示收集打印机顺序', 2)
+    ('菜品显示名称的拼音排序', 'false', '菜品显示名称的拼音排序', 2), ('菜品显示收集打印机顺序', 'false', '菜品显示收集打印机顺序', 2),
+    ('CFG_RP_Date', 'Fecha: ', 'CFG RP Date', 0), ('CFG_RP_Factura', 'Factura : ', 'CFG RP Factura', 0), ('CFG_RP_Invoice', 'Factura : ', 'CFG RP Invoice', 0),
+    ('CFG_RP_OrderNo', 'TICKET : ', 'CFG RP Order No', 0), ('CFG_RP_ShortOrderNo', 'Número de recogida', 'CFG RP Short Order No', 0),
+    ('CFG_RP_Qty', 'Can', 'CFG RP Qty', 0), ('CFG_RP_Product', 'Descripcion', 'CFG RP Product', 0), ('CFG_RP_Price', 'Pre', 'CFG RP Price', 0),
+    ('CFG_RP_Amount', 'Suma', 'CFG RP Amount', 0), ('CFG_RP_Total', 'TOTAL     ', 'CFG RP Total', 0), ('CFG_RP_Customer', 'A Domicilio : ', 'CFG RP Customer', 0),
+    ('KitchenNo', 'Número de recogida', 'Kitchen No', 0), ('CFG_Shop_Owner', '', 'CFG Shop Owner', 0), ('CFG_Shop_NIF', '', 'CFG Shop NIF', 0),
+    ('CFG_Shop_Addr', '', 'CFG Shop Addr', 0), ('CFG_Shop_PostalCode', '', 'CFG Shop Postal Code', 0), ('CFG_Shop_City', '', 'CFG Shop City', 0),
+    ('CFG_Shop_TEL', '', 'CFG Shop TEL', 0), ('CFG_wechat', '', 'CFG wechat', 0), ('APP_Printer', '', 'APP Printer', 0), ('CFG_Printer', '', 'CFG Printer', 0),
+    ('CFG_Printer_CHU', '', 'CFG Printer CHU', 0), ('CFG_Barcode_TextPrint', '', 'CFG Barcode Text Print', 0), ('CFG_Barcode_TextKET', '', 'CFG Barcode Text KET', 0),
+    ('CFG_InvoiceQrProvider', '', 'CFG Invoice Qr Provider', 0), ('打印EInvoice', '', '打印EInvoice', 0), ('银豹Saas打印地址', '', '银豹Saas打印地址', 0),
+    ('CFG_takeaway_phoneKeyLength', '', 'CFG takeaway phone Key Length', 0), ('APP_PrinterCook40Column', 'false', 'APP Printer Cook40 Column', 2),
+    ('CFG_CheckInvoice', 'false', 'CFG Check Invoice', 2), ('CFG_PrintNameFirstPart', 'false', 'CFG Print Name First Part', 2),
+    ('CFG_PrintNameSecondPart', 'false', 'CFG Print Name Second Part', 2), ('CFG_PrintShopHead', 'false', 'CFG Print Shop Head', 2),
+    ('CFG_PrintShortOrderNo', 'false', 'CFG Print Short Order No', 2), ('CFG_PrintTax', 'false', 'CFG Print Tax', 2), ('CFG_Print_Details', 'false', 'CFG Print Details', 2),
+    ('CFG_Various_cooking_areas', 'false', 'CFG Various cooking areas', 2), ('CatalanLabel', 'false', 'Catalan Label', 2), ('SpanishLabel', 'false', 'Spanish Label', 2),
+    ('OpenDrawer', 'false', 'Open Drawer', 2), ('OpenDrawer1', 'false', 'Open Drawer1', 2), ('barPrintCashier', 'false', 'bar Print Cashier', 2),
+    ('cookPrintCashier', 'false', 'cook Print Cashier', 2), ('cookPrintCashierII', 'false', 'cook Print Cashier II', 2), ('cookPrintSplit', 'false', 'cook Print Split', 2),
+    ('允许凌晨订单结算为前一天', 'false', '允许凌晨订单结算为前一天', 2), ('允许负数金额订单结账', 'false', '允许负数金额订单结账', 2), ('单据零元也出票', 'false', '单据零元也出票', 2),
+    ('厨单分类打印单机打印合并', 'false', '厨单分类打印单机打印合并', 2), ('打印缩小适应纸张', 'false', '打印缩小适应纸张', 2), ('深夜转账', 'false', '深夜转账', 2)
 
 -- The pay modes of the order page's pay buttons: link is the PayFormats box a payment goes to, btnname the
 -- caption (btnname_es / btnname_en in those languages).

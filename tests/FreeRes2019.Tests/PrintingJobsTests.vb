@@ -105,6 +105,8 @@ Public Class PrintingJobsTests
         End Using
     End Sub
 
+    ''' <summary>The paid order is reprinted from the day report, then again from the history after the day
+    ''' closing, with the captions of the settings rows a new database has.</summary>
     <Fact>
     Public Sub J30_TheTicketChosenInTheReportIsPrintedAgain()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
@@ -115,9 +117,20 @@ Public Class PrintingJobsTests
             BtnClickII(form.flpReportDay.Controls.OfType(Of UcReportDay)().Single().ProductNameLb.Tag.ToString())
             form.btnRePrint.PerformClick()
             Dim ticket = printer.WaitJobs(1).Single()
+            form.btnSaveToHistory.PerformClick()
+            form.btnHistoryByDay.PerformClick()
+            form.btnReportMouth.PerformClick()
+            BtnClickII(form.flpReportDay.Controls.OfType(Of UcReportDay)().Single().ProductNameLb.Tag.ToString())
+            form.btnRePrint.PerformClick()
+            Dim history = printer.WaitJobs(2)(1)
             form.Close()
             Assert.Contains("2   Arroz", ticket)
             Assert.Contains("12.00", ticket)
+            Assert.Contains($"Fecha: {Date.Today:dd/MM/yyyy}", history)
+            Assert.Contains("Factura : 7", history)
+            Assert.Matches("Can Descripcion +Pre +Suma", history)
+            Assert.Contains("2   Arroz", history)
+            Assert.Contains("TOTAL     12.00", history)
         End Using
     End Sub
 
