@@ -9,6 +9,7 @@ Imports DORVOLIO.TicketBAI
 ''' The report and day-closing jobs (J25–J28, J31–J33) from the program's start. Each test begins on the same
 ''' day: yesterday order 100 (Factura 4, Mesa 3, 30.00 cash), today 101 (Factura 5, Mesa 1, 10.00 cash, VAT
 ''' 10 %, invoiced to ACME SL) and 102 (Factura 6, Mesa 2, 22.00 by card, VAT 21 %), all paid, no table open.
+''' Their e-invoices carry no customer name, as a table's order has none; 102 also has a "Retorno" invoice.
 ''' </summary>
 <Collection("Program state"), AnswersEnd>
 Public Class ReportJobsTests
@@ -32,10 +33,10 @@ Public Class ReportJobsTests
                $"{yesterday} 21:00", $"{today} 13:00", $"{today} 14:00", Acme)
         p.Server.Exec("INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, Tax) VALUES " &
                "(100, 1, 'A12', 'Paella', 3, 10, 0, 0.1), (101, 1, 'A12', 'Paella', 1, 10, 0, 0.1), (102, 2, 'B1', 'Agua', 2, 11, 0, 0.21)")
-        For Each inv In {("u101", 10D, 9.09D, 0.91D, 10D), ("u102", 21D, 18.18D, 3.82D, 22D)}
+        For Each inv In {("u101", 10D, 9.09D, 0.91D, 10D, CStr(Nothing)), ("u102", 21D, 18.18D, 3.82D, 22D, Nothing), ("u102", 21D, -18.18D, -3.82D, -22D, "Retorno")}
             Dim answer As New FacturasRespone With {.ErrorCodigo = 0, .ivas = New List(Of FacturasRespone.Iva) From {
                 New FacturasRespone.Iva With {.tipo_iva = inv.Item2, ._base = inv.Item3, .cuota_iva = inv.Item4, .total = inv.Item5}}}
-            Startup.fsql.Insert(New E_Invoice With {.UUID = inv.Item1, .CustomerName = "", .ResponseTbai = answer}).ExecuteAffrows()
+            Startup.fsql.Insert(New E_Invoice With {.UUID = inv.Item1, .CustomerName = inv.Item6, .ResponseTbai = answer}).ExecuteAffrows()
         Next
     End Sub
 
@@ -81,6 +82,7 @@ Public Class ReportJobsTests
         Assert.Equal({$"5{AcmeTitle}|Mesa 1|10.00 €|{today}", "6|Mesa 2|22.00 €|" & today}, Shown(p.Form.flpReportDay))
         Dim total = CType(p.Form.DataGridViewSum.DataSource, DataTable).Rows(0)
         Assert.Equal("2|0|32|10|22|0|0", String.Join("|", total.ItemArray))
+        ' The VAT per rate of the e-invoices; the "Retorno" invoice stays out.
         Assert.Contains(" 10%    9.09    0.91     10.00", p.Form.LabelIvaDetalis.Text)
         Assert.Contains(" 21%   18.18    3.82     22.00", p.Form.LabelIvaDetalis.Text)
         ReportOf(Date.Today.AddDays(-1))

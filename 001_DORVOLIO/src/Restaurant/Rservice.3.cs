@@ -24,7 +24,7 @@ namespace DORVOLIO.Restaurant
             {
                 string Ivas = string.Empty;
                 // Invoices whose customer name is "Retorno" are left out of the VAT summary.
-                var listR = fsql.Select<E_Invoice>().Where(a => ListEInvoiceUUID.Contains(a.UUID) && a.CustomerName != "Retorno").ToList(a => a.ResponseTbai);
+                var listR = fsql.Select<E_Invoice>().Where(a => ListEInvoiceUUID.Contains(a.UUID) && (a.CustomerName == null || a.CustomerName != "Retorno")).ToList(a => a.ResponseTbai);
                 if (listR.Any())
                 {
                     var listIvas = new List<FacturasRespone.Iva>();
