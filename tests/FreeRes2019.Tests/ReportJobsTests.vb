@@ -83,8 +83,9 @@ Public Class ReportJobsTests
         Dim total = CType(p.Form.DataGridViewSum.DataSource, DataTable).Rows(0)
         Assert.Equal("2|0|32|10|22|0|0", String.Join("|", total.ItemArray))
         ' The VAT per rate of the e-invoices; the "Retorno" invoice stays out.
-        Assert.Contains(" 10%    9.09    0.91     10.00", p.Form.LabelIvaDetalis.Text)
-        Assert.Contains(" 21%   18.18    3.82     22.00", p.Form.LabelIvaDetalis.Text)
+        Dim vat = p.Form.LabelIvaDetalis.Text.Split({Environment.NewLine}, StringSplitOptions.None)
+        Assert.StartsWith("Tipo", vat(0))
+        Assert.Equal({" 10%    9.09    0.91     10.00", " 21%   18.18    3.82     22.00"}, vat.Skip(1))
         ReportOf(Date.Today.AddDays(-1))
         Assert.Equal({"4|Mesa 3|30.00 €|" & Date.Today.AddDays(-1).ToString("yyyy-MM-dd")}, Shown(p.Form.flpReportDay))
         ReportOf(Date.Today, 2)

@@ -70,11 +70,11 @@ namespace DORVOLIO
 
     public static class ObjectUtils
     {
-        /// <summary>Appends the line (and a line break when newLine) to text.</summary>
+        /// <summary>Appends the line to text, on a new line when newLine (the first line of a block passes false).</summary>
         public static void AddNewLine(ref string text, string line, bool newLine)
         {
-            text += line;
             if (newLine) text += Environment.NewLine;
+            text += line;
         }
 
         public static void AddNewBlankLine(ref string text) => text += Environment.NewLine;
