@@ -44,7 +44,15 @@ namespace DORVOLIO.Models.Restaurant
                         // for example SplitOrderDistance stays 71 and tscW stays 40. A file
                         // containing the JSON literal null also leaves instance null and falls
                         // through to the defaults below.
-                        instance = JsonConvert.DeserializeObject<GlobalSettings>(content);
+                        try
+                        {
+                            instance = JsonConvert.DeserializeObject<GlobalSettings>(content);
+                        }
+                        catch (JsonException ex)
+                        {
+                            System.Diagnostics.Debug.WriteLine(ex.Message);
+                            instance = null;
+                        }
                     }
                 }
             }
@@ -109,28 +117,40 @@ namespace DORVOLIO.Models.Restaurant
             }
         }
         bool saveBusy;
+        bool savePending;
         /// <summary>
         /// The method is async void, so callers cannot await it and do not see exceptions from the
         /// write. It always serializes the static shared instance, not necessarily this object.
         /// </summary>
         public async void SaveSettings()
         {
-            // While one write is running, any further call returns at once without writing. A
-            // change made during that window reaches the file only when a later change triggers
-            // another save.
-            if (saveBusy) return;
+            // While one write is running, any further call marks a pending save and returns; the
+            // running write then repeats so the latest values reach the file.
+            if (saveBusy) { savePending = true; return; }
             saveBusy = true;
             try
             {
-                // Serializing and writing run on the thread pool, so the setter that triggered the
-                // save returns before the file is written.
-                await Task.Run(() =>
+                do
                 {
-                    var str = JsonConvert.SerializeObject(instance);
-                    // WriteAllText replaces the whole file each time, and the file always holds
-                    // the full object, never only the changed property.
-                    File.WriteAllText(FileName, str);
-                });
+                    savePending = false;
+                    // Serializing and writing run on the thread pool, so the setter that triggered the
+                    // save returns before the file is written.
+                    await Task.Run(() =>
+                    {
+                        var str = JsonConvert.SerializeObject(instance);
+                        // WriteAllText replaces the whole file each time, and the file always holds
+                        // the full object, never only the changed property.
+                        File.WriteAllText(FileName, str);
+                    });
+                } while (savePending);
+            }
+            catch (IOException ex)
+            {
+                System.Diagnostics.Debug.WriteLine(ex.Message);
+            }
+            catch (UnauthorizedAccessException ex)
+            {
+                System.Diagnostics.Debug.WriteLine(ex.Message);
             }
             finally
             {
