@@ -69,8 +69,6 @@ namespace FreeSql
 
         public IUpdate<T1> Set<TMember>(Expression<Func<T1, TMember>> column, TMember value)
         { _sets.Add((column, Expression.Lambda(Expression.Constant(value, typeof(TMember)), column.Parameters))); return this; }
-        public IUpdate<T1> Set<TMember>(Expression<Func<T1, TMember>> column, Expression<Func<T1, TMember>> value)
-        { _sets.Add((column, Expression.Lambda(new Rw(value.Parameters[0], column.Parameters[0]).Visit(value.Body), column.Parameters))); return this; }
         /// <summary>Set(a => a.X == value): an assignment of value to X (also VB's a.X = value).</summary>
         public IUpdate<T1> Set<TMember>(Expression<Func<T1, TMember>> exp)
         {

@@ -152,7 +152,7 @@ namespace DORVOLIO.Restaurant
                     await fsql.Update<ResOrders>(orderID)
                         .Set(a => a.Status, OrderStatus.打印出单)
                         .Set(a => a.OrderStatus, OrderStatus.打印出单)
-                        .Set(a => a.PrintTimes, a => a.PrintTimes + 1)
+                        .Set(a => a.PrintTimes == a.PrintTimes + 1)
                         .ExecuteAffrowsAsync();
 
 
