@@ -173,6 +173,8 @@ namespace DORVOLIO.Restaurant
         /// </summary>
         public static OrderStatus? TransStatus(OrderStatus? status) => status.ToString() switch
         {
+            "" => null,
+            "Service" => OrderStatus.Service,
             "Pagado" => OrderStatus.Paid,
             "Pagando" => OrderStatus.Paying,
             "En servicio" => OrderStatus.Service,
