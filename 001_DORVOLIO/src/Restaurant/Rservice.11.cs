@@ -275,6 +275,8 @@ namespace DORVOLIO.Restaurant
                             AddBool(ConfigKey.AlternativeRows_Inverse, default, false);
                             AddBool(ConfigKey.AlternativeRows_White, default, false);
                             v_ = 80; break;
+                        default:
+                            return true;
 
 
                     }
