@@ -152,9 +152,19 @@ namespace DORVOLIO.Restaurant
                     if (IsNumeric(fr.RespuestaLineas[0].CodigoRespuesta))
                     {
                         //如果发票已存在，查询该发票,更新记录
-                        var FactExist = await VerificarFactura(activejson);
+                        var existModel = new FacturaExist
+                        {
+                            titular = GetTitular(taxNumber),
+                            factura = new FacturasAlta.FacturaInfo
+                            {
+                                serie = fAlta.factura.serie,
+                                numero = fAlta.factura.numero,
+                                fecha = fAlta.factura.fecha,
+                            }
+                        };
+                        var FactExist = await VerificarFactura(JsonConvert.SerializeObject(existModel, settings));
                         FacturaExistRespone fr1 = JsonConvert.DeserializeObject<FacturaExistRespone>(FactExist);
-                        if (fr1 != null)
+                        if (fr1 != null && fr1.ErrorCodigo == 0)
                         {
                             var obj = new InvoiceObject()
                             {
@@ -166,8 +176,7 @@ namespace DORVOLIO.Restaurant
                             };
                             SaveInvoice(obj);
                             // The rejected response is stored and returned as is once the
-                            // existence check gives back any parseable answer; the check's own
-                            // content is not inspected.
+                            // existence check answers without an error code.
                             return fr;
                         }
                         else 
@@ -223,12 +232,23 @@ namespace DORVOLIO.Restaurant
                 }
 
                 //报错信息要直接放在ErrorDescripcion 中
-                var respon = ((HttpWebResponse)ex.Response).Ext_ToString(true);
-                var fa = JsonConvert.DeserializeObject<FacturasRespone>(respon);
-                // The first response line's description is copied into ErrorDescripcion so the
-                // caller sees the tax service's own text.
-                fa.ErrorDescripcion = fa.RespuestaLineas[0].Descripcion;
-                return fa;
+                try
+                {
+                    var respon = ((HttpWebResponse)ex.Response).Ext_ToString(true);
+                    var fa = JsonConvert.DeserializeObject<FacturasRespone>(respon);
+                    // The first response line's description is copied into ErrorDescripcion so the
+                    // caller sees the tax service's own text.
+                    fa.ErrorDescripcion = fa.RespuestaLineas[0].Descripcion;
+                    return fa;
+                }
+                catch (Exception ex2)
+                {
+                    return new FacturasRespone()
+                    {
+                        ErrorCodigo = 1,
+                        ErrorDescripcion = string.Format("OrderID：{0}， 发票没有写入, Error: {1}", OrderID, ex2.Message)
+                    };
+                }
             }
             catch (Exception ex)
             {
