@@ -68,7 +68,7 @@ namespace DORVOLIO.Restaurant
                     PriceBase = a.PriceBase,
                     Discount = Convert.ToDecimal(a.Discount),
                     DiscountedPrice = a.UnitPrice * Convert.ToDecimal(a.Discount) / 100,
-                    Tax = (a.Tax ?? defaultTax) * 100f // iva
+                    Tax = a.Tax != null ? a.Tax.Value * 100f : defaultTax // iva
                 });
                 
 
@@ -136,7 +136,7 @@ namespace DORVOLIO.Restaurant
                         cantidad = a.Quantity,
                         detalle = a.ProductName,
                         importe_unitario = a.UnitPrice,
-                        importe_total = a.DiscountedPrice,
+                        importe_total = a.UnitPrice - a.DiscountedPrice,
                         importe_bruto = a.UnitPrice,
                         descuento = a.Discount,
                         descuento_porcentaje = a.Discount,
@@ -307,7 +307,7 @@ namespace DORVOLIO.Restaurant
                 // A category path counts if it contains, or equals, a known printer name or the
                 // name of one of its products.
                 if (normalprints.Where(b => prnt != "" && (prnt.Contains(b) || prnt == b)).Any())
-                    global_prnt = prnt;
+                    global_prnt = normalprints.First(b => prnt.Contains(b) || prnt == b);
                 else if (category.Products.Where(b => b.Name != null).Any(b => prnt.Contains(b.Name) || prnt == b.Name))
                     global_prnt = prnt;
             }
