@@ -91,7 +91,7 @@ namespace DORVOLIO.Restaurant
                         cus.ShipCustomerStr = cus.CompanyName;
                     }
                 }
-                if (list.AsParallel().Where(a => a.CustomerID == ordersDto2.CustomerID).FirstOrDefault() == null)
+                if (cus != null && list.AsParallel().Where(a => a.CustomerID == ordersDto2.CustomerID).FirstOrDefault() == null)
                 {
                     list.Add(cus);
                 }
