@@ -159,7 +159,7 @@ namespace FreeSql
 }
 
 /// <summary>The ORM instance (in the global namespace, as the callers use it).</summary>
-public class IFreeSql
+public class IFreeSql : IDisposable
 {
     internal readonly DataType Type;
     internal readonly string ConnStr;
@@ -186,6 +186,8 @@ public class IFreeSql
 
     public IAdo Ado { get; }
     public ICodeFirst CodeFirst { get; }
+    /// <summary>Nothing to release: each command takes a connection from the provider's own pool.</summary>
+    public void Dispose() { }
     public IAop Aop { get; }
 
     /// <summary>A linq2db context for one operation; it opens a pooled connection per command.</summary>

@@ -33,27 +33,32 @@ namespace DORVOLIO.Restaurant.Service
                         cmd => Console.WriteLine("\r\n SQL==> \r\n" + cmd.CommandText))
                     .UseNoneCommandParameter(true)
                     .Build();
-
-
-            // Sets the MySQL session character set before any query runs, so the text comes back
-            // in a known encoding before it is repaired.
-            freeqls.Ado.ExecuteNonQuery("set names utf8");
-
-
-            List<ProductsImportRes>  y = freeqls.Select<DalsaVex.ProductsDalsaVex>()
-              .IncludeByPropertyNameIf(IncludeByPropertyName != null, IncludeByPropertyName)
-              .OrderBy(a => a.Categories.NombreES)
-              .ToList(a => new ProductsImportRes() { CategoryName = a.Categories.NombreES, Tax = 0.10f });
-
-            y.ForEach(a =>
+            try
             {
-                // The name and category name are decoded again here; other text fields are left as
-                // they were read.
-                a.ProductName2 = a.ProductName2.Latin1ToGB2312();
-                a.CategoryName = a.CategoryName.Latin1ToGB2312();
+                // Sets the MySQL session character set before any query runs, so the text comes back
+                // in a known encoding before it is repaired.
+                freeqls.Ado.ExecuteNonQuery("set names utf8");
 
-            });
-            return y;
+
+                List<ProductsImportRes>  y = freeqls.Select<DalsaVex.ProductsDalsaVex>()
+                  .IncludeByPropertyNameIf(IncludeByPropertyName != null, IncludeByPropertyName)
+                  .OrderBy(a => a.Categories.NombreES)
+                  .ToList(a => new ProductsImportRes() { CategoryName = a.Categories.NombreES, Tax = 0.10f });
+
+                y.ForEach(a =>
+                {
+                    // The name and category name are decoded again here; other text fields are left as
+                    // they were read.
+                    a.ProductName2 = a.ProductName2.Latin1ToGB2312();
+                    a.CategoryName = a.CategoryName.Latin1ToGB2312();
+
+                });
+                return y;
+            }
+            finally
+            {
+                freeqls.Dispose();
+            }
         }
 
 
