@@ -60,9 +60,9 @@ namespace DORVOLIO.Services
                         if (_data.IndexOf('.') < 4)
                             _data = _data.Substring(0, _data.IndexOf('.')) + "\t" + _data.Substring(_data.IndexOf('.') + 1);
 
-                        // The price split is tried only when at least two characters follow the
+                        // The price split is tried only when at least one character follows the
                         // last dot.
-                        if (_data.LastIndexOf('.') > -1 && _data.LastIndexOf('.') < _data.Length - 2)
+                        if (_data.LastIndexOf('.') > -1 && _data.LastIndexOf('.') < _data.Length - 1)
                         {
                             // Tries 4, 3, 2, then 1 characters before the last dot and splits at
                             // the first start point where the rest reads as a number. If the line
@@ -409,7 +409,7 @@ namespace DORVOLIO.Services
                     }
                     try
                     {
-                        fsql.Update<ProductsBaseImport>().SetSource(newone).ExecuteAffrowsAsync();
+                        fsql.Update<ProductsBaseImport>().SetSource(newone).ExecuteAffrows();
                         modifycounts += 1;
                     }
                     catch (Exception e)
