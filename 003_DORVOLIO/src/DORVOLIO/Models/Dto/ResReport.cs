@@ -91,7 +91,7 @@ public class ResReport : DataTableBase
   [AutoGenerateColumn(Visible = false)]
   [DisplayName("Fecha")]
   [JsonProperty]
-  public string OrderDateStrFull => !RequiredDate.HasValue ? "" : RequiredDate.Value.ToString("yyyy-MM-dd hh:mm");
+  public string OrderDateStrFull => !RequiredDate.HasValue ? "" : RequiredDate.Value.ToString("yyyy-MM-dd HH:mm");
   
   /// <summary>
   /// Empty for zero. Any other count, negative included, shows as "Ticket:" and the number, e.g.
