@@ -646,6 +646,7 @@ namespace DORVOLIO.Models.Entity
         }
 
         // CategoryID
+        [JsonProperty]
         public int? CategoryID
         {
             get { return _CategoryID; }
