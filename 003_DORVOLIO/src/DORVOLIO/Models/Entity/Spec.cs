@@ -68,9 +68,9 @@ namespace DORVOLIO.Models.Entity
             {
                 if (Equals(_childList, value)) return;
                 _childList = value;
-                // The notification for childs fires, but _childs keeps its cached text; a binding
-                // that re-reads childs sees the old string unless the setter for childs is also
-                // called.
+                // The cached text for childs is cleared, so a binding that re-reads childs after
+                // this notification rebuilds it from the new list.
+                _childs = null;
                 OnPropertyChanged(nameof(childs));
                 OnPropertyChanged(nameof(childList));
             }
