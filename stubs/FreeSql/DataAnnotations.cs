@@ -33,6 +33,8 @@ namespace FreeSql.DataAnnotations
     {
         public NavigateAttribute(string bind) { Bind = bind; }
         public string Bind { get; }
+        /// <summary>On a list: the property of this class that the child's key matches, instead of the primary key.</summary>
+        public string TempPrimary { get; set; }
     }
 
     [AttributeUsage(AttributeTargets.Class, AllowMultiple = true)]

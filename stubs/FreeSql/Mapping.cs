@@ -139,7 +139,7 @@ namespace FreeSql
             {
                 new AssociationAttribute
                 {
-                    ThisKey = many ? key.Prop.Name : nav.Bind,
+                    ThisKey = many ? nav.TempPrimary ?? key.Prop.Name : nav.Bind,
                     OtherKey = many ? nav.Bind : key.Prop.Name,
                     CanBeNull = true,
                 }

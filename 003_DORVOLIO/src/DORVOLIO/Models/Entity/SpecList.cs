@@ -117,7 +117,7 @@ namespace DORVOLIO.Models.Entity
         /// options chosen for this product.
         /// </summary>
         [JsonPropertyAttribute()]
-        [Navigate(nameof(SpecID))]
+        [Navigate(nameof(SpecChildList.SpecID), TempPrimary = nameof(SpecID))]
         public virtual List<SpecChildList> childList
         {
             get => _childList;
@@ -125,6 +125,7 @@ namespace DORVOLIO.Models.Entity
             {
                 if (Equals(_childList, value)) return;
                 _childList = value;
+                _childs = null;
                 OnPropertyChanged(nameof(childs));
                 OnPropertyChanged(nameof(childList));
             }
@@ -136,7 +137,8 @@ namespace DORVOLIO.Models.Entity
         public string childs
         {
             // This is cached on first read, like Spec.childs. A null childList caches an empty
-            // string, and later list changes are not picked up until childs is set.
+            // string, and later changes to the list's contents are not picked up until childs or
+            // childList is set.
             get => _childs ?? (_childs = childListToString(childList));
             set
             {
