@@ -135,6 +135,7 @@ public class Orders_hitory :DataTableBase
 
     [AutoGenerateColumn(FormatString = "N2", Align = Alignment.Right, ShownWithBreakPoint = BreakPoint.ExtraLarge)]
     [DisplayName("代金券")]
+    [JsonProperty]
     public decimal? Vouchers
     {
         set => SetProperty(ref _Vouchers, value);
