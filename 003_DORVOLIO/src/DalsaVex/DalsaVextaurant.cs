@@ -167,7 +167,7 @@ namespace DalsaVex
         /// the server's date mode decides whether the zero date is accepted.
         /// </summary>
         [JsonProperty]
-        [FreeSql.DataAnnotations.Column(DbType = "datetime", InsertValueSql = "0000-00-00 00:00:00")]
+        [FreeSql.DataAnnotations.Column(DbType = "datetime", InsertValueSql = "'0000-00-00 00:00:00'")]
         public DateTime CobrarTiempo
         {
             get
@@ -278,7 +278,7 @@ namespace DalsaVex
         /// later update.
         /// </summary>
         [JsonProperty]
-        [FreeSql.DataAnnotations.Column(DbType = "datetime", InsertValueSql = "0000-00-00 00:00:00")]
+        [FreeSql.DataAnnotations.Column(DbType = "datetime", InsertValueSql = "'0000-00-00 00:00:00'")]
         public DateTime Fecha
         {
             get
@@ -299,7 +299,7 @@ namespace DalsaVex
         /// literal on insert.
         /// </summary>
         [JsonProperty]
-        [FreeSql.DataAnnotations.Column(DbType = "datetime", InsertValueSql = "0000-00-00 00:00:00")]
+        [FreeSql.DataAnnotations.Column(DbType = "datetime", InsertValueSql = "'0000-00-00 00:00:00'")]
         public DateTime FechaEntrada
         {
             get
@@ -354,7 +354,7 @@ namespace DalsaVex
         }
 
         [JsonProperty]
-        [FreeSql.DataAnnotations.Column(DbType = "datetime", InsertValueSql = "0000-00-00 00:00:00")]
+        [FreeSql.DataAnnotations.Column(DbType = "datetime", InsertValueSql = "'0000-00-00 00:00:00'")]
         public DateTime ImprimirTiempo
         {
             get
