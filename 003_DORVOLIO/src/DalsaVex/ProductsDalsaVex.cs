@@ -85,7 +85,6 @@ namespace DalsaVex
         /// <summary>类别名称</summary>
         [JsonProperty]
         [Column(IsIgnore = true)]
-        [Range(0d, 1d, ErrorMessage = "{0}范围 (0.00 - 1.00)")]
         [DisplayName("类别")]
         public string CategoryName { get => categoryName ?? Categories?.NombreES ?? ""; set => Set(ref categoryName, value); }
 
