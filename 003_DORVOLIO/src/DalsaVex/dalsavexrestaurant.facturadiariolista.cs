@@ -15,7 +15,7 @@ namespace DalsaVex
 		/// The date is the primary key, so each day can appear only once; the time part is dropped
 		/// on save.
 		/// </summary>
-		[JsonProperty,Column(DbType = "date", IsPrimary = true, InsertValueSql = "0000-00-00")] public DateTime Fecha {
+		[JsonProperty,Column(DbType = "date", IsPrimary = true)] public DateTime Fecha {
 			get{ return this.ez; }
 			set{ if (!DateTime.Equals(this.ez, value)){ this.ez = value; this.OnPropertyChanged("Fecha");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
