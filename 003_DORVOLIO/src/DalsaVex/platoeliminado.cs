@@ -48,7 +48,7 @@ namespace DalsaVex
         DateTime eliminarTiempo;
         /// <summary>删除时间</summary>
         [JsonProperty]
-        [Column(DbType = "datetime", InsertValueSql = "0000-00-00 00:00:00")]
+        [Column(DbType = "datetime", InsertValueSql = "'0000-00-00 00:00:00'")]
         public DateTime EliminarTiempo { get => eliminarTiempo; set => Set(ref eliminarTiempo, value); }
 
         short empleadoID = 0;
