@@ -90,7 +90,7 @@ namespace DalsaVex
         /// DateTime.MinValue.
         /// </summary>
         DateTime _CobrarTiempo; /*0000-00-00 00:00:00*/
-        [JsonProperty, ColumnAttribute(DbType = "datetime", InsertValueSql = "0000-00-00 00:00:00")]
+        [JsonProperty, ColumnAttribute(DbType = "datetime", InsertValueSql = "'0000-00-00 00:00:00'")]
         public DateTime CobrarTiempo
         {
             get { return this._CobrarTiempo; }
@@ -217,7 +217,7 @@ namespace DalsaVex
         }
 
         DateTime _FechaEntrada; /*0000-00-00 00:00:00*/
-        [JsonProperty, ColumnAttribute(DbType = "datetime", InsertValueSql = "0000-00-00 00:00:00")]
+        [JsonProperty, ColumnAttribute(DbType = "datetime", InsertValueSql = "'0000-00-00 00:00:00'")]
         public DateTime FechaEntrada
         {
             get { return this._FechaEntrada; }
@@ -246,7 +246,7 @@ namespace DalsaVex
         }
 
         DateTime _ImprimirTiempo; /*0000-00-00 00:00:00*/
-        [JsonProperty, ColumnAttribute(DbType = "datetime", InsertValueSql = "0000-00-00 00:00:00")]
+        [JsonProperty, ColumnAttribute(DbType = "datetime", InsertValueSql = "'0000-00-00 00:00:00'")]
         public DateTime ImprimirTiempo
         {
             get { return this._ImprimirTiempo; }

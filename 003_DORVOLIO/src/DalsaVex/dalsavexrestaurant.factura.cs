@@ -47,7 +47,7 @@ namespace DalsaVex
 		/// <summary>
 		/// 收款时间。
 		/// </summary>
-		[JsonProperty,Column(DbType = "datetime", InsertValueSql = "0000-00-00 00:00:00")] public DateTime CobrarTiempo {
+		[JsonProperty,Column(DbType = "datetime", InsertValueSql = "'0000-00-00 00:00:00'")] public DateTime CobrarTiempo {
 			get{ return this.eb; }
 			set{ if (!DateTime.Equals(this.eb, value)){ this.eb = value; this.OnPropertyChanged("CobrarTiempo");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
@@ -113,7 +113,7 @@ namespace DalsaVex
 		/// <summary>
 		/// 发票开始时间
 		/// </summary>
-		[JsonProperty,Column(DbType = "datetime", InsertValueSql = "0000-00-00 00:00:00")] public DateTime FechaEntrada {
+		[JsonProperty,Column(DbType = "datetime", InsertValueSql = "'0000-00-00 00:00:00'")] public DateTime FechaEntrada {
 			get{ return this.ej; }
 			set{ if (!DateTime.Equals(this.ej, value)){ this.ej = value; this.OnPropertyChanged("FechaEntrada");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
@@ -131,7 +131,7 @@ namespace DalsaVex
 		/// <summary>
 		/// 此发票最后一次打印的时间。
 		/// </summary>
-		[JsonProperty,Column(DbType = "datetime", InsertValueSql = "0000-00-00 00:00:00")] public DateTime ImprimirTiempo {
+		[JsonProperty,Column(DbType = "datetime", InsertValueSql = "'0000-00-00 00:00:00'")] public DateTime ImprimirTiempo {
 			get{ return this.el; }
 			set{ if (!DateTime.Equals(this.el, value)){ this.el = value; this.OnPropertyChanged("ImprimirTiempo");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]

@@ -53,7 +53,7 @@ namespace DalsaVex
         [DebuggerBrowsable(DebuggerBrowsableState.Never)] private uint _clienteID = 0;
 
         /// <summary>Fecha y hora del cobro.</summary>
-        [Column(DbType = "datetime", InsertValueSql = "0000-00-00 00:00:00")]
+        [Column(DbType = "datetime", InsertValueSql = "'0000-00-00 00:00:00'")]
         [JsonProperty]
         public DateTime CobrarTiempo { get { return _cobrarTiempo; } set { if (System.DateTime.Equals(_cobrarTiempo, value)) return; _cobrarTiempo = value; OnPropertyChanged("CobrarTiempo"); } }
         /// <summary>
@@ -108,7 +108,7 @@ namespace DalsaVex
         [DebuggerBrowsable(DebuggerBrowsableState.Never)] private DateTime _fecha = default(DateTime);
 
         /// <summary>Fecha y hora en la que se inicia el ticket</summary>
-        [Column(DbType = "datetime", InsertValueSql = "0000-00-00 00:00:00")]
+        [Column(DbType = "datetime", InsertValueSql = "'0000-00-00 00:00:00'")]
         [JsonProperty]
         public DateTime FechaEntrada { get { return _fechaEntrada; } set { if (System.DateTime.Equals(_fechaEntrada, value)) return; _fechaEntrada = value; OnPropertyChanged("FechaEntrada"); } }
         [DebuggerBrowsable(DebuggerBrowsableState.Never)] private DateTime _fechaEntrada = default(DateTime);
@@ -124,7 +124,7 @@ namespace DalsaVex
         [DebuggerBrowsable(DebuggerBrowsableState.Never)] private string _hash;
 
         /// <summary>Fecha y hora de impresión del ticket.</summary>
-        [Column(DbType = "datetime", InsertValueSql = "0000-00-00 00:00:00")]
+        [Column(DbType = "datetime", InsertValueSql = "'0000-00-00 00:00:00'")]
         [JsonProperty]
         public DateTime ImprimirTiempo { get { return _imprimirTiempo; } set { if (System.DateTime.Equals(_imprimirTiempo, value)) return; _imprimirTiempo = value; OnPropertyChanged("ImprimirTiempo"); } }
         [DebuggerBrowsable(DebuggerBrowsableState.Never)] private DateTime _imprimirTiempo = default(DateTime);

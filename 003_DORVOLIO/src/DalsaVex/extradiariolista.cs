@@ -12,7 +12,7 @@ namespace DalsaVex
     public class extradiariolista : DataTableBase
     {
         /// <summary>Fecha del diario (lista), PrimaryKey</summary>
-        [Column(DbType = "date", IsPrimary = true, InsertValueSql = "0000-00-00")]
+        [Column(DbType = "date", IsPrimary = true)]
         [JsonProperty]
         public DateTime Fecha { get { return _fecha; } set { if (System.DateTime.Equals(_fecha, value)) return; _fecha = value; OnPropertyChanged("Fecha"); } }
         /// <summary>
