@@ -1,3 +1,4 @@
+Imports System.IO
 Imports System.Windows.Forms
 Imports DORVOLIO.Models.Restaurant
 Imports DORVOLIO.Restaurant
@@ -23,5 +24,23 @@ Public Class StartTests
             form.Close()
             Assert.Equal({"Mesa 1", "Mesa 2", "Mesa 3"}, desks)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub ASettingsFileCutShortGivesWayToTheDefaults()
+        ' A copy of the program whose local settings file (FreeRes2019.exe.ini) a write left cut short.
+        Dim folder = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        For Each f In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory)
+            File.Copy(f, Path.Combine(folder, Path.GetFileName(f)))
+        Next
+        File.Delete(Path.Combine(folder, "FreeRes2019.exe.user.ini"))
+        Dim ini = Path.Combine(folder, "FreeRes2019.exe.ini")
+        File.WriteAllText(ini, "{""SplitOrderDistance"":71,""tsc")
+        Dim program = Track(Process.Start(New ProcessStartInfo("mono", $"""{Path.Combine(folder, "FreeRes2019.exe")}""") With {.UseShellExecute = False}))
+        ' The start goes on and writes the defaults over the file.
+        Assert.True(OrderJobsProgram.WaitFor(Function() File.ReadAllText(ini).Contains("""tscW"":40"), 60))
+        Assert.False(program.HasExited)
+        program.Kill()
     End Sub
 End Class
