@@ -1,6 +1,7 @@
 // Stand-in for the TicketBAI e-invoice web API that the program reaches at configWeb ticketbaiApi
-// (Rservice.2/13/14/15 through AppResService.fetch, TicketBAI.Services.cs for /informe_iva), written
-// from those callers only. It listens on 127.0.0.1 (--port, default 5244), keeps the invoices it
+// (Rservice.TicketBai/BuildTicket/InvoiceRequests/EInvoice through AppResService.fetch,
+// TicketBAI.Services.cs for /informe_iva), written from those callers only. It listens on 127.0.0.1
+// (--port, default 5244), keeps the invoices it
 // registers in memory (and in the --data JSON file when given), and answers the JSON shapes the
 // DORVOLIO.TicketBAI types read. Every answer is HTTP 200 with ErrorCodigo (0 = done) and
 // ErrorDescripcion. The issuer's API key (titular.codigo) is the account: numbering, look-ups and
