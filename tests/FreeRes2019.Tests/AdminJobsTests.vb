@@ -18,7 +18,7 @@ Public NotInheritable Class AdminJobsProgram
     End Sub
 End Class
 
-''' <summary>Jobs J41–J44, J46–J48, J50 and J54: licence edition, admin lock, database setup, settings, language,
+''' <summary>The admin jobs: licence edition, admin lock, database setup, settings, language,
 ''' update, key and on-screen keyboard, from the program's start through the controls of its pages.</summary>
 <Collection("Program state"), AnswersEnd>
 Public Class AdminJobsTests
@@ -69,7 +69,7 @@ Public Class AdminJobsTests
     End Sub
 
     <Fact>
-    Public Sub J41_NoLicenceServerLeavesThePersonalEditionAlsoForATypedCode()
+    Public Sub NoLicenceServerLeavesThePersonalEditionAlsoForATypedCode()
         OpenConfigPage()
         Click(p.Form.LabelVer)
         Assert.Equal("个人版", p.Form.LabelVer.Text)
@@ -79,7 +79,7 @@ Public Class AdminJobsTests
     End Sub
 
     <Fact>
-    Public Sub J42_TheAdminPasswordUnlocksTheAdminPages()
+    Public Sub TheAdminPasswordUnlocksTheAdminPages()
         G.isAdmin = False
         p.Form.btnLeft8.PerformClick()
         Assert.Equal(8, p.Form.TabControlMain.SelectedIndex)
@@ -92,7 +92,7 @@ Public Class AdminJobsTests
     End Sub
 
     <Fact>
-    Public Sub J43_ADatabaseServerThatCannotBeReachedIsSavedAndReported()
+    Public Sub ADatabaseServerThatCannotBeReachedIsSavedAndReported()
         OpenConfigPage()
         Type("127.0.0.1,1")
         Click(p.Form.Label5)
@@ -117,7 +117,7 @@ Public Class AdminJobsTests
     End Sub
 
     <Fact>
-    Public Sub J44_TheSettingsEditorSearchesSavesAndChecksNumbers()
+    Public Sub TheSettingsEditorSearchesSavesAndChecksNumbers()
         OpenConfigPage()
         Dim rows = Function() p.Form.flpConfig.Controls.OfType(Of UcConfig)().Where(Function(r) r.cfgID <> "").ToList()
         Assert.Contains(rows(), Function(r) r.item.keyname = "PrintEnable" AndAlso r.item.KeyType = 2)
@@ -139,7 +139,7 @@ Public Class AdminJobsTests
     End Sub
 
     <Fact>
-    Public Sub J46_BusyTablesFirstIsALocalOption()
+    Public Sub BusyTablesFirstIsALocalOption()
         p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, Status) VALUES (801, '3', '服务中')")
         OpenConfigPage()
         p.Form.CheckBox3.Checked = True
@@ -154,7 +154,7 @@ Public Class AdminJobsTests
     End Sub
 
     <Fact>
-    Public Sub J47_SpanishCaptionsPayModesAndTheSavedLanguage()
+    Public Sub SpanishCaptionsPayModesAndTheSavedLanguage()
         Dim ini = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "FreeRes2019.exe.ini")
         OpenConfigPage()
         p.Form.btnES.PerformClick()
@@ -167,7 +167,7 @@ Public Class AdminJobsTests
     End Sub
 
     <Fact>
-    Public Sub J48_TheUpdateIsDownloadedIntoPatchAndPatchNCmdIsWritten()
+    Public Sub TheUpdateIsDownloadedIntoPatchAndPatchNCmdIsWritten()
         Dim site = Path.Combine(Path.GetTempPath(), "res-update-" & Guid.NewGuid().ToString("N"))
         For Each f In {"FreeRes2019.exe", "FreeRes2019.exe.config", "en/FreeRes2019.resources.dll", "es/FreeRes2019.resources.dll", "it/FreeRes2019.resources.dll"}
             Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(site, f)))
@@ -199,7 +199,7 @@ Public Class AdminJobsTests
     End Sub
 
     <Fact>
-    Public Sub J50_TheFreeResKeyTimerAndATypedKeyAreSaved()
+    Public Sub TheFreeResKeyTimerAndATypedKeyAreSaved()
         Assert.True(p.Form.FreekeyTimer.Enabled)
         p.Form.FreekeyTextBox.Text = "ABCD"
         Assert.Equal("ABCD", p.Server.Row("SELECT kevalue FROM configWeb WHERE keyname = 'FreeResKey'"))
@@ -211,7 +211,7 @@ Public Class AdminJobsTests
     End Sub
 
     <Fact>
-    Public Sub J54_TheOnScreenKeyboardTypesIntoTheFocusedField()
+    Public Sub TheOnScreenKeyboardTypesIntoTheFocusedField()
         G.isAdmin = False
         p.Form.btnLeft8.PerformClick()
         p.Form.btnKeyBoard.PerformClick()

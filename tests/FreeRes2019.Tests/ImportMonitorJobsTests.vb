@@ -44,7 +44,7 @@ Public Class ImportMonitorJobsTests
     End Sub
 
     <Fact>
-    Public Sub J51_ProductsFromExcelAndFromADalsaVexDatabaseSavedAndExported()
+    Public Sub ProductsFromExcelAndFromADalsaVexDatabaseSavedAndExported()
         Dim dalsavex As New MariaDbServer("CREATE DATABASE dalsavextaurant;
 CREATE USER 'caja'@'localhost' IDENTIFIED BY 'clave';
 GRANT ALL ON dalsavextaurant.* TO 'caja'@'localhost';
@@ -89,7 +89,7 @@ INSERT INTO dalsavextaurant.menu VALUES ('A12','Paella','Haixianfan',0,12.5,14,1
     End Sub
 
     <Fact>
-    Public Sub J52_ThePassMonitorListsTheWaitingDishesAndATableClickedPassesIt()
+    Public Sub ThePassMonitorListsTheWaitingDishesAndATableClickedPassesIt()
         Dim monitor = Application.OpenForms.OfType(Of FormMonitor2)().Single()
         Dim cook = Application.OpenForms.OfType(Of FormMonitor1)().Single()
         Dim one = p.OpenTable("Mesa 7")

@@ -6,7 +6,7 @@ Imports DORVOLIO.Models.Restaurant
 Imports DORVOLIO.Restaurant
 Imports FreeRes2019.My
 
-''' <summary>Jobs J35–J40: categories, products and photos, product list, tables and groups, users; each from the
+''' <summary>The master data jobs: categories, products and photos, product list, tables and groups, users; each from the
 ''' program's start on a new database of the SQL Server stand-in, through the handlers of the controls.</summary>
 <Collection("Program state"), AnswersEnd>
 Public Class MasterDataJobsTests
@@ -22,7 +22,7 @@ Public Class MasterDataJobsTests
     End Sub
 
     <Fact>
-    Public Sub J35_CategoryEditorAddsRenamesAndDeletesACategory()
+    Public Sub CategoryEditorAddsRenamesAndDeletesACategory()
         Using server As New SqlServerStandIn()
             Dim form = Start(server, Nothing, Function(f) f.flpCategoryEdit.Controls.OfType(Of UcCategoryEdit)().Any(Function(c) c.btnAdd.Tag = "CategoryAdd:Add"))
             form.btnLeft3.PerformClick()
@@ -53,7 +53,7 @@ Public Class MasterDataJobsTests
     End Sub
 
     <Fact>
-    Public Sub J36_MenuEditorAddsEditsWithAPhotoAndDeletesAProduct()
+    Public Sub MenuEditorAddsEditsWithAPhotoAndDeletesAProduct()
         Using server As New SqlServerStandIn()
             Dim form = Start(server, Sub(s)
                                          s.AddCategories(New ResCategories With {.CategoryName = "Postres", .PrintCookTicket = True, .PrintCookTicket2 = False, .PrintCookTicketII = False, .PrintGroup = 0})
@@ -92,7 +92,7 @@ Public Class MasterDataJobsTests
     End Sub
 
     <Fact>
-    Public Sub J37_TheStartDownloadsAProductPhotoIntoThePhotoFolder()
+    Public Sub TheStartDownloadsAProductPhotoIntoThePhotoFolder()
         Using server As New SqlServerStandIn()
             Dim photo = Path.Combine(G.AppPhotoPath, "7.jpg")
             Directory.CreateDirectory(G.AppPhotoPath)
@@ -114,7 +114,7 @@ Public Class MasterDataJobsTests
     End Sub
 
     <Fact>
-    Public Sub J38_ProductListSavesAPriceEditedInTheGridAndDeletesTheChosenProduct()
+    Public Sub ProductListSavesAPriceEditedInTheGridAndDeletesTheChosenProduct()
         Using server As New SqlServerStandIn()
             Dim form = Start(server, Sub(s)
                                          s.AddProduct(New ResProducts With {.UserCode = "1", .BarCode = "1", .ProductName = "Flan", .UnitPrice = 4.5D, .Tax = 0.1D})
@@ -147,7 +147,7 @@ Public Class MasterDataJobsTests
     End Sub
 
     <Fact>
-    Public Sub J39_TableEditorAddsEditsAndDeletesATableAndAGroup()
+    Public Sub TableEditorAddsEditsAndDeletesATableAndAGroup()
         Using server As New SqlServerStandIn()
             Dim form = Start(server, Nothing, Function(f) f.flpClients.Controls.OfType(Of UcCustomerEdit)().Any(Function(c) c.Name = "CustomerEditAdd") AndAlso f.flpCusGroup.Controls.Count > 1)
             form.btnLeft5.PerformClick()
@@ -199,7 +199,7 @@ Public Class MasterDataJobsTests
     End Sub
 
     <Fact>
-    Public Sub J40_UsersButtonOpensTheUserListWithPasswordsMasked()
+    Public Sub UsersButtonOpensTheUserListWithPasswordsMasked()
         Using server As New SqlServerStandIn()
             Dim form = Start(server, Sub(s) s.AddUser(New ConfigLite With {.Username = "maria", .UserPW = "1234"}), Function(f) True)
             form.btnLeft7.PerformClick()

@@ -202,7 +202,7 @@ Public Class OrderJobsTests
 
     ''' <summary>The order page opens with the toolbar its settings give (发票2, 标签, 分组统计 off in a new database).</summary>
     <Fact>
-    Public Sub J1_AFreeTableGetsTheNextOrderABusyOneResumesItAndACancelledOneIsFree()
+    Public Sub AFreeTableGetsTheNextOrderABusyOneResumesItAndACancelledOneIsFree()
         Dim last = p.Server.Row("SELECT max(OrderID) FROM Orders")
         Dim id = p.OpenTable("Mesa 1")
         Assert.Equal(If(last = "", CInt(Format(Now.Date, "yyMMdd")) * 100 + 1, CInt(last) + 1).ToString(), id)
@@ -218,7 +218,7 @@ Public Class OrderJobsTests
     End Sub
 
     <Fact>
-    Public Sub J2_TheTablesByGroupBySearchAndRefreshedByTheTimer()
+    Public Sub TheTablesByGroupBySearchAndRefreshedByTheTimer()
         p.Form.TabControlMain.SelectedIndex = 0
         BtnClickII("CusGroupSelect:2")
         Assert.Equal({"Terraza 1"}, p.Tiles(p.Form.flpDesk))
@@ -233,7 +233,7 @@ Public Class OrderJobsTests
     End Sub
 
     <Fact>
-    Public Sub J3_TheMenuByCategoryAndBySearch()
+    Public Sub TheMenuByCategoryAndBySearch()
         p.OpenTable("Mesa 2")
         BtnClickII("flpCategory:1")
         Assert.Equal({"OrdersMenuA12"}, p.Tiles(p.Form.flpOrdersMenu))
@@ -248,7 +248,7 @@ Public Class OrderJobsTests
     ''' <summary>A dish is one line of the order, with its product's tax; the lines and 合计 show as saved, with no 刷新.
     ''' A dish back at 0 that has nothing left to print leaves the order.</summary>
     <Fact>
-    Public Sub J4_DishesAddedAndRemovedAreOneLineEachWithRoutingTaxAndTheTotal()
+    Public Sub DishesAddedAndRemovedAreOneLineEachWithRoutingTaxAndTheTotal()
         Dim id = p.OpenTable("Mesa 3")
         p.Press("A12")
         p.Press("A12")
@@ -267,7 +267,7 @@ Public Class OrderJobsTests
     End Sub
 
     <Fact>
-    Public Sub J5_QuantityTimesCodeOnTheNumericPad()
+    Public Sub QuantityTimesCodeOnTheNumericPad()
         Dim id = p.OpenTable("Mesa 4")
         p.Form.page2_L_panel_NumPad.TextBoxInput.Text = "3*A12"
         Assert.Equal("xPaella(12.50)", p.Form.page2_L_panel_NumPad.Info.Text)
@@ -278,7 +278,7 @@ Public Class OrderJobsTests
     ''' <summary>The price is edited in the box a click on it opens, within the panel's width; a quantity changed here
     ''' stays on the line with its remark.</summary>
     <Fact>
-    Public Sub J6_EditingALineSavesRemarkRoutingPriceAndQuantity()
+    Public Sub EditingALineSavesRemarkRoutingPriceAndQuantity()
         Dim id = p.OpenTable("Mesa 5")
         p.Press("A12")
         Dim line = p.Form.page2_L_panel_flpOrderDetalis.Controls.OfType(Of UcOrderDetails)().First(Function(c) c.Visible)
@@ -298,7 +298,7 @@ Public Class OrderJobsTests
     End Sub
 
     <Fact>
-    Public Sub J7_ThePreviewOfKitchenAndBar()
+    Public Sub ThePreviewOfKitchenAndBar()
         p.OpenTable("Mesa 6")
         p.Press("A12")
         p.Press("B1")
@@ -312,7 +312,7 @@ Public Class OrderJobsTests
 
     ''' <summary>Each order shows its own discount and diners when its page opens.</summary>
     <Fact>
-    Public Sub J8_OrderDiscountInPercentAndInAmount()
+    Public Sub OrderDiscountInPercentAndInAmount()
         Dim id = p.OpenTable("Mesa 7")
         p.Press("A12")
         p.Press("A12")
@@ -333,7 +333,7 @@ Public Class OrderJobsTests
     End Sub
 
     <Fact>
-    Public Sub J9_RefreshShowsTheOrderAsStored()
+    Public Sub RefreshShowsTheOrderAsStored()
         Dim id = p.OpenTable("Mesa 8")
         p.Server.Exec("INSERT INTO [Order Details] (OrderID, ProductID, UserCode, ProductName, Quantity, UnitPrice, Discount, PrnQty, Action) SELECT @p0, ProductID, 'B1', 'Agua', 2, 2, 0, 0, '' FROM Products WHERE UserCode = 'B1'", id)
         BtnClickII("refreshOrder")
@@ -343,7 +343,7 @@ Public Class OrderJobsTests
     End Sub
 
     <Fact>
-    Public Sub J10_NumberOfDiners()
+    Public Sub NumberOfDiners()
         Dim id = p.OpenTable("Mesa 9")
         BtnClickII("Pers")
         p.Form.NumericUpDownPers.Value = 4
@@ -352,7 +352,7 @@ Public Class OrderJobsTests
     End Sub
 
     <Fact>
-    Public Sub J11_MovingTheOrderRefusesABusyTable()
+    Public Sub MovingTheOrderRefusesABusyTable()
         p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, Status) VALUES (701, '11', '服务中')")
         Dim id = p.OpenTable("Mesa 10")
         Dim refusal = ""
@@ -374,7 +374,7 @@ Public Class OrderJobsTests
     End Sub
 
     <Fact>
-    Public Sub J12_EmptyingTheOrder()
+    Public Sub EmptyingTheOrder()
         Dim id = p.OpenTable("Mesa 13")
         p.Press("A12")
         OrderJobsProgram.Answer(Of Dialog1)(Sub(d) d.btnOK.PerformClick())
@@ -385,7 +385,7 @@ Public Class OrderJobsTests
     End Sub
 
     <Fact>
-    Public Sub J13_CancellingTheTableDropsItsOrder()
+    Public Sub CancellingTheTableDropsItsOrder()
         Dim id = p.OpenTable("Mesa 14")
         p.Press("A12")
         OrderJobsProgram.Answer(Of Dialog1)(Sub(d) d.btnOK.PerformClick())
@@ -395,7 +395,7 @@ Public Class OrderJobsTests
     End Sub
 
     <Fact>
-    Public Sub J14_BackToTheTablesDropsAnEmptyOrderAndKeepsTheTotal()
+    Public Sub BackToTheTablesDropsAnEmptyOrderAndKeepsTheTotal()
         Dim empty = p.OpenTable("Mesa 15")
         p.Form.flpPay.Controls.OfType(Of Button)().First(Function(b) b.Text = "《").PerformClick()
         Assert.Equal({"0", ""}, {p.Form.TabControlMain.SelectedIndex.ToString(), p.Server.Row("SELECT OrderID FROM Orders WHERE OrderID=@p0", empty)})
@@ -407,7 +407,7 @@ Public Class OrderJobsTests
     End Sub
 
     <Fact>
-    Public Sub J15_TheToolbarWidthToggles()
+    Public Sub TheToolbarWidthToggles()
         p.OpenTable("Mesa 2")
         Dim column = p.Form.page2_TplOrders.ColumnStyles(2)
         BtnClickII("HideToolsBar")

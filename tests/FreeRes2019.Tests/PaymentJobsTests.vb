@@ -3,7 +3,7 @@ Imports DORVOLIO.EnumsRes
 Imports DORVOLIO.Restaurant
 
 ''' <summary>
-''' The invoice, payment, split and print-group jobs (J17, J18, J20, J23, J24) on the program of OrderJobsProgram,
+''' The invoice, payment, split and print-group jobs on the program of OrderJobsProgram,
 ''' each on an order of three dishes: 2 x Paella 12.50 and 1 x Agua 2.00, 27.00 in all.
 ''' </summary>
 <Collection("Program state")>
@@ -32,7 +32,7 @@ Public Class PaymentJobsTests
         Return at.Jobs().Skip(count).FirstOrDefault(Function(j) j.Contains(text))
     End Function
 
-    ''' <summary>Opens the table, orders A12 twice and B1 on their tiles, the kitchen and bar tickets taken as sent (J16).</summary>
+    ''' <summary>Opens the table, orders A12 twice and B1 on their tiles, the kitchen and bar tickets taken as sent.</summary>
     Private Function Order3(table As String) As String
         Dim id = p.OpenTable(table)
         p.Press("A12")
@@ -52,7 +52,7 @@ Public Class PaymentJobsTests
 
     ''' <summary>The sales count (the ranking's) adds each dish's quantity once; the paid table is free and opens a new order.</summary>
     <Fact>
-    Public Sub J20_PayingInCashMarksTheOrderPaidCountsTheDishesOpensTheDrawerAndFreesTheTable()
+    Public Sub PayingInCashMarksTheOrderPaidCountsTheDishesOpensTheDrawerAndFreesTheTable()
         Dim before = p.Server.Row("SELECT UnitsOnOrder FROM Products ORDER BY UserCode").Split(";"c).Select(Function(x) CDec(x)).ToArray()
         ' A printer of its own: on the shared one the kitchen ticket of this order at times never came (after the drawer pulses of earlier payments).
         Dim own As New PrinterStandIn()
@@ -97,7 +97,7 @@ Public Class PaymentJobsTests
     End Sub
 
     <Fact>
-    Public Sub J17_InvoiceDataMakeACustomerAndPrintOnTheInvoice()
+    Public Sub InvoiceDataMakeACustomerAndPrintOnTheInvoice()
         Dim id = Order3("Mesa 3")
         BtnClickII("btnInvoice")
         Dim inv = UcInvoiceInfo1
@@ -122,7 +122,7 @@ Public Class PaymentJobsTests
     End Sub
 
     <Fact>
-    Public Sub J18_InvoiceNumberOnTheSecondButtonThenChangedRefusingADuplicate()
+    Public Sub InvoiceNumberOnTheSecondButtonThenChangedRefusingADuplicate()
         svc.SetConfig(ConfigKey.ModInvoiceNoEnable, "1")
         ' An earlier invoice of the main series: its label is the schema's default, empty.
         p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, Status, FacturaID) VALUES (703, '99', '已结账', 119)")
@@ -164,7 +164,7 @@ Public Class PaymentJobsTests
     End Sub
 
     <Fact>
-    Public Sub J23_SplittingTheTicketMovesTheDishesToANewOrderOfTheTable()
+    Public Sub SplittingTheTicketMovesTheDishesToANewOrderOfTheTable()
         Dim id = Order3("Mesa 5")
         OrderJobsProgram.Answer(Of FormSplitTicket)(
             Sub(f)
@@ -181,7 +181,7 @@ Public Class PaymentJobsTests
     End Sub
 
     <Fact>
-    Public Sub J24_PrintGroupTotalsOnTheCalcReportButton()
+    Public Sub PrintGroupTotalsOnTheCalcReportButton()
         svc.SetConfig(ConfigKey.OrderByPrintGroup, "1")
         p.Server.Exec("UPDATE Categories SET PrintGroup = CategoryID")
         Order3("Mesa 6")

@@ -4,7 +4,7 @@ Imports DORVOLIO.Restaurant
 Imports FreeRes2019.My
 
 ''' <summary>
-''' The print jobs (J16, J21, J22, J29, J30, J45, J49) from the program's start, with the printer settings of
+''' The print jobs from the program's start, with the printer settings of
 ''' configWeb pointed at the ESC/POS printer stand-in; each test reads what the stand-in received.
 ''' </summary>
 <Collection("Program state"), AnswersEnd>
@@ -35,7 +35,7 @@ Public Class PrintingJobsTests
 
     ''' <summary>The kitchen gets what a line still has to send (one Pollo of the two the line holds).</summary>
     <Fact>
-    Public Sub J16_PrintSendsTheKitchenLinesThenTheBill()
+    Public Sub PrintSendsTheKitchenLinesThenTheBill()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
             StartWithOrder(server, printer)
             server.Exec("UPDATE [Order Details] SET Quantity = 2 WHERE UserCode = 'P1'")
@@ -59,7 +59,7 @@ Public Class PrintingJobsTests
     End Sub
 
     <Fact>
-    Public Sub J22_TheLabelButtonPrintsALabelALine()
+    Public Sub TheLabelButtonPrintsALabelALine()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
             Dim folder = IO.Path.Combine(printer.Folder, "tsc")
             IO.Directory.CreateDirectory(folder)
@@ -80,7 +80,7 @@ Public Class PrintingJobsTests
 
     ''' <summary>钱箱 right after the start, then the cash payment, each pulse the drawer of the receipt printer.</summary>
     <Fact>
-    Public Sub J21_TheDrawerPulseGoesToTheReceiptPrinter()
+    Public Sub TheDrawerPulseGoesToTheReceiptPrinter()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
             StartWithOrder(server, printer)
             server.Exec("UPDATE [Order Details] SET Action = '', PrnQty = 0")
@@ -98,7 +98,7 @@ Public Class PrintingJobsTests
     End Sub
 
     <Fact>
-    Public Sub J29_TheDayReportListsTheClosedOrdersAndTheirTotal()
+    Public Sub TheDayReportListsTheClosedOrdersAndTheirTotal()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
             StartWithOrder(server, printer)
             server.Exec("UPDATE Orders SET Status = '已结账', SubTotal = 60, FacturaID = 7 WHERE OrderID = 1001")
@@ -115,7 +115,7 @@ Public Class PrintingJobsTests
     ''' <summary>The paid order is reprinted from the day report, then again from the history after the day
     ''' closing, with the captions of the settings rows a new database has.</summary>
     <Fact>
-    Public Sub J30_TheTicketChosenInTheReportIsPrintedAgain()
+    Public Sub TheTicketChosenInTheReportIsPrintedAgain()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
             StartWithOrder(server, printer)
             server.Exec("UPDATE Orders SET Status = '已结账', SubTotal = 12, FacturaID = 7 WHERE OrderID = 1001")
@@ -144,7 +144,7 @@ Public Class PrintingJobsTests
     ''' <summary>The printers chosen in the combos (filled with those of configWeb) print the test text and are
     ''' saved; the kitchen printer saved is the one the next kitchen ticket reaches.</summary>
     <Fact>
-    Public Sub J45_ATestPrintPrintsTheTestTextAndSavesThePrinter()
+    Public Sub ATestPrintPrintsTheTestTextAndSavesThePrinter()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
             StartWithOrder(server, printer)
             server.Exec("UPDATE configWeb SET kevalue = '' WHERE keyname = 'PrinterCook'")
@@ -168,7 +168,7 @@ Public Class PrintingJobsTests
     End Sub
 
     <Fact>
-    Public Sub J49_TheQueueIsPrintedAndMarkedDoneAndCleared()
+    Public Sub TheQueueIsPrintedAndMarkedDoneAndCleared()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
             StartWithOrder(server, printer)
             server.Exec("INSERT INTO TaskList (Task) VALUES ('Reprint=1001')")

@@ -6,7 +6,7 @@ Imports DORVOLIO.Restaurant
 Imports DORVOLIO.TicketBAI
 
 ''' <summary>
-''' The report and day-closing jobs (J25–J28, J31–J33) from the program's start. Each test begins on the same
+''' The report and day-closing jobs from the program's start. Each test begins on the same
 ''' day: yesterday order 100 (Factura 4, Mesa 3, 30.00 cash), today 101 (Factura 5, Mesa 1, 10.00 cash, VAT
 ''' 10 %, invoiced to ACME SL) and 102 (Factura 6, Mesa 2, 22.00 by card, VAT 21 %), all paid, no table open.
 ''' Their e-invoices carry no customer name, as a table's order has none; 102 also has a "Retorno" invoice.
@@ -77,7 +77,7 @@ Public Class ReportJobsTests
     End Sub
 
     <Fact>
-    Public Sub J25_TheDayReportByDateAndStatusWithItsTotalsAndVat()
+    Public Sub TheDayReportByDateAndStatusWithItsTotalsAndVat()
         ReportOf(Date.Today)
         Assert.Equal({$"5{AcmeTitle}|Mesa 1|10.00 €|{today}", "6|Mesa 2|22.00 €|" & today}, Shown(p.Form.flpReportDay))
         Dim total = CType(p.Form.DataGridViewSum.DataSource, DataTable).Rows(0)
@@ -93,7 +93,7 @@ Public Class ReportJobsTests
     End Sub
 
     <Fact>
-    Public Sub J26_TheHistoryByDayByOrderAndByMonth()
+    Public Sub TheHistoryByDayByOrderAndByMonth()
         ReportOf(Date.Today)
         CloseDay()
         Assert.True(G.isReportHistory AndAlso G.isReportMounth AndAlso G.isReportHistoryByDay)
@@ -110,7 +110,7 @@ Public Class ReportJobsTests
     End Sub
 
     <Fact>
-    Public Sub J27_TheLinesOfAReportRowAndTheOpenOrders()
+    Public Sub TheLinesOfAReportRowAndTheOpenOrders()
         ReportOf(Date.Today)
         Dim row = p.Form.flpReportDay.Controls.OfType(Of UcReportDay)().First(Function(r) r.ProductNameLb.Text = "6")
         BtnClickII(row.ProductNameLb.Tag.ToString())
@@ -126,7 +126,7 @@ Public Class ReportJobsTests
     End Sub
 
     <Fact>
-    Public Sub J28_ClosingTheDayMovesThePaidOrdersToTheHistoryAndKeepsTheNumbers()
+    Public Sub ClosingTheDayMovesThePaidOrdersToTheHistoryAndKeepsTheNumbers()
         p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, OrderDate) VALUES (103, '4', 'Mesa 4', '服务中', @p0)", $"{today} 15:00")
         Dim refusal = ""
         OrderJobsProgram.Answer(Of Dialog1)(Sub(d)
@@ -145,7 +145,7 @@ Public Class ReportJobsTests
     End Sub
 
     <Fact>
-    Public Sub J31_TheInvoiceDataOfAPastOrder()
+    Public Sub TheInvoiceDataOfAPastOrder()
         ReportOf(Date.Today)
         BtnClickII(p.Form.flpReportDay.Controls.OfType(Of UcReportDay)().First(Function(r) r.ProductNameLb.Text.StartsWith("5")).ProductNameLb.Tag.ToString())
         p.Form.btnModifyInvoiceDates.PerformClick()
@@ -156,7 +156,7 @@ Public Class ReportJobsTests
     End Sub
 
     <Fact>
-    Public Sub J32_TheLoadedReportGoesToAnExcelFileOnTheDesktop()
+    Public Sub TheLoadedReportGoesToAnExcelFileOnTheDesktop()
         Dim desktop = Path.Combine(Path.GetTempPath(), "desktop-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(desktop)
         Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", desktop)
@@ -170,7 +170,7 @@ Public Class ReportJobsTests
     End Sub
 
     <Fact>
-    Public Sub J33_TheSalesRankingsAndTheirExport()
+    Public Sub TheSalesRankingsAndTheirExport()
         p.Server.Exec("UPDATE Products SET UnitsOnOrder = 5 WHERE UserCode = 'A12'")
         p.Server.Exec("UPDATE Products SET UnitsOnOrder = 2 WHERE UserCode = 'B1'")
         p.Form.TabControlMain.SelectedIndex = 8

@@ -5,7 +5,7 @@ Imports DORVOLIO.TicketBAI.Service
 Imports FreeRes2019.My
 
 ''' <summary>
-''' The TicketBAI jobs (J19, J34, J53) from the program's start, with configWeb ticketbaiApi pointed at
+''' The TicketBAI jobs from the program's start, with configWeb ticketbaiApi pointed at
 ''' the TicketBAI stand-in (stubs/TicketBai) and the printers at the printer stand-in.
 ''' </summary>
 <Collection("Program state"), AnswersEnd>
@@ -37,7 +37,7 @@ Public Class TicketBaiJobsTests
     End Sub
 
     <Fact>
-    Public Sub J19_PayingRegistersTheInvoiceAndTheTicketCarriesItsNumberAndQr()
+    Public Sub PayingRegistersTheInvoiceAndTheTicketCarriesItsNumberAndQr()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
             StartWithTicketBai(server, printer)
             BtnClickII("flpPay:Cash")
@@ -60,7 +60,7 @@ Public Class TicketBaiJobsTests
     End Sub
 
     <Fact>
-    Public Sub J34_TheTicketBaiFormShowsTheMonthlyAndDailyVatAndExportsIt()
+    Public Sub TheTicketBaiFormShowsTheMonthlyAndDailyVatAndExportsIt()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
             Dim service = StartWithTicketBai(server, printer)
             server.Exec("INSERT INTO Orders (OrderID, CustomerID, ShipCity, Status, TaxInclude, OrderDate, RequiredDate) VALUES (1002, '1', 'Mesa 1', '服务中', 1, @p0, @p0)", Date.Today.ToString("yyyy-MM-dd"))
@@ -100,7 +100,7 @@ Public Class TicketBaiJobsTests
     End Sub
 
     <Fact>
-    Public Sub J53_TheVerificationButtonShowsTheAnswerAndAWrongNifIsRefused()
+    Public Sub TheVerificationButtonShowsTheAnswerAndAWrongNifIsRefused()
         Using server As New SqlServerStandIn(), printer As New PrinterStandIn()
             Dim service = StartWithTicketBai(server, printer)
             Dim form = MyProject.Forms.FormRes
