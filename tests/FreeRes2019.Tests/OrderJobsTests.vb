@@ -419,9 +419,11 @@ Public Class OrderJobsTests
     ''' <summary>The order total: lines less their percent discount, less the order's discount amount.</summary>
     <Fact>
     Public Sub OrderTotalTakesLineAndOrderDiscounts()
-        p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, Status, Discount) VALUES (702, '99', '服务中', 1)")
-        p.Server.Exec("INSERT INTO [Order Details] (OrderID, UserCode, ProductName, Quantity, UnitPrice, Discount) VALUES (702, 'A12', 'Paella', 2, 12.5, 10), (702, 'B1', 'Agua', 1, 2, 0)")
-        Assert.Equal(23.5D, New DORVOLIO.Restaurant.Rservice().OrderTotal(702, True))
-        Assert.Equal("23.5000", p.Server.Row("SELECT SubTotal FROM Orders WHERE OrderID=702"))
+        ' An order number that the other tests of this database have not taken.
+        Dim id = CInt(p.Server.Scalar("SELECT ISNULL(MAX(OrderID), 0) + 1 FROM Orders"))
+        p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, Status, Discount) VALUES (@p0, '99', '服务中', 1)", id)
+        p.Server.Exec("INSERT INTO [Order Details] (OrderID, UserCode, ProductName, Quantity, UnitPrice, Discount) VALUES (@p0, 'A12', 'Paella', 2, 12.5, 10), (@p0, 'B1', 'Agua', 1, 2, 0)", id)
+        Assert.Equal(23.5D, New DORVOLIO.Restaurant.Rservice().OrderTotal(id, True))
+        Assert.Equal("23.5000", p.Server.Row("SELECT SubTotal FROM Orders WHERE OrderID=@p0", id))
     End Sub
 End Class
