@@ -156,7 +156,7 @@ start """" ""FreeRes2019.exe"" "
 
         ClassMesas.Desk_init(flpDesk)
         Await ClassCustomerGroup.CustomerGroup_init(flpCusGroup0)
-        Dim t9 = Task.Run(Sub()
+        Dim initNavigationTask = Task.Run(Sub()
                               Me.Invoke(Sub()
                                             service.Init导航关系()
                                             ClassCustomerGroup.CustomerGroup_refresh(flpCusGroup0)
@@ -265,8 +265,8 @@ start """" ""FreeRes2019.exe"" "
         Await Task.Delay(400)
         init4MenuEdit()
         init5CustomerEdit()
-        Dim t001 As New Threading.Thread(AddressOf initMain)
-        t001.Start()
+        Dim initMainThread As New Threading.Thread(AddressOf initMain)
+        initMainThread.Start()
 
         init6Config()
         ClassProduct.initMenuPhoto(False, False)

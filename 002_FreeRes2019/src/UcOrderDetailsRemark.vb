@@ -73,8 +73,8 @@ Public Class UcOrderDetailsRemark
                 .UcOrderCtrlID = NO
             End With
 
-            Dim _t1 = New Threading.Thread(AddressOf FormRes.ThreadProcess)
-            _t1.Start(addOrderQty)
+            Dim saveThread = New Threading.Thread(AddressOf FormRes.ThreadProcess)
+            saveThread.Start(addOrderQty)
 
             '刷新主菜单
 

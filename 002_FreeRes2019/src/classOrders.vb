@@ -94,8 +94,8 @@ Public Class ClassOrders
 
             ' The tile and counter already show the new value before this thread starts. The save
             ' runs off the UI thread, so the screen does not wait for it.
-            Dim t2 As New Threading.Thread(AddressOf FormRes.ThreadProcess)
-            t2.Start(addOrderQty1)
+            Dim saveThread As New Threading.Thread(AddressOf FormRes.ThreadProcess)
+            saveThread.Start(addOrderQty1)
 
             UcOrderCtrl.DelayHideBtns()
 
