@@ -467,12 +467,12 @@ Module ModuleMain
 #Region "按钮功能"
 
     ''' <summary>
-    ''' Async Sub, so callers do not wait for the awaited prints to finish. FacturaID starts as the
+    ''' Async Sub, so callers do not wait for the awaited prints to finish. orderID starts as the
     ''' current order id.
     ''' </summary>
     Public Async Sub BtnClickII(ByVal 按钮功能 As EnumsRes.BtnFunction, ByVal ParamArray strBtnTag() As String)
         Dim svc1 As New Rservice
-        Dim FacturaID As String = G.Global_LastOrderID
+        Dim orderID As String = G.Global_LastOrderID
         Select Case 按钮功能
 
             Case EnumsRes.BtnFunction.flpDesk
@@ -481,24 +481,24 @@ Module ModuleMain
                 Dim deskCustomerID As String = strBtnTag(1).ToString
                 Dim deskName As String = strBtnTag(3).ToString
                 If strBtnTag.Length > 2 Then
-                    FacturaID = strBtnTag(2).ToString
+                    orderID = strBtnTag(2).ToString
                 Else
-                    FacturaID = ""
+                    orderID = ""
                 End If
                 ' A desk with no numeric order id gets a new order numbered max(OrderID)+1. On an
                 ' empty table MAX is NULL and the result is "". The fallback is then yyMMdd×100+1;
                 ' for example, date code 123456 gives 12345601.
-                If Not DORVOLIO.Restaurant.Rservice.IsNumeric(FacturaID) Then
+                If Not DORVOLIO.Restaurant.Rservice.IsNumeric(orderID) Then
                     Dim sqlMaxID As String = "SELECT max(OrderID)+1 FROM Orders"
-                    FacturaID = SQL_quiry1(sqlMaxID)
-                    If Not DORVOLIO.Restaurant.Rservice.IsNumeric(FacturaID) Then FacturaID = (Format(Now.Date, "yyMMdd").ToInt * 100 + 1).ToString
+                    orderID = SQL_quiry1(sqlMaxID)
+                    If Not DORVOLIO.Restaurant.Rservice.IsNumeric(orderID) Then orderID = (Format(Now.Date, "yyMMdd").ToInt * 100 + 1).ToString
                     ' Single quotes are doubled inside the values, so desk and customer names with
                     ' quotes still form valid literals.
                     Dim sqlNewOrder As String = String.Format("INSERT INTO [Orders] ([OrderID],[ShipCity],[TaxInclude],[CustomerID], [Status],RequiredDate,OrderDate) VALUES ({0},'{1}','True','{2}','服务中','{3}','{4}')",
-                                                              FacturaID, deskName.Replace("'", "''"), deskCustomerID.Replace("'", "''"), Format(Now.Date, "yyyy-MM-dd"), Format(Now.Date, "yyyy-MM-dd"))
+                                                              orderID, deskName.Replace("'", "''"), deskCustomerID.Replace("'", "''"), Format(Now.Date, "yyyy-MM-dd"), Format(Now.Date, "yyyy-MM-dd"))
                     SQL_quiry1(sqlNewOrder)
                 End If
-                G.Global_LastOrderID = FacturaID
+                G.Global_LastOrderID = orderID
                 If strBtnTag.Length > 3 Then
                     FormRes.LabelDeskNo.Text = strBtnTag(3).ToString
                 Else
@@ -519,17 +519,17 @@ Module ModuleMain
                                                                          "FROM      [Order Details] INNER JOIN" & vbCrLf &
                                                                          "                Orders ON [Order Details].OrderID = Orders.OrderID" & vbCrLf &
                                                                          "WHERE   ([Order Details].OrderID ={0})" & vbCrLf &
-                                                                         "GROUP BY Orders.Discount  ", FacturaID))
+                                                                         "GROUP BY Orders.Discount  ", orderID))
                 FormRes.NumericUpDownDiscountPercent.Value = If(DORVOLIO.Restaurant.Rservice.IsNumeric(discountPercent), discountPercent.ToInt, 0)
                 FormRes.NumericUpDownDiscount.Focus()
                 FormRes.NumericUpDownDiscount.Select(0, FormRes.NumericUpDownDiscount.Text.Length)
 
             Case EnumsRes.BtnFunction.OrderDiscountOK
                 FormRes.GroupBoxDiscount.Visible = False
-                Dim sqlDiscount As String = $"update Orders Set Discount={FormRes.NumericUpDownDiscount.Value} where OrderID={FacturaID}"
+                Dim sqlDiscount As String = $"update Orders Set Discount={FormRes.NumericUpDownDiscount.Value} where OrderID={orderID}"
                 SQL_quiry1(sqlDiscount)
                 FormRes.LabelDiscountReal.Text = FormRes.NumericUpDownDiscount.Value.ToString
-                Dim discountTotal As Decimal = svc1.OrderTotal(FacturaID.ToInt, True)
+                Dim discountTotal As Decimal = svc1.OrderTotal(orderID.ToInt, True)
                 FormRes.LabelTotal.Text = FormatNumber(discountTotal, 2)
 
             Case EnumsRes.BtnFunction.OrderDiscountPercentOK
@@ -537,35 +537,35 @@ Module ModuleMain
                 Dim discountAmount As Decimal = SQL_quiry1(String.Format("Select  {0} / 100.00 * SUM((100.00 - [Order Details].Discount) / 100 * [Order Details].Quantity * [Order Details].UnitPrice)            " & vbCrLf &
                                                                          "FROM      [Order Details] INNER JOIN" & vbCrLf &
                                                                          "                Orders ON [Order Details].OrderID = Orders.OrderID" & vbCrLf &
-                                                                         "WHERE   ([Order Details].OrderID ={1}) ", FormRes.NumericUpDownDiscountPercent.Value, FacturaID)).ToDecimal
+                                                                         "WHERE   ([Order Details].OrderID ={1}) ", FormRes.NumericUpDownDiscountPercent.Value, orderID)).ToDecimal
                 FormRes.NumericUpDownDiscount.Value = discountAmount
                 ' Goes through OrderDiscountOK by tag, so the percent path saves and shows the
                 ' total exactly as the amount path does.
                 BtnClickII("OrderDiscountOK")
 
             Case EnumsRes.BtnFunction.refreshOrder
-                If DORVOLIO.Restaurant.Rservice.IsNumeric(FacturaID) Then
+                If DORVOLIO.Restaurant.Rservice.IsNumeric(orderID) Then
                     FormRes.flpOrdersMenu.AutoScrollPosition = New Point(0, 0)
                     FormRes.page2_L_panel_flpOrderDetalis.AutoScrollPosition = New Point(0, 0)
-                    FormRes.LabelOrderID.Text = FacturaID & "-" & SQL_quiry1($"SELECT FacturaID  FROM Orders where OrderID={FacturaID}")
-                    ClassCategorie.loadcatalogo(FacturaID, FormRes.flpCategory)
-                    ClassOrders.RefreshOrdersMenu(FacturaID, FormRes.flpOrdersMenu, Nothing, Nothing, False)
-                    ClassOrders.refreshOrderDetalis(FacturaID, FormRes.page2_L_panel_flpOrderDetalis, Nothing)
-                    Dim refreshTotal As Decimal = svc1.OrderTotal(FacturaID.ToInt, True)
+                    FormRes.LabelOrderID.Text = orderID & "-" & SQL_quiry1($"SELECT FacturaID  FROM Orders where OrderID={orderID}")
+                    ClassCategorie.loadcatalogo(orderID, FormRes.flpCategory)
+                    ClassOrders.RefreshOrdersMenu(orderID, FormRes.flpOrdersMenu, Nothing, Nothing, False)
+                    ClassOrders.refreshOrderDetalis(orderID, FormRes.page2_L_panel_flpOrderDetalis, Nothing)
+                    Dim refreshTotal As Decimal = svc1.OrderTotal(orderID.ToInt, True)
                     FormRes.LabelTotal.Text = FormatNumber(refreshTotal, 2)
                     ' The order's own discount and diners.
-                    Dim refreshID = FacturaID.ToInt
+                    Dim refreshID = orderID.ToInt
                     Dim refreshOrder = Startup.fsql.Select(Of ResOrders)().Where(Function(a) a.OrderID = refreshID).First()
                     FormRes.LabelDiscountReal.Text = If(refreshOrder?.Discount, 0).ToString
                     FormRes.LabelPers.Text = If(refreshOrder?.Body, 0).ToString
                 End If
 
             Case EnumsRes.BtnFunction.ChangeDesk
-                DialogChangeDesk.showinfo(FacturaID)
+                DialogChangeDesk.showinfo(orderID)
                 If DialogChangeDesk.ShowDialog() = DialogResult.OK Then
                     Dim newCustomerID As String = $"Select top 1 [CustomerID]  FROM [Customers] where [CompanyName]=N'{DialogChangeDesk.TextBoxDeskNew.Text.Replace("'", "''")}' or [Phone]=N'{DialogChangeDesk.TextBoxDeskNew.Text.Replace("'", "''")}'"
                     newCustomerID = SQL_quiry1(newCustomerID)
-                    Dim sqlDesk As String = $"update Orders set CustomerID=N'{newCustomerID}' where OrderID={FacturaID}"
+                    Dim sqlDesk As String = $"update Orders set CustomerID=N'{newCustomerID}' where OrderID={orderID}"
                     SQL_quiry1(sqlDesk)
                     sqlDesk = $"SELECT  [CompanyName]  FROM [Customers] where [CustomerID]='{newCustomerID}'"
                     FormRes.LabelDeskNo.Text = SQL_quiry1(sqlDesk)
@@ -574,8 +574,8 @@ Module ModuleMain
 
             Case EnumsRes.BtnFunction.ChangeInvoiceNo
                 If Not svc1.GetConfigBool(EnumsRes.ConfigKey.ModInvoiceNoEnable) Then Exit Select
-                DialogChangeInvoiceNo.showinfo(FacturaID)
-                If DialogChangeInvoiceNo.ShowDialog() = DialogResult.OK Then FormRes.LabelOrderID.Text = FacturaID & "-" & SQL_quiry1($"Select Case When InvoiceLabel Is Not NULL Then ' [' + InvoiceLabel +']'  else '' end + case when FacturaID is not null then cast(FacturaID as varchar(max))  else '' end as FacturaID  FROM Orders where OrderID={FacturaID}")
+                DialogChangeInvoiceNo.showinfo(orderID)
+                If DialogChangeInvoiceNo.ShowDialog() = DialogResult.OK Then FormRes.LabelOrderID.Text = orderID & "-" & SQL_quiry1($"Select Case When InvoiceLabel Is Not NULL Then ' [' + InvoiceLabel +']'  else '' end + case when FacturaID is not null then cast(FacturaID as varchar(max))  else '' end as FacturaID  FROM Orders where OrderID={orderID}")
                 DialogChangeInvoiceNo.Dispose()
 
             Case EnumsRes.BtnFunction.Pers
@@ -590,12 +590,12 @@ Module ModuleMain
                 FormRes.NumericUpDownPers.Visible = False
                 FormRes.LabelPersTitle.Visible = False
                 FormRes.btnPersOK.Visible = False
-                Dim sqlPers As String = $"update Orders Set Body={FormRes.NumericUpDownPers.Value} where OrderID={FacturaID}"
+                Dim sqlPers As String = $"update Orders Set Body={FormRes.NumericUpDownPers.Value} where OrderID={orderID}"
                 SQL_quiry1(sqlPers)
                 FormRes.LabelPers.Text = FormRes.NumericUpDownPers.Value.ToString
 
             Case EnumsRes.BtnFunction.Back2Desk
-                svc1.RecordHisTotal(FacturaID.ToInt)
+                svc1.RecordHisTotal(orderID.ToInt)
                 FormRes.TabControlMain.SelectedIndex = 0
 
             Case EnumsRes.BtnFunction.HideToolsBar
@@ -606,11 +606,11 @@ Module ModuleMain
                 FormRes.page2_TplOrders.ColumnStyles(2).Width = If(isToolsbarFull, G.ToolsbarWidth / 3 + 10, G.ToolsbarWidth)
 
             Case EnumsRes.BtnFunction.flpCategory
-                ClassOrders.RefreshOrdersMenu(FacturaID, FormRes.flpOrdersMenu, strBtnTag(1).ToString, Nothing, False)
+                ClassOrders.RefreshOrdersMenu(orderID, FormRes.flpOrdersMenu, strBtnTag(1).ToString, Nothing, False)
                 FormRes.flpOrdersMenu.AutoScrollPosition = New Point(0, 0)
 
             Case EnumsRes.BtnFunction.flpOrdersMenuSerch
-                ClassOrders.RefreshOrdersMenu(FacturaID, FormRes.flpOrdersMenu, Nothing, strBtnTag(1).ToString, False)
+                ClassOrders.RefreshOrdersMenu(orderID, FormRes.flpOrdersMenu, Nothing, strBtnTag(1).ToString, False)
                 FormRes.flpOrdersMenu.AutoScrollPosition = New Point(0, 0)
 
             Case EnumsRes.BtnFunction.ConfigSerch
@@ -620,13 +620,13 @@ Module ModuleMain
             Case EnumsRes.BtnFunction.flpOrders
 
             Case EnumsRes.BtnFunction.btnAddmenu
-                ClassOrders.AddToOrders(strBtnTag, FacturaID)
+                ClassOrders.AddToOrders(strBtnTag, orderID)
 
             Case EnumsRes.BtnFunction.btnMinusmenu
-                ClassOrders.AddToOrders(strBtnTag, FacturaID)
+                ClassOrders.AddToOrders(strBtnTag, orderID)
 
             Case EnumsRes.BtnFunction.btnPopupOrderRemark
-                UcOrderDetailsRemark1.SetItem(FacturaID.ToInt, strBtnTag(1).ToInt, strBtnTag(2))
+                UcOrderDetailsRemark1.SetItem(orderID.ToInt, strBtnTag(1).ToInt, strBtnTag(2))
 
             Case EnumsRes.BtnFunction.btnPopupOrderRemarkMonitor1
 
@@ -636,15 +636,15 @@ Module ModuleMain
             Case EnumsRes.BtnFunction.CleanOrder
                 Dialog1.LabelInfo.Text = "清空单据？"
                 If Dialog1.ShowDialog() = DialogResult.OK Then
-                    Dim sqlClean As String = $"delete from [Order Details] where OrderID={FacturaID}"
+                    Dim sqlClean As String = $"delete from [Order Details] where OrderID={orderID}"
                     SQL_quiry1(sqlClean)
                     ' Run after the delete, so this returns "" and the total shown becomes 0.
-                    Dim cleanTotal As String = SQL_quiry1("SELECT   UnitPrice* Quantity  FROM [Order Details] where OrderID=" & FacturaID)
+                    Dim cleanTotal As String = SQL_quiry1("SELECT   UnitPrice* Quantity  FROM [Order Details] where OrderID=" & orderID)
                     If cleanTotal.Length = 0 Then cleanTotal = "0"
                     FormRes.LabelTotal.Text = FormatNumber(cleanTotal, 2)
-                    ClassCategorie.loadcatalogo(FacturaID, FormRes.flpCategory)
-                    ClassOrders.RefreshOrdersMenu(FacturaID, FormRes.flpOrdersMenu, Nothing, Nothing, False)
-                    ClassOrders.refreshOrderDetalis(FacturaID, FormRes.page2_L_panel_flpOrderDetalis, Nothing)
+                    ClassCategorie.loadcatalogo(orderID, FormRes.flpCategory)
+                    ClassOrders.RefreshOrdersMenu(orderID, FormRes.flpOrdersMenu, Nothing, Nothing, False)
+                    ClassOrders.refreshOrderDetalis(orderID, FormRes.page2_L_panel_flpOrderDetalis, Nothing)
                     FormRes.flpOrdersMenu.AutoScrollPosition = New Point(0, 0)
                     FormRes.page2_L_panel_flpOrderDetalis.AutoScrollPosition = New Point(0, 0)
                 End If
@@ -653,7 +653,7 @@ Module ModuleMain
             Case EnumsRes.BtnFunction.CancelDesk
                 Dialog1.LabelInfo.Text = "注销台号？"
                 If Dialog1.ShowDialog() = DialogResult.OK Then
-                    svc1.CancelDesk(FacturaID.ToInt)
+                    svc1.CancelDesk(orderID.ToInt)
                     FormRes.TabControlMain.SelectedIndex = 0
                 End If
                 Dialog1.Dispose()
@@ -728,7 +728,7 @@ Module ModuleMain
                 ' Day reports are printed without an order, so the empty-order check only applies
                 ' to tickets.
                 If strBtnTag(1).ToString <> "DayReport" Then
-                    Dim sqlDetailCount As String = $"select count(*) from [Order Details] where OrderID= {FacturaID}"
+                    Dim sqlDetailCount As String = $"select count(*) from [Order Details] where OrderID= {orderID}"
                     If SQL_quiry1(sqlDetailCount).ToDecimal = 0 Then
                         Dialog1.LabelInfo.Text = "单据为空！"
                         Dialog1.ShowDialog()
@@ -736,15 +736,15 @@ Module ModuleMain
                         Exit Sub
                     End If
                 End If
-                Await ClassPrintTicket.PrintIt(EnumsTools.ToPrintTypeEnum(strBtnTag(1)), FacturaID, "", False)
-                If Not String.IsNullOrEmpty(FacturaID) Then
+                Await ClassPrintTicket.PrintIt(EnumsTools.ToPrintTypeEnum(strBtnTag(1)), orderID, "", False)
+                If Not String.IsNullOrEmpty(orderID) Then
                     ' Runs after the print has been awaited, on its own thread. It waits 500 ms,
                     ' recomputes the totals, then copies SubTotal into HisTotal. The lambda
-                    ' captures FacturaID and svc1 as they are now.
+                    ' captures orderID and svc1 as they are now.
                     Dim hisTotalThread As New Thread(Sub()
                                                          Thread.Sleep(500)
-                                                         svc1.OrderTotal(FacturaID.ToInt, True)
-                                                         Dim sqlHisTotal As String = $"Update  Orders set  HisTotal=SubTotal where OrderID={FacturaID}"
+                                                         svc1.OrderTotal(orderID.ToInt, True)
+                                                         Dim sqlHisTotal As String = $"Update  Orders set  HisTotal=SubTotal where OrderID={orderID}"
                                                          SQL_quiry1(sqlHisTotal)
                                                      End Sub)
                     hisTotalThread.Start()
@@ -784,10 +784,10 @@ Module ModuleMain
 
 
             Case EnumsRes.BtnFunction.btnTscLabel
-                ClassPrintTicket.PrintTscLabel(FacturaID, Nothing)
+                ClassPrintTicket.PrintTscLabel(orderID, Nothing)
 
             Case EnumsRes.BtnFunction.preTicket
-                ClassOrders.refreshOrderDetalis(FacturaID, FormRes.page2_L_panel_flpOrderDetalis, strBtnTag(1).ToString)
+                ClassOrders.refreshOrderDetalis(orderID, FormRes.page2_L_panel_flpOrderDetalis, strBtnTag(1).ToString)
 
             Case EnumsRes.BtnFunction.Cajon
                 If svc1.GetConfigBool(EnumsRes.ConfigKey.PrintCajonEnable2) Then
@@ -798,7 +798,7 @@ Module ModuleMain
 
             Case EnumsRes.BtnFunction.flpPay
 
-                Dim TotalDetailCount As String = $"select count(*) from [Order Details] where OrderID= {FacturaID}"
+                Dim TotalDetailCount As String = $"select count(*) from [Order Details] where OrderID= {orderID}"
                 TotalDetailCount = SQL_quiry1(TotalDetailCount)
                 If TotalDetailCount.ToDecimal = 0 Then
                     Dialog1.LabelInfo.Text = "单据为空！"
@@ -807,10 +807,10 @@ Module ModuleMain
                     Exit Sub
                 End If
 
-                svc1.PrintAuto(FacturaID.ToInt, False, False, My.Settings.miniFace.ToInt)
-                FormRes.LabelOrderID.Text = svc1.OrderLabelOrderID(FacturaID.ToInt)
+                svc1.PrintAuto(orderID.ToInt, False, False, My.Settings.miniFace.ToInt)
+                FormRes.LabelOrderID.Text = svc1.OrderLabelOrderID(orderID.ToInt)
 
-                UcPay1.Pay_OrderID = FacturaID
+                UcPay1.Pay_OrderID = orderID
                 UcPay1.cdown = 8
                 UcPay1.TimerCdown.Enabled = False
                 UcPay1.TimerHide.Enabled = False
@@ -821,14 +821,14 @@ Module ModuleMain
                 ' height 300 give top 250.
                 UcPay1.Top = ((UcPay1.TopLevelControl.Height - UcPay1.Height) / 2).ToInt
                 UcPay1.Left = ((UcPay1.TopLevelControl.Width - UcPay1.Width) / 2).ToInt
-                Dim TotalAmount As Decimal = svc1.OrderTotal(FacturaID.ToInt, True)
+                Dim TotalAmount As Decimal = svc1.OrderTotal(orderID.ToInt, True)
                 ' HisTotal is only ever raised or filled in here, never lowered.
-                Dim sql1 = $"Update  Orders set  HisTotal=SubTotal where (HisTotal<SubTotal or HisTotal is null) and OrderID={FacturaID}"
+                Dim sql1 = $"Update  Orders set  HisTotal=SubTotal where (HisTotal<SubTotal or HisTotal is null) and OrderID={orderID}"
                 Call SQL_quiry1(sql1)
                 UcPay1.TextBoxTTOTAL.Text = FormatNumber(TotalAmount, 2, , , )
                 UcPay1.LabelInfo.Text = ""
                 UcPay1.CheckBoxPrn.Checked = False
-                Dim SqlText = $"select [Status] from Orders where OrderID={FacturaID}"
+                Dim SqlText = $"select [Status] from Orders where OrderID={orderID}"
                 SqlText = SQL_quiry1(SqlText)
 
                 ' Printing is preselected unless the order is already in the '结账中' state.
@@ -851,11 +851,11 @@ Module ModuleMain
                 UcPay1.BringToFront()
 
             Case EnumsRes.BtnFunction.btnInvoice
-                UcInvoiceInfo1.refreshtxtInvoice(FacturaID, EnumsRes.PrintType.ticket, False)
+                UcInvoiceInfo1.refreshtxtInvoice(orderID, EnumsRes.PrintType.ticket, False)
             Case EnumsRes.BtnFunction.btnInvoice2
-                svc1.PrintAuto(FacturaID.ToInt, True, False, My.Settings.miniFace.ToInt)
-                Await ClassPrintTicket.PrintIt(EnumsRes.PrintType.ticket, FacturaID, "", False)
-                FormRes.LabelOrderID.Text = svc1.OrderLabelOrderID(FacturaID.ToInt)
+                svc1.PrintAuto(orderID.ToInt, True, False, My.Settings.miniFace.ToInt)
+                Await ClassPrintTicket.PrintIt(EnumsRes.PrintType.ticket, orderID, "", False)
+                FormRes.LabelOrderID.Text = svc1.OrderLabelOrderID(orderID.ToInt)
             Case EnumsRes.BtnFunction.btnSplitTicket
 
                 If FormSplitTicket.ShowDialog = DialogResult.Yes Then
