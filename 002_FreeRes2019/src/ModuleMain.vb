@@ -118,7 +118,7 @@ Module ModuleMain
                 ' carries on after the day is closed. The result is a ready VALUES list
                 ' "maxFactura,maxAlbaran,maxOrder,1". For example, maxima 120, 45 and 380 give
                 ' "120,45,380,1". An empty Orders table gives "0,0,0,1".
-                Dim facturaID As String = SQL_quiry1("SELECT   cast(derivedtbl_1.FacturaID as nvarchar(max)) + ',' + " &
+                Dim seedValues As String = SQL_quiry1("SELECT   cast(derivedtbl_1.FacturaID as nvarchar(max)) + ',' + " &
                                   " cast(derivedtbl_2.AlbaranID as nvarchar(max)) + ',' + " &
                                   " cast(derivedtbl_3.OrderID as nvarchar(max)) + ',1' " & vbCrLf &
                                   "FROM      (SELECT  case when MAX(FacturaID) is null then 0 else MAX(FacturaID) end  AS FacturaID  FROM Orders) AS derivedtbl_1 CROSS JOIN" & vbCrLf &
@@ -135,7 +135,7 @@ Module ModuleMain
                 ' Seeds Orders with one row that holds the old maxima, so the next table opened
                 ' gets max(OrderID)+1 and does not restart from 1. This must run after both DELETE
                 ' statements, or the seed row would be removed.
-                SQL_quiry1($"INSERT INTO Orders  (FacturaID, AlbaranID, OrderID, TaxInclude) VALUES ({facturaID})")
+                SQL_quiry1($"INSERT INTO Orders  (FacturaID, AlbaranID, OrderID, TaxInclude) VALUES ({seedValues})")
 
                 ' Only truncates when the log table exists, so databases without it still close
                 ' the day.
@@ -167,14 +167,14 @@ Module ModuleMain
         End If
 
         Try
-            Dim Poc As New SqlConnection(G.ConPublic.ConnectionString)
+            Dim connection As New SqlConnection(G.ConPublic.ConnectionString)
 
-            Poc.Open()
+            connection.Open()
             Try
                 If G.ConPublic.State = ConnectionState.Closed Then G.ConPublic.Open()
                 Dim cmd As New SqlCommand()
 
-                cmd.Connection = Poc
+                cmd.Connection = connection
                 ' CommandTimeout is in seconds, so 600000 is about 6.9 days.
                 cmd.CommandTimeout = 600000
 
@@ -198,8 +198,8 @@ Module ModuleMain
             Catch ex As Exception
                 Return ("错误" + ex.Message)
             Finally
-                Poc.Close()
-                Poc.Dispose()
+                connection.Close()
+                connection.Dispose()
 
             End Try
         Catch ex As Exception
