@@ -24,11 +24,11 @@ Public Class ClassOrders
         ' strArray holds action, tile position, code, category ID and an optional step, in that
         ' order.
         Dim action As String = strArray(0)
-        Dim orderID As String = strArray(1)
+        Dim tilePosition As String = strArray(1)
         '2=code number
         Dim userCode As String = strArray(2)
 
-        Dim fpCateOrderid As String = strArray(3)
+        Dim categoryID As String = strArray(3)
 
         ' The fifth element is optional and defaults to 1. When present, it is converted from
         ' string to Integer here, so a non-numeric value throws.
@@ -38,7 +38,7 @@ Public Class ClassOrders
         ' The second element is a position in flpOrdersMenu, not an order ID. It relies on tiles
         ' staying in the order they were created in initOrdersMenu and reused in
         ' RefreshOrdersMenu.
-        Dim UcOrderCtrl As UcOrderCtrl = FormRes.flpOrdersMenu.Controls.Item(CInt(orderID))
+        Dim UcOrderCtrl As UcOrderCtrl = FormRes.flpOrdersMenu.Controls.Item(CInt(tilePosition))
 
         index += 1
         Debug.WriteLine($"AddToOrders  {index} : {userCode} x {UcOrderCtrl.Quantity.Text}")
@@ -69,7 +69,7 @@ Public Class ClassOrders
 
             '分类计数
 
-            Dim categoryIDS As Control() = FormRes.flpCategory.Controls.Find($"flpCategory{fpCateOrderid}", False)
+            Dim categoryIDS As Control() = FormRes.flpCategory.Controls.Find($"flpCategory{categoryID}", False)
             If categoryIDS.Length > 0 Then
                 Dim ucCategorie As UcCategories = categoryIDS(0)
                 If ucCategorie IsNot Nothing Then
@@ -89,7 +89,7 @@ Public Class ClassOrders
                 .OrderID = SQL_OrderID.ToInt,
                 .Quantity = Quantity,
                 .QuantityOrg = org,
-                .UcOrderCtrlID = orderID.ToInt
+                .UcOrderCtrlID = tilePosition.ToInt
             }
 
             ' The tile and counter already show the new value before this thread starts. The save
@@ -150,11 +150,11 @@ Public Class ClassOrders
         Try
 
             ' Note the inversion: the flag is True when the photo setting is off.
-            Dim enablePhone As Boolean = True
+            Dim disablePhoto As Boolean = True
             ' If reading the photo setting fails, the key is added as False and the config is
-            ' reloaded. enablePhone then stays True for this pass.
+            ' reloaded. disablePhoto then stays True for this pass.
             Try
-                enablePhone = Not rservice.GetConfigBool(ConfigKey.enablePhoto)
+                disablePhoto = Not rservice.GetConfigBool(ConfigKey.enablePhoto)
             Catch ex As Exception
                 rservice.AddBool(ConfigKey.enablePhoto, Nothing, False)
                 rservice.loadCfg(False)
@@ -186,7 +186,7 @@ Public Class ClassOrders
                     add = True
                 End If
 
-                UcOrderCtrl.SetItem(dr, index, CategoryID, enablePhone, search)
+                UcOrderCtrl.SetItem(dr, index, CategoryID, disablePhoto, search)
                 If add Then
                     ctrlList.Add(UcOrderCtrl)
                 End If
@@ -209,10 +209,10 @@ Public Class ClassOrders
         ' tenth of the range, for example 200 and 100 for a maximum of 1000.
         FormRes.VScroll_flpOrdersMenu.Visible = FormRes.flpOrdersMenu.VerticalScroll.Visible
         If FormRes.flpOrdersMenu.VerticalScroll.Visible Then
-            Dim m1 = FormRes.flpOrdersMenu.VerticalScroll.Maximum
-            FormRes.VScroll_flpOrdersMenu.Maximum = m1
-            FormRes.VScroll_flpOrdersMenu.LargeChange = (m1 / 5).ToInt
-            FormRes.VScroll_flpOrdersMenu.SmallChange = (m1 / 10).ToInt
+            Dim scrollMaximum = FormRes.flpOrdersMenu.VerticalScroll.Maximum
+            FormRes.VScroll_flpOrdersMenu.Maximum = scrollMaximum
+            FormRes.VScroll_flpOrdersMenu.LargeChange = (scrollMaximum / 5).ToInt
+            FormRes.VScroll_flpOrdersMenu.SmallChange = (scrollMaximum / 10).ToInt
         End If
     End Sub
 
@@ -320,12 +320,12 @@ Public Class ClassOrders
         Dim prefix = If(tag1 = "test", flpApp.Name, tag1)
 
         Dim cmd As New SqlCommand()
-        Dim cnNorthwind As New SqlConnection(G.ConnectionString)
+        Dim connection As New SqlConnection(G.ConnectionString)
         Dim ctrlList = New List(Of Control)()
         Try
             Dim dr As SqlDataReader
-            cnNorthwind.Open()
-            cmd.Connection = cnNorthwind
+            connection.Open()
+            cmd.Connection = connection
             cmd.CommandText = strSQL
             dr = cmd.ExecuteReader()
             While dr.Read()
@@ -347,7 +347,7 @@ Public Class ClassOrders
                 ctrlList.Add(buttonNew)
             End While
             dr.Close()
-            cnNorthwind.Close()
+            connection.Close()
 
             If ctrlList.Count > 0 Then
                 flpApp.Controls.AddRange(ctrlList.ToArray)
@@ -459,13 +459,13 @@ ORDER BY Categories.PrintGroup, DATALENGTH([Order Details].UserCode), [Order Det
         End If
         ' Create Instance of Connection and Command Object
         Dim myCommand As New SqlCommand()
-        Dim cnNorthwind As New SqlConnection(G.ConnectionString)
+        Dim connection As New SqlConnection(G.ConnectionString)
 
         Try
 
             Dim drProduct As SqlDataReader
-            cnNorthwind.Open()
-            myCommand.Connection = cnNorthwind
+            connection.Open()
+            myCommand.Connection = connection
             myCommand.CommandText = strSQL
             myCommand.Parameters.AddWithValue("@prntype", prntype)
             drProduct = myCommand.ExecuteReader()
@@ -514,12 +514,12 @@ ORDER BY Categories.PrintGroup, DATALENGTH([Order Details].UserCode), [Order Det
                 UcOrderDetails.Remark.Visible = UcOrderDetails.Remark.Text.Length > 0
                 ' Every part of the row carries the same tag, so a click anywhere on the row gives
                 ' the same action, position and code.
-                Dim strArray = $"btnPopupOrderRemarkMonitor2:{index}:{drProduct("UserCode").ToString()}"
-                UcOrderDetails.ProductNameTb.Tag = strArray
-                UcOrderDetails.Quantity.Tag = strArray
-                UcOrderDetails.UnitPrice.Tag = strArray
-                UcOrderDetails.Remark.Tag = strArray
-                UcOrderDetails.Tag = strArray
+                Dim rowTag = $"btnPopupOrderRemarkMonitor2:{index}:{drProduct("UserCode").ToString()}"
+                UcOrderDetails.ProductNameTb.Tag = rowTag
+                UcOrderDetails.Quantity.Tag = rowTag
+                UcOrderDetails.UnitPrice.Tag = rowTag
+                UcOrderDetails.Remark.Tag = rowTag
+                UcOrderDetails.Tag = rowTag
                 UcOrderDetails.Visible = True
                 If add Then
                     ctrlList.Add(UcOrderDetails)
@@ -528,7 +528,7 @@ ORDER BY Categories.PrintGroup, DATALENGTH([Order Details].UserCode), [Order Det
             End While
 
             drProduct.Close()
-            cnNorthwind.Close()
+            connection.Close()
 
             If ctrlList.Count > 0 Then
                 flpApp.Controls.AddRange(ctrlList.ToArray)
@@ -650,13 +650,13 @@ ORDER BY Categories.PrintGroup, DATALENGTH([Order Details].UserCode), [Order Det
 
         ' Create Instance of Connection and Command Object
         Dim myCommand As New SqlCommand()
-        Dim cnNorthwind As New SqlConnection(G.ConnectionString)
+        Dim connection As New SqlConnection(G.ConnectionString)
 
         Try
 
             Dim drProduct As SqlDataReader
-            cnNorthwind.Open()
-            myCommand.Connection = cnNorthwind
+            connection.Open()
+            myCommand.Connection = connection
             myCommand.CommandText = strSQL
             myCommand.Parameters.AddWithValue("@prntype", prntype)
             drProduct = myCommand.ExecuteReader()
@@ -699,12 +699,12 @@ ORDER BY Categories.PrintGroup, DATALENGTH([Order Details].UserCode), [Order Det
                 UcOrderDetails.Remark.Text = If(drProduct("Remark").ToString() = "", "", drProduct("Remark").ToString())
                 UcOrderDetails.Remark.Text += If(drProduct("action").ToString() = "", "", drProduct("action").ToString())
                 UcOrderDetails.Remark.Visible = UcOrderDetails.Remark.Text.Length > 0
-                Dim strArray = $"btnPopupOrderRemarkMonitor2:{index}:{drProduct("UserCode").ToString()}"
-                UcOrderDetails.ProductNameTb.Tag = strArray
-                UcOrderDetails.Quantity.Tag = strArray
-                UcOrderDetails.UnitPrice.Tag = strArray
-                UcOrderDetails.Remark.Tag = strArray
-                UcOrderDetails.Tag = strArray
+                Dim rowTag = $"btnPopupOrderRemarkMonitor2:{index}:{drProduct("UserCode").ToString()}"
+                UcOrderDetails.ProductNameTb.Tag = rowTag
+                UcOrderDetails.Quantity.Tag = rowTag
+                UcOrderDetails.UnitPrice.Tag = rowTag
+                UcOrderDetails.Remark.Tag = rowTag
+                UcOrderDetails.Tag = rowTag
                 UcOrderDetails.Visible = True
                 If add Then
                     ctrlList.Add(UcOrderDetails)
@@ -712,7 +712,7 @@ ORDER BY Categories.PrintGroup, DATALENGTH([Order Details].UserCode), [Order Det
                 index += 1
             End While
             drProduct.Close()
-            cnNorthwind.Close()
+            connection.Close()
 
             If ctrlList.Count > 0 Then
                 flpApp.Controls.AddRange(ctrlList.ToArray)
@@ -765,9 +765,9 @@ ORDER BY Categories.PrintGroup, DATALENGTH([Order Details].UserCode), [Order Det
                                               Dim the_Service = New Rservice
                                               ' One tile is created per product. AddToOrders and
                                               ' RefreshOrdersMenu address these tiles by position.
-                                              Dim prefix = the_Service.GetProductsCount(Nothing).ToInt
+                                              Dim productCount = the_Service.GetProductsCount(Nothing).ToInt
                                               Dim ctrlLists = New List(Of Control)()
-                                              For i = 0 To prefix - 1
+                                              For i = 0 To productCount - 1
 
                                                   Dim uc = New UcOrderCtrl
                                                   uc.InitItem(i)
