@@ -20,8 +20,8 @@ Public Class ClassCategorie
         Dim t1 As Date = Now
         flpApp.SuspendLayout()
         Try
-            Dim S As New Rservice
-            Dim CatN = S.CategorieCount
+            Dim svc As New Rservice
+            Dim CatN = svc.CategorieCount
             Dim myControls As New SYSncC
             Dim _UcCategoryEdit As UcCategoryEdit
             For i = 0 To CatN.ToInt - 1 'los botones normales
@@ -57,8 +57,8 @@ Public Class ClassCategorie
         Dim iMax As Integer = 0
         With flpApp.Controls
             Try
-                Dim S As New Rservice
-                Dim lstResCategories = S.LoadCategories
+                Dim svc As New Rservice
+                Dim lstResCategories = svc.LoadCategories
                 For Each iCatEdit As ResCategories In lstResCategories
                     Dim _UcCategoryEdit As UcCategoryEdit = Nothing
                     Dim IsNew = False
@@ -142,9 +142,9 @@ Public Class ClassCategorie
         Dim _UcCategories_Ori As UcCategories
 
         Try
-            Dim S As New Rservice
+            Dim svc As New Rservice
 
-            Dim lstResCategoriesOrders = S.LoadCategoriesOrders(SQL_OrderID.ToInt)
+            Dim lstResCategoriesOrders = svc.LoadCategoriesOrders(SQL_OrderID.ToInt)
             For Each catOrder In lstResCategoriesOrders
                 _UcCategories_Ori = New UcCategories
                 _UcCategories_Ori.SetItem(catOrder)

@@ -21,11 +21,11 @@ Public Class ClassPrintTicket
                 MsgBox(AttMsg, , "提示")
                 Return True
             End If
-            Dim s As New Rservice, isShowPrev = s.GetConfigBool(ConfigKey.PrintEnable)
+            Dim svc As New Rservice, isShowPrev = svc.GetConfigBool(ConfigKey.PrintEnable)
             ' The preview is used only when printing is turned off. Text is appended, so tickets
             ' pile up in the log until it is cleared.
             If isShowPrev = False Then
-                ticket_txt = s.ReplaceSimplo(ticket_txt)
+                ticket_txt = svc.ReplaceSimplo(ticket_txt)
                 UcLog1.Label1.Text += ticket_txt & If(String.IsNullOrWhiteSpace(PrintTypeStr), "",
                                                            Environment.NewLine & "Impresion：" &
                                                            PrintTypeStr)
@@ -94,8 +94,8 @@ Public Class ClassPrintTicket
         ' A non-numeric order ID passes Nothing as the order number.
         If Rservice.IsNumeric(SQL_OrderID) Then No = SQL_OrderID.ToInt
 
-        Dim S As New Rservice
-        Return (Await S.PrintIt(prntype, No, InvoiceInfo, AddressOf 打印预览,
+        Dim svc As New Rservice
+        Return (Await svc.PrintIt(prntype, No, InvoiceInfo, AddressOf 打印预览,
                                Sub(orderId As Integer)
                                    ClassCategorie.loadcatalogo(orderId.ToString, FormRes.flpCategory)
                                    ClassOrders.RefreshOrdersMenu(orderId.ToString, FormRes.flpOrdersMenu, Nothing, Nothing, False)
