@@ -50,18 +50,18 @@ Public Class ClassProduct
         Try
             If My.Computer.FileSystem.FileExists(filePath) Then
                 '创建一个MD5对象
-                Dim MD5As As MD5 = MD5.Create()
+                Dim hasher As MD5 = MD5.Create()
                 '利用FileInfo类获取文件的大小
-                Dim FileInfoAs As New System.IO.FileInfo(filePath)
-                Dim fileLengthAs As Long = FileInfoAs.Length
+                Dim info As New System.IO.FileInfo(filePath)
+                Dim fileLength As Long = info.Length
                 '使用BinaryReader类的读模式打开我们的文件
-                Dim fStreamAs As New System.IO.FileStream(filePath, IO.FileMode.Open, IO.FileAccess.Read)
-                Dim binaryReaderAs As New System.IO.BinaryReader(fStreamAs)
-                Dim File() As Byte = binaryReaderAs.ReadBytes(fileLengthAs)
-                binaryReaderAs.Close()
-                fStreamAs.Close()
+                Dim stream As New System.IO.FileStream(filePath, IO.FileMode.Open, IO.FileAccess.Read)
+                Dim reader As New System.IO.BinaryReader(stream)
+                Dim fileBytes() As Byte = reader.ReadBytes(fileLength)
+                reader.Close()
+                stream.Close()
                 '调用ComputeHash方法进行获取MD卡值
-                Dim result As Byte() = MD5As.ComputeHash(File)
+                Dim result As Byte() = hasher.ComputeHash(fileBytes)
                 '对返回的数组进行遍历
                 Dim fileMD5 As New StringBuilder()
                 For i = 0 To result.Length - 1
@@ -86,14 +86,14 @@ Public Class ClassProduct
 
         Try
             '创建一个MD5对象
-            Dim MD5As As MD5 = MD5.Create()
-            Dim binaryReaderAs As New System.IO.BinaryReader(fStream)
-            Dim File() As Byte = binaryReaderAs.ReadBytes(ToInt(fStream.Length))
+            Dim hasher As MD5 = MD5.Create()
+            Dim reader As New System.IO.BinaryReader(fStream)
+            Dim fileBytes() As Byte = reader.ReadBytes(ToInt(fStream.Length))
             ' Closing the BinaryReader also closes fStream, so the caller's stream cannot be used
             ' after this call. Reading starts at the stream's current position.
-            binaryReaderAs.Close()
+            reader.Close()
             '调用ComputeHash方法进行获取MD卡值
-            Dim result As Byte() = MD5As.ComputeHash(File)
+            Dim result As Byte() = hasher.ComputeHash(fileBytes)
             '对返回的数组进行遍历
             Dim fileMD5 As New StringBuilder()
             For i = 0 To result.Length - 1
@@ -107,14 +107,14 @@ Public Class ClassProduct
         End Try
     End Function
 
-    Shared Function getBytesMd5Hash(originalDate As Byte()) As String
+    Shared Function getBytesMd5Hash(originalData As Byte()) As String
 
         Try
 
             '创建一个MD5对象
-            Dim MD5As As MD5 = MD5.Create()
+            Dim hasher As MD5 = MD5.Create()
 
-            Dim result As Byte() = MD5As.ComputeHash(originalDate)
+            Dim result As Byte() = hasher.ComputeHash(originalData)
             '对返回的数组进行遍历
             Dim fileMD5 As New StringBuilder()
             For i = 0 To result.Length - 1
@@ -214,7 +214,7 @@ Public Class ClassProduct
     Shared Sub refreshMenuEdit(flpApp As FlowLayoutPanel,
                                     EditCategoryID As Integer?, search As String)
 
-        Dim sw1 As DateTime = Now()
+        Dim startTime As DateTime = Now()
 
         flpApp.SuspendLayout()
         Dim r As New DORVOLIO.Restaurant.Rservice
@@ -240,7 +240,7 @@ Public Class ClassProduct
 
         End Try
 
-        log("阶段1-refreshMenuEdit", (Now - sw1).TotalMilliseconds.ToString)
+        log("阶段1-refreshMenuEdit", (Now - startTime).TotalMilliseconds.ToString)
 
         Dim EnablePhoto As Boolean = True
         Try
@@ -250,10 +250,10 @@ Public Class ClassProduct
         End Try
         Dim controls As New List(Of Control)
         Try
-            log("阶段2-refreshMenuEdit", (Now - sw1).TotalMilliseconds.ToString)
+            log("阶段2-refreshMenuEdit", (Now - startTime).TotalMilliseconds.ToString)
 
-            Dim produts = r.GetProducts(EnablePhoto, mCategoryID, search, False)
-            For Each p In produts
+            Dim products = r.GetProducts(EnablePhoto, mCategoryID, search, False)
+            For Each p In products
                 Dim item As UcMenuEdit = Nothing
                 Dim blnAdd As Boolean = False
                 Try
@@ -288,7 +288,7 @@ Public Class ClassProduct
             MsgBox(ex.Message)
         End Try
 
-        log("修改-refreshMenuEdit", (Now - sw1).TotalMilliseconds.ToString)
+        log("修改-refreshMenuEdit", (Now - startTime).TotalMilliseconds.ToString)
         Try
             ' Leftover tiles are blanked rather than removed, so a later refresh with more
             ' products can reuse them.
@@ -309,7 +309,7 @@ Public Class ClassProduct
 
         flpApp.ResumeLayout()
 
-        log("完成-refreshMenuEdit", (Now - sw1).TotalMilliseconds.ToString)
+        log("完成-refreshMenuEdit", (Now - startTime).TotalMilliseconds.ToString)
     End Sub
 
     Public Shared Function DownloadPhotoFromDB(ProductID As Integer, filename As String, UserCode As String) As Byte()
@@ -357,14 +357,14 @@ Public Class ClassProduct
     Public Shared Function loadProductImg(Code As String, filename As String) As Byte()
 
         Dim bytes() As Byte
-        Dim product_images_index As Integer = -1
+        Dim imageIndex As Integer = -1
 
         If ClassProduct.product_images_index IsNot Nothing Then
-            product_images_index = ClassProduct.product_images_index.IndexOf(Code)
+            imageIndex = ClassProduct.product_images_index.IndexOf(Code)
         End If
 
-        If product_images_index > -1 Then
-            bytes = ClassProduct.product_images_byte.Item(product_images_index)
+        If imageIndex > -1 Then
+            bytes = ClassProduct.product_images_byte.Item(imageIndex)
         Else
             ' A cache miss reads the file directly. ReadAllBytes throws FileNotFoundException when
             ' the file does not exist.
@@ -442,7 +442,7 @@ Public Class ClassProduct
 
                            Dim tempsql As String
 
-                           Dim countdownload As Integer = 0
+                           Dim uploadCount As Integer = 0
                            downloadpic = 0
                            tempsql = "Select  ProductID,Usercode,Picture  FROM Products"
                            ' Without upload, only rows that have a database hash are read. Rows
@@ -498,21 +498,21 @@ Public Class ClassProduct
                                                    ElseIf forceupload OrElse (upload AndAlso tempreader.Item("Picture").ToString.Length = 0) Then
 
                                                        Try
-                                                           Dim bmpreize = ResizePic("", (New ImageConverter).ConvertFrom(bytes))
-                                                           Dim blackStream As IO.MemoryStream = New IO.MemoryStream()
+                                                           Dim resizedPhoto = ResizePic("", (New ImageConverter).ConvertFrom(bytes))
+                                                           Dim jpegStream As IO.MemoryStream = New IO.MemoryStream()
                                                            Try
-                                                               bmpreize.Save(blackStream, Drawing.Imaging.ImageFormat.Jpeg)
+                                                               resizedPhoto.Save(jpegStream, Drawing.Imaging.ImageFormat.Jpeg)
                                                            Catch ex As Exception
                                                            End Try
 
-                                                           blackStream.Flush()
-                                                           Dim myBin = blackStream.ToArray
+                                                           jpegStream.Flush()
+                                                           Dim jpegBytes = jpegStream.ToArray
                                                            ' Picture gets the hash of the unshrunk local file
                                                            ' while Image holds the shrunk JPEG, so on this
                                                            ' machine the hashes still match at the next start
                                                            ' and nothing is downloaded back.
-                                                           saveDB(myBin, tempreader.Item("ProductID").ToString, md5filehashLocal)
-                                                           countdownload = countdownload + 1
+                                                           saveDB(jpegBytes, tempreader.Item("ProductID").ToString, md5filehashLocal)
+                                                           uploadCount = uploadCount + 1
                                                        Catch ex As Exception
                                                        End Try
 
@@ -546,7 +546,7 @@ Public Class ClassProduct
                            If upload Then
                                ' The counts cover this run only: downloadpic is reset at the start
                                ' and raised by DownloadPhotoFromDB.
-                               MsgBox("下载新图片 " & downloadpic & Environment.NewLine & "上传更新本地图片 " & countdownload)
+                               MsgBox("下载新图片 " & downloadpic & Environment.NewLine & "上传更新本地图片 " & uploadCount)
                            Else
 
                                If downloadpic > 0 Then
