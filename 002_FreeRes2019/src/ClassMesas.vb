@@ -51,7 +51,7 @@ Public Class ClassMesas
         flpApp.SuspendLayout()
         ' Skips the search box so reused tiles line up with Controls(1) onward.
         Dim controlnumber = If(客户数据分页, 1, 0)
-        Dim add1 As New List(Of Control)
+        Dim newControls As New List(Of Control)
         Try
             Dim rs = New Rservice()
             ' Replace drops every lowercase "where" in the string, so the option gets only the
@@ -79,7 +79,7 @@ Public Class ClassMesas
             ' added in one AddRange after the loop.
             For Each item In result.DeskList
                 Dim ucdeskItem As UcDesk = Nothing
-                Dim b = False
+                Dim isNew = False
                 Try
                     ' If the control at this index is not a UcDesk, the cast throws and is
                     ' ignored. A new tile is then built, while the old control stays at that
@@ -92,15 +92,15 @@ Public Class ClassMesas
 
                 End Try
                 If ucdeskItem Is Nothing Then
-                    b = True
+                    isNew = True
                     ucdeskItem = New UcDesk With {
                         .Name = "flpDesk" & controlnumber  '控件命名
                     }
                 End If
 
                 ucdeskItem.SetItem(item)
-                If b Then
-                    add1.Add(ucdeskItem)
+                If isNew Then
+                    newControls.Add(ucdeskItem)
                 End If
                 ' Advances for reused and new tiles alike, so after the loop this is the index
                 ' of the first leftover control.
@@ -109,8 +109,8 @@ Public Class ClassMesas
             Next
             ' New tiles go after all existing controls, so their position matches the
             ' controlnumber they were named with.
-            If add1.Count > 0 Then
-                flpApp.Controls.AddRange(add1.ToArray())
+            If newControls.Count > 0 Then
+                flpApp.Controls.AddRange(newControls.ToArray())
             End If
 
         Catch ex As Exception
@@ -186,13 +186,13 @@ Public Class ClassMesas
         Dim CusGroup = rs.GetCusGroup()
         '客户群资料,只有一笔
         Try
-            Dim u As UcCustomerEdit
+            Dim addEditor As UcCustomerEdit
             If flpApp.Controls.Count > controlnumber Then
-                u = CType(flpApp.Controls(controlnumber), UcCustomerEdit)
+                addEditor = CType(flpApp.Controls(controlnumber), UcCustomerEdit)
             Else
-                u = New UcCustomerEdit()
+                addEditor = New UcCustomerEdit()
             End If
-            u.AddItem(CusGroup)
+            addEditor.AddItem(CusGroup)
             ' If the group step throws, this is skipped and customers start at index 1.
             controlnumber = controlnumber + 1
         Catch ex As Exception
@@ -200,7 +200,7 @@ Public Class ClassMesas
         End Try
 
 
-        Dim add1 = New List(Of Control)
+        Dim newControls = New List(Of Control)
         Try
             Dim options = New Rservice.MesasOptions With {
                 .Search = search,
@@ -213,25 +213,25 @@ Public Class ClassMesas
 
             Dim result = rs.DeskLoad(options)
             For Each item In result
-                Dim b = False
-                Dim u1 As UcCustomerEdit = Nothing
+                Dim isNew = False
+                Dim editor As UcCustomerEdit = Nothing
                 Try
                     If flpApp.Controls.Count > controlnumber Then
-                        u1 = CType(flpApp.Controls(controlnumber), UcCustomerEdit)
-                        u1.Visible = True
+                        editor = CType(flpApp.Controls(controlnumber), UcCustomerEdit)
+                        editor.Visible = True
                     End If
                 Catch ex As Exception
 
                 End Try
-                If u1 Is Nothing Then
-                    u1 = New UcCustomerEdit()
-                    b = True
-                    u1.Name = "UcCtrl" & controlnumber
+                If editor Is Nothing Then
+                    editor = New UcCustomerEdit()
+                    isNew = True
+                    editor.Name = "UcCtrl" & controlnumber
                 End If
 
-                u1.SetItem(item)
-                If b Then
-                    add1.Add(u1)
+                editor.SetItem(item)
+                If isNew Then
+                    newControls.Add(editor)
                 End If
 
                 ' The check comes after SetItem and before the increment. With the default
@@ -243,8 +243,8 @@ Public Class ClassMesas
 
                 controlnumber = controlnumber + 1
             Next
-            If add1.Count > 0 Then
-                flpApp.Controls.AddRange(add1.ToArray())
+            If newControls.Count > 0 Then
+                flpApp.Controls.AddRange(newControls.ToArray())
             End If
         Catch ex As Exception
 
@@ -254,10 +254,10 @@ Public Class ClassMesas
         Try
             For i As Integer = controlnumber To flpApp.Controls.Count - 1
                 Try
-                    Dim u1 = CType(flpApp.Controls(i), UcCustomerEdit)
-                    If u1 IsNot Nothing Then
-                        u1.Name = "UcCustomerEdit" & controlnumber
-                        u1.HideItem()
+                    Dim editor = CType(flpApp.Controls(i), UcCustomerEdit)
+                    If editor IsNot Nothing Then
+                        editor.Name = "UcCustomerEdit" & controlnumber
+                        editor.HideItem()
                     End If
                 Catch ex As Exception
                 End Try
@@ -277,11 +277,11 @@ Public Class ClassMesas
     Public Shared Async Sub Desk_init(ByVal flpApp As FlowLayoutPanel)
         log("-初始化桌面-")
         flpApp.SuspendLayout()
-        Dim add1 As List(Of Control)
+        Dim newControls As List(Of Control)
         Try
             ' The count and desk queries run off the UI thread. The controls are added to the
             ' panel only after the Await.
-            add1 = Await Task.Run(Function()
+            newControls = Await Task.Run(Function()
                                       Dim result As New List(Of Control)
                                       ' Added first so it lands at Controls(0), which is the
                                       ' offset Desk_refresh assumes.
@@ -317,8 +317,8 @@ Public Class ClassMesas
                                   End Function)
 
 
-            If add1.Count > 0 Then
-                flpApp.Controls.AddRange(add1.ToArray())
+            If newControls.Count > 0 Then
+                flpApp.Controls.AddRange(newControls.ToArray())
             End If
 
         Catch ex As Exception
@@ -340,19 +340,19 @@ Public Class ClassMesas
         flpApp.Controls.Clear()
         CustomerEditorSearch_Init(flpApp)
 
-        Dim add1 As List(Of Control)
+        Dim newControls As List(Of Control)
         Try
             ' A Nothing forceCount fails the Case 1 match and goes to the query path.
             Select Case forceCount
                 Case 1
-                    Dim u1 = New UcCustomerEdit()
-                    u1.InitItem(0)
-                    flpApp.Controls.Add(u1)
+                    Dim editor = New UcCustomerEdit()
+                    editor.InitItem(0)
+                    flpApp.Controls.Add(editor)
                     ' Skips the customer query. Layout is still resumed at ENDTHIS.
                     GoTo ENDTHIS
                 Case Else
             End Select
-            add1 = Await Task.Run(Function()
+            newControls = Await Task.Run(Function()
 
                                       Dim rs = New Rservice()
                                       Dim result As New List(Of Control)
@@ -362,17 +362,17 @@ Public Class ClassMesas
                                       ' group slot at index 1. The exit after adding i = 151
                                       ' caps this at 152 editors.
                                       For i As Integer = 0 To DORVOLIO.ObjectExtensions.ToInt(customerCount)
-                                          Dim u1 = New UcCustomerEdit()
-                                          u1.InitItem(i)
-                                          result.Add(u1)
+                                          Dim editor = New UcCustomerEdit()
+                                          editor.InitItem(i)
+                                          result.Add(editor)
                                           If i > 客户数据分页数 Then Exit For
                                       Next
                                       Return result
 
                                   End Function)
 
-            If add1.Count > 0 Then
-                flpApp.Controls.AddRange(add1.ToArray())
+            If newControls.Count > 0 Then
+                flpApp.Controls.AddRange(newControls.ToArray())
             End If
 
         Catch ex As Exception
