@@ -117,8 +117,8 @@ Public Class UcInvoiceInfo
         If PhoneTextBox.Text.Length > 4 Then
             Dim SQL As String
             SQL = String.Format("SELECT  count(*) from Customers  WHERE  Phone= N'{0}'", SqlText(PhoneTextBox.Text))
-            Dim RC As Integer = CInt(SQL_quiry1(SQL))
-            If RC = 0 Then
+            Dim customerCount As Integer = CInt(SQL_quiry1(SQL))
+            If customerCount = 0 Then
                 ' The phone doubles as CustomerID and Phone, and the company name fills username
                 ' and password. CusGroup is inserted unquoted, so the configured value must be
                 ' numeric.
@@ -230,8 +230,8 @@ WHERE [CustomerID]=N'{7}'", PhoneTextBox.Text, CompanyNameTextBox.Text, CityText
         SQL_quiry1(sqlstr)
         Me.Hide()
     End Sub
-    Public Sub lang(lanx As String)
-        ClassLanguageHelper.ChangeLanguage(Me, lanx)
+    Public Sub lang(languageCode As String)
+        ClassLanguageHelper.ChangeLanguage(Me, languageCode)
     End Sub
 
     Private Async Sub ButtonPrnInvoice_Click(sender As Object, e As EventArgs) Handles ButtonPrnInvoice.Click
@@ -266,7 +266,7 @@ WHERE [CustomerID]=N'{7}'", PhoneTextBox.Text, CompanyNameTextBox.Text, CityText
         TextBoxSerch.Text = ""
         ' A row comes back only when the order's CustomerID exists in Customers. Otherwise the
         ' loop never runs and the fields keep what the previous order left.
-        Dim xx As String = String.Format("SELECT    isnull(Orders.ShipCustomerID,'') as ShipCustomerID,isnull( Orders.Remark,'') as Remark,Customers.CompanyName, 
+        Dim customerSql As String = String.Format("SELECT    isnull(Orders.ShipCustomerID,'') as ShipCustomerID,isnull( Orders.Remark,'') as Remark,Customers.CompanyName, 
 					isnull( Orders.txtInvoice,'') as txtInvoice, isnull( Customers.Address,'') as Address, Customers.Phone,  
 					isnull(Customers.TaxNumber,'') as TaxNumber,  isnull(Customers.PostalCode,'') as PostalCode   
         FROM      Customers LEFT OUTER JOIN 
@@ -282,7 +282,7 @@ WHERE [CustomerID]=N'{7}'", PhoneTextBox.Text, CompanyNameTextBox.Text, CityText
         Try
             sqlConnection1.Open()
             cmd.Connection = sqlConnection1
-            cmd.CommandText = xx
+            cmd.CommandText = customerSql
             DataReader = cmd.ExecuteReader()
             While DataReader.Read()
                 If DataReader("ShipCustomerID") IsNot Nothing Then
@@ -293,14 +293,14 @@ WHERE [CustomerID]=N'{7}'", PhoneTextBox.Text, CompanyNameTextBox.Text, CityText
                 ' Invoice text already saved on the order takes priority over the customer record.
                 ' At least five parts are needed. City is read only if a sixth part is present.
                 If DataReader("txtInvoice") IsNot Nothing AndAlso DataReader("txtInvoice").ToString.Length > 0 Then
-                    Dim spx() As String = DataReader("txtInvoice").ToString.Split(New Char() {":"c})
-                    CompanyNameTextBox.Text = spx(0)
-                    TextBoxCif.Text = spx(1)
-                    AdressTextBox.Text = spx(2)
-                    PostalCodeTextBox.Text = spx(3)
-                    PhoneTextBox.Text = spx(4)
-                    If spx.Length > 5 Then
-                        CityTextBox.Text = spx(5)
+                    Dim invoiceParts() As String = DataReader("txtInvoice").ToString.Split(New Char() {":"c})
+                    CompanyNameTextBox.Text = invoiceParts(0)
+                    TextBoxCif.Text = invoiceParts(1)
+                    AdressTextBox.Text = invoiceParts(2)
+                    PostalCodeTextBox.Text = invoiceParts(3)
+                    PhoneTextBox.Text = invoiceParts(4)
+                    If invoiceParts.Length > 5 Then
+                        CityTextBox.Text = invoiceParts(5)
                     End If
                 Else
                     ' The customer record is used only when it has an address. Otherwise the

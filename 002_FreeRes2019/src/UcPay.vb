@@ -61,8 +61,8 @@ Public Class UcPay
         End Select
     End Sub
 
-    Sub lang(ByVal lanx As String)
-        If lanx = "es" Then
+    Sub lang(ByVal languageCode As String)
+        If languageCode = "es" Then
             Me.ButtonPayCancel.Text = "Cancelar"
             Me.ButtonPayOk.Text = "OK"
             Me.CheckBoxPrn.Text = "Implimir"
@@ -404,7 +404,7 @@ Public Class UcPay
             ' boxes before anything is saved.
             If TextBoxChange.Text.ToDecimal() < 0 Then Exit Sub
             Try
-                Dim mm As String = ""
+                Dim payModeText As String = ""
                 ' With returns enabled a negative total (a refund) may be paid, but a zero total
                 ' may not. Otherwise a negative total is refused.
                 If (service.GetConfigBool(ConfigKey.EnableReturnProducts)) Then
@@ -414,20 +414,20 @@ Public Class UcPay
                 End If
                 ' PayMode lists every means with a non-zero amount, for example "Dinero.VISA." for
                 ' a split cash and card payment.
-                If (Cash <> 0) Then mm = "Dinero."
-                If (VISA <> 0) Then mm &= "VISA."
-                If (PayOthers <> 0) Then mm &= "Otros."
-                If (Vouchers <> 0) Then mm &= "Cupon."
+                If (Cash <> 0) Then payModeText = "Dinero."
+                If (VISA <> 0) Then payModeText &= "VISA."
+                If (PayOthers <> 0) Then payModeText &= "Otros."
+                If (Vouchers <> 0) Then payModeText &= "Cupon."
 
-                Dim tictboa = False
+                Dim forceTicketBaiPrint = False
                 ' With a TicketBAI code set, the ticket is forced to print while the order has no
                 ' e-invoice UUID yet (empty or "0").
                 If Not String.IsNullOrEmpty(S.TicketBAICode) Then
                     Dim inv = service.查询电子发票EInvoiceUUID(Pay_OrderID.ToInt())
-                    tictboa = String.IsNullOrWhiteSpace(inv) OrElse inv = "0"
+                    forceTicketBaiPrint = String.IsNullOrWhiteSpace(inv) OrElse inv = "0"
                 End If
 
-                If service.PrintAuto(Pay_OrderID.ToInt(), If(VISA <> 0, True, False), False, My.Settings.miniFace.ToInt()) OrElse tictboa OrElse CheckBoxPrn.Checked Then
+                If service.PrintAuto(Pay_OrderID.ToInt(), If(VISA <> 0, True, False), False, My.Settings.miniFace.ToInt()) OrElse forceTicketBaiPrint OrElse CheckBoxPrn.Checked Then
                     ' The print is awaited, so the order is only marked paid after printing
                     ' returns.
                     Await ClassPrintTicket.PrintIt(PrintType.ticket, Pay_OrderID.ToString, "", True)
@@ -435,16 +435,16 @@ Public Class UcPay
 
                 FormRes.LabelOrderID.Text = service.OrderLabelOrderID(Pay_OrderID.ToInt())
 
-                Dim andate = ""
+                Dim dateClause = ""
                 ' Before 05:00 the order is dated to the previous day. Now.AddHours(-Now.Hour - 1)
                 ' turns 03:20 into 23:20 of the day before.
                 If (Now.Hour < 5 AndAlso service.GetConfigBool(ConfigKey.ReportDelay5h)) Then
-                    andate = ", [OrderDate] = '" & Now.AddHours(-Now.Hour - 1) & "', [RequiredDate] = '" & Now.AddHours(-Now.Hour - 1) & "'"
+                    dateClause = ", [OrderDate] = '" & Now.AddHours(-Now.Hour - 1) & "', [RequiredDate] = '" & Now.AddHours(-Now.Hour - 1) & "'"
                 Else
                 End If
                 ' The Cash written here is net of change, because it was set by caculator_total
                 ' just above.
-                Dim sql = String.Format("UPDATE  Orders SET Status = '已结账', PayMode = '{0}', Cash = {1}, VISA = {2}, PayOthers = {3},Vouchers = {4}, TaxInclude = 'True' {5} WHERE   (OrderID = {6})", mm, Cash, VISA, PayOthers, Vouchers, andate, Pay_OrderID.ToInt())
+                Dim sql = String.Format("UPDATE  Orders SET Status = '已结账', PayMode = '{0}', Cash = {1}, VISA = {2}, PayOthers = {3},Vouchers = {4}, TaxInclude = 'True' {5} WHERE   (OrderID = {6})", payModeText, Cash, VISA, PayOthers, Vouchers, dateClause, Pay_OrderID.ToInt())
                 SQL_quiry1(sql)
 
                 ' This adds each detail's quantity to UnitsOnOrder through the usercode. It is not
