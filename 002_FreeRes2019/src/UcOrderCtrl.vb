@@ -208,8 +208,8 @@ Public Class UcOrderCtrl
                 End If
             Else
                 '过滤商品
-                Dim n = $"{item.ProductName}{item.ProductName2}{item.UserCode}".ToLower()
-                If n.IndexOf(search.ToLower()) <> -1 Then
+                Dim searchText = $"{item.ProductName}{item.ProductName2}{item.UserCode}".ToLower()
+                If searchText.IndexOf(search.ToLower()) <> -1 Then
                     Me.Visible = True
                 Else
                     Me.Visible = False
@@ -266,8 +266,8 @@ Public Class UcOrderCtrl
 
             ElseIf PictureMd5.Length > 0 Then
                 '文件不存在但是数据库里照片不为空
-                Dim xx1 = ClassProduct.DownloadPhotoFromDB(ProductID.ToInt, filename, Code)
-                If (xx1 IsNot Nothing) Then Me.BackgroundImage = (New ImageConverter).ConvertFrom(xx1)
+                Dim photoBytes = ClassProduct.DownloadPhotoFromDB(ProductID.ToInt, filename, Code)
+                If (photoBytes IsNot Nothing) Then Me.BackgroundImage = (New ImageConverter).ConvertFrom(photoBytes)
             Else
                 Me.BackgroundImage = Nothing
             End If

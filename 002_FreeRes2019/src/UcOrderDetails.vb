@@ -46,12 +46,12 @@ Public Class UcOrderDetails
 
         ' Every label gets the same tag, so the handler sees "btnPopupOrderRemark:3:<UserCode>"
         ' for row 3 wherever the click lands.
-        Dim Tag As String = "btnPopupOrderRemark:" & NO & ":" & item.UserCode
-        ProductNameTb.Tag = Tag
-        Quantity.Tag = Tag
-        UnitPrice.Tag = Tag
-        Remark.Tag = Tag
-        MyBase.Tag = Tag
+        Dim rowTag As String = "btnPopupOrderRemark:" & NO & ":" & item.UserCode
+        ProductNameTb.Tag = rowTag
+        Quantity.Tag = rowTag
+        UnitPrice.Tag = rowTag
+        Remark.Tag = rowTag
+        MyBase.Tag = rowTag
 
         MyBase.Visible = True
         ResumeLayout()

@@ -83,14 +83,14 @@ Public Class UcOrderDetailsRemark
             ' searches direct children only.
             Dim Cntls() As Control = FormRes.flpOrdersMenu.Controls.Find("OrdersMenu" & SQL_UserCode, False)
             If Cntls.Length > 0 Then
-                Dim Fl As UcOrderCtrl = Cntls(0)
-                If Not Fl Is Nothing Then
+                Dim menuTile As UcOrderCtrl = Cntls(0)
+                If Not menuTile Is Nothing Then
                     If SQL_Quantity <> 0 Then
-                        Fl.Quantity.Text = FormatNumber(SQL_Quantity, 0, TriState.UseDefault, TriState.UseDefault, TriState.False)
-                        Fl.Quantity.Visible = True
+                        menuTile.Quantity.Text = FormatNumber(SQL_Quantity, 0, TriState.UseDefault, TriState.UseDefault, TriState.False)
+                        menuTile.Quantity.Visible = True
                     Else
-                        Fl.Quantity.Visible = False
-                        Fl.Quantity.Text = "0"
+                        menuTile.Quantity.Visible = False
+                        menuTile.Quantity.Text = "0"
                     End If
 
                 End If
@@ -104,15 +104,15 @@ Public Class UcOrderDetailsRemark
                 '右侧点击的菜单内部按钮
                 Dim CntlsCategory() As Control = FormRes.flpCategory.Controls.Find("flpCategory" & CategoryID, False)
                 If CntlsCategory.Length > 0 Then
-                    Dim FlCategory As UcCategories = CntlsCategory(0)
-                    If Not FlCategory Is Nothing Then
+                    Dim categoryTile As UcCategories = CntlsCategory(0)
+                    If Not categoryTile Is Nothing Then
                         ' The category badge is adjusted by the change, not reloaded. A badge of 7
                         ' with 2 raised to 5 becomes 10. Non-numeric badge text makes CInt throw.
-                        FlCategory.Quantity.Text = (CInt(FlCategory.Quantity.Text) + SQL_Quantity - SQL_QuantityOrg).ToString()
-                        If FlCategory.Quantity.Text.ToInt <> 0 Then
-                            FlCategory.Quantity.Visible = True
+                        categoryTile.Quantity.Text = (CInt(categoryTile.Quantity.Text) + SQL_Quantity - SQL_QuantityOrg).ToString()
+                        If categoryTile.Quantity.Text.ToInt <> 0 Then
+                            categoryTile.Quantity.Visible = True
                         Else
-                            FlCategory.Quantity.Visible = False
+                            categoryTile.Quantity.Visible = False
                         End If
                     End If
                 End If
@@ -258,7 +258,7 @@ Public Class UcOrderDetailsRemark
         Dim idx As Integer = 0
 
         Dim strWhere As String = ""
-        Dim table1 As String = " LEFT OUTER JOIN "
+        Dim joinType As String = " LEFT OUTER JOIN "
         Dim strSql As String = ""
 
         If Rservice.IsNumeric(SQL_OrderID) Then
@@ -266,7 +266,7 @@ Public Class UcOrderDetailsRemark
             strSql =
                 $"SELECT   Products.UserCode, Products.ProductName, Products.ProductName2, Products.UnitPrice, Products.CategoryID, 
                 Products.Step, Products.limitQty, derivedtbl_1.Quantity AS Quantity,derivedtbl_1.Remark,derivedtbl_1.[action] 
-FROM      Products {table1}
+FROM      Products {joinType}
                     (SELECT   SUM(Quantity) AS Quantity, UserCode, Remark,[action] 
 FROM      [Order Details]
 WHERE   (OrderID = {SQL_OrderID})  
@@ -292,7 +292,7 @@ GROUP BY Products.UserCode, Products.ProductName, Products.ProductName2, Product
             sqlcmd.Parameters.AddWithValue("@Parent", If(SQL_UserCode, ""))
             MyReader = sqlcmd.ExecuteReader
             While MyReader.Read
-                Dim newFl As Boolean = False
+                Dim isNew As Boolean = False
                 Dim OrdersParentMenu1 As UcOrderDetailsRemarkParentInfo = Nothing
                 Try
                     ' Controls are reused by position. An index past the end throws, and the empty
@@ -302,7 +302,7 @@ GROUP BY Products.UserCode, Products.ProductName, Products.ProductName2, Product
                 End Try
                 If OrdersParentMenu1 Is Nothing Then
                     OrdersParentMenu1 = New UcOrderDetailsRemarkParentInfo
-                    newFl = True
+                    isNew = True
 
                 End If
                 OrdersParentMenu1.Quantity.Visible = False
@@ -322,7 +322,7 @@ GROUP BY Products.UserCode, Products.ProductName, Products.ProductName2, Product
                 Dim NameParents As String = idx & ":" & MyReader("UserCode").ToString & ":" & MyReader("CategoryID").ToString
                 OrdersParentMenu1.btnAddmenu.Tag = "btnAddmenu:" & NameParents
                 OrdersParentMenu1.btnMinusmenu.Tag = "btnMinusmenu:" & NameParents
-                If newFl Then
+                If isNew Then
                     Cntllist.Add(OrdersParentMenu1)
                 End If
                 idx += 1

@@ -48,9 +48,9 @@ Public Class UcOrderNumPad
         ' looked up by "12" and "3" is passed on as the quantity; a leading star is not treated as
         ' a quantity.
         If Item IsNot Nothing AndAlso Not FlagQuantity AndAlso TextBoxInput.Text.IndexOf("*"c) > 0 Then
-            Dim lcTextSplit = TextBoxInput.Text.Split("*"c).First()
+            Dim quantityText = TextBoxInput.Text.Split("*"c).First()
             Dim idxOfList As Integer = OrdersMenuCache.FindIndex(Function(x) x.UserCode = Item.UserCode)
-            BtnClickII(BtnFunction.btnAddmenu, "btnAddmenu", idxOfList, Item.UserCode, Item.CategoryID.Value, lcTextSplit)
+            BtnClickII(BtnFunction.btnAddmenu, "btnAddmenu", idxOfList, Item.UserCode, Item.CategoryID.Value, quantityText)
             TextBoxInput.Text = String.Empty
             '意味已经添加一个，如果没回车，就在回车直接不保存，清空内容
             Item = Nothing
@@ -98,9 +98,9 @@ Public Class UcOrderNumPad
         If FlagQuantity Then
             Exit Sub
         End If
-        Dim pn = If(TextBoxInput.Text.IndexOf("*"c) > 0, TextBoxInput.Text.Split("*"c).Last(), TextBoxInput.Text)
-        RefreshOrdersMenu(G.Global_LastOrderID, FormRes.flpOrdersMenu, Nothing, pn, False)
-        Item = OrdersMenuCache.Where(Function(x) x.UserCode = pn).FirstOrDefault
+        Dim userCode = If(TextBoxInput.Text.IndexOf("*"c) > 0, TextBoxInput.Text.Split("*"c).Last(), TextBoxInput.Text)
+        RefreshOrdersMenu(G.Global_LastOrderID, FormRes.flpOrdersMenu, Nothing, userCode, False)
+        Item = OrdersMenuCache.Where(Function(x) x.UserCode = userCode).FirstOrDefault
         If Item IsNot Nothing Then
             Info.Text = $"{Item.Quantity:N0}x{Item.ProductName}({Item.UnitPrice:N2})"
         Else

@@ -60,13 +60,13 @@ Public Class UcReportDay
         '////获取详情
         ProductNameLb.Tag = "ReportDaySelect:" & item.OrderID
 
-        Dim vv = $"{item.OrderDateStrFull}{Environment.NewLine}{item.txtInvoice}{Environment.NewLine}{item.EInvoiceNumber}{Environment.NewLine}{item.IvaDetalles}{Environment.NewLine}{item.EInvoiceUUID}{Environment.NewLine}{item.EInvoiceNote}"
+        Dim tooltipText = $"{item.OrderDateStrFull}{Environment.NewLine}{item.txtInvoice}{Environment.NewLine}{item.EInvoiceNumber}{Environment.NewLine}{item.IvaDetalles}{Environment.NewLine}{item.EInvoiceUUID}{Environment.NewLine}{item.EInvoiceNote}"
         Dim toolTip1 As New ToolTip()
-        toolTip1.SetToolTip(ProductNameLb, vv)
+        toolTip1.SetToolTip(ProductNameLb, tooltipText)
         Dim toolTipStatus As New ToolTip()
-        toolTipStatus.SetToolTip(Status, vv)
+        toolTipStatus.SetToolTip(Status, tooltipText)
         Dim toolTipRemark As New ToolTip()
-        toolTipRemark.SetToolTip(Remark, vv)
+        toolTipRemark.SetToolTip(Remark, tooltipText)
 
         ' Every label carries the same "ReportDaySelect:<OrderID>" tag, so a click on any of them
         ' reaches BtnClick with the same order.
