@@ -1,4 +1,4 @@
-Imports SYSncC = System.Collections.Generic.List(Of System.Windows.Forms.Control)
+Imports ControlList = System.Collections.Generic.List(Of System.Windows.Forms.Control)
 Imports SYSsql = System.Data.SqlClient
 Imports O = System.Object
 Imports JNF = Newtonsoft.Json.JsonConvert
@@ -10,23 +10,23 @@ Public Class ClassCategorie
     ''' <summary>
     ''' Width margin scaled by DPI, e.g. at dpirate 1.5 it is 26 * 1.5 = 39 pixels.
     ''' </summary>
-    Shared diff As Integer = (26 * G.dpirate).ToInt
+    Shared widthMargin As Integer = (26 * G.dpirate).ToInt
 
     ''' <summary>
     ''' Adds CategorieCount blank editors plus one trailing add editor in a single AddRange while
     ''' layout is suspended. Existing controls are not cleared.
     ''' </summary>
     Public Shared Sub initCategoryEdit(ByVal flpApp As FlowLayoutPanel) 'crea los botones o categorias
-        Dim t1 As Date = Now
+        Dim startTime As Date = Now
         flpApp.SuspendLayout()
         Try
             Dim svc As New Rservice
-            Dim CatN = svc.CategorieCount
-            Dim myControls As New SYSncC
+            Dim categoryCount = svc.CategorieCount
+            Dim myControls As New ControlList
             Dim _UcCategoryEdit As UcCategoryEdit
-            For i = 0 To CatN.ToInt - 1 'los botones normales
+            For i = 0 To categoryCount.ToInt - 1 'los botones normales
                 _UcCategoryEdit = New UcCategoryEdit()
-                _UcCategoryEdit.Width = flpApp.Width - diff
+                _UcCategoryEdit.Width = flpApp.Width - widthMargin
                 _UcCategoryEdit.BlankStyle
                 _UcCategoryEdit.Name = "UcCategoryEdit" & i
                 _UcCategoryEdit.LabelCategoryName.Text = ""
@@ -34,7 +34,7 @@ Public Class ClassCategorie
                 myControls.Add(_UcCategoryEdit)
             Next
             _UcCategoryEdit = New UcCategoryEdit()
-            _UcCategoryEdit.Width = flpApp.Width - diff
+            _UcCategoryEdit.Width = flpApp.Width - widthMargin
             _UcCategoryEdit.AddStyle
             myControls.Add(_UcCategoryEdit)
             If myControls.Count > 0 Then
@@ -44,7 +44,7 @@ Public Class ClassCategorie
             MsgBox(ex.Message())
         End Try
         flpApp.ResumeLayout()
-        log("完成-initCategoryEdit", (Now - t1).TotalMilliseconds.ToString)
+        log("完成-initCategoryEdit", (Now - startTime).TotalMilliseconds.ToString)
     End Sub
 
     ''' <summary>
@@ -52,7 +52,7 @@ Public Class ClassCategorie
     ''' order follows LoadCategories.
     ''' </summary>
     Public Shared Sub refreshCategoryEdit(ByVal flpApp As FlowLayoutPanel) 'crea los botones o categorias
-        Dim t1 As Date = Now
+        Dim startTime As Date = Now
         flpApp.SuspendLayout()
         Dim iMax As Integer = 0
         With flpApp.Controls
@@ -74,7 +74,7 @@ Public Class ClassCategorie
                     End Try
                     If _UcCategoryEdit Is Nothing Then
                         _UcCategoryEdit = New UcCategoryEdit()
-                        _UcCategoryEdit.Width = flpApp.Width - diff
+                        _UcCategoryEdit.Width = flpApp.Width - widthMargin
                         IsNew = True
                     End If
                     _UcCategoryEdit.SetItem(iCatEdit)
@@ -113,7 +113,7 @@ Public Class ClassCategorie
                 _UcCategoryEdit_Last = CType(.Item(.Count - 1), UcCategoryEdit)
                 If _UcCategoryEdit_Last Is Nothing OrElse _UcCategoryEdit_Last.btnAdd.Tag <> "CategoryAdd:Add" Then
                     _UcCategoryEdit_Last = New UcCategoryEdit
-                    _UcCategoryEdit_Last.Width = flpApp.Width - diff
+                    _UcCategoryEdit_Last.Width = flpApp.Width - widthMargin
                     _UcCategoryEdit_Last.AddStyle()
                     flpApp.Controls.Add(_UcCategoryEdit_Last)
                 End If
@@ -122,7 +122,7 @@ Public Class ClassCategorie
             End Try
         End With
         flpApp.ResumeLayout()
-        log("完成-refreshCategoryEdit", (Now - t1).TotalMilliseconds.ToString)
+        log("完成-refreshCategoryEdit", (Now - startTime).TotalMilliseconds.ToString)
     End Sub
 
 
@@ -138,7 +138,7 @@ Public Class ClassCategorie
         Dim _UcCategories_All As New UcCategories
         _UcCategories_All.CategoryAll()
         flpApp.Controls.Add(_UcCategories_All)
-        Dim myControls As New SYSncC
+        Dim myControls As New ControlList
         Dim _UcCategories_Ori As UcCategories
 
         Try

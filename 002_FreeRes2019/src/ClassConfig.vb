@@ -12,7 +12,7 @@ Public Class ClassCustomerGroup
     ''' Right-hand margin kept clear of each full-width row, scaled by the DPI rate. At a rate of
     ''' 1.5 it is 30 pixels.
     ''' </summary>
-    Private Shared diff As Integer = DORVOLIO.ObjectExtensions.ToInt(20 * G.dpirate)
+    Private Shared widthMargin As Integer = DORVOLIO.ObjectExtensions.ToInt(20 * G.dpirate)
     ''' <summary>
     ''' Button size is 65×25 at a DPI rate of 1, scaled the same way as the margin.
     ''' </summary>
@@ -39,7 +39,7 @@ Public Class ClassCustomerGroup
             ' If items is Nothing this throws, the outer Catch swallows it, and every slot from
             ' index 1 is then hidden below.
             For Each item In items
-                Dim flag As Boolean = False
+                Dim isNew As Boolean = False
                 Dim ucAreaPart As UcCusGroup = Nothing
                 Try
                     ' Item throws when currIndex is past the last control, which leaves ucAreaPart
@@ -50,11 +50,11 @@ Public Class ClassCustomerGroup
                 End Try
                 If (ucAreaPart Is Nothing) Then
                     ucAreaPart = InitUc()
-                    flag = True
+                    isNew = True
                     ucAreaPart.Name = "UcCusGroup" & currIndex
                 End If
                 ucAreaPart.SetItem(item)
-                If (flag) Then
+                If (isNew) Then
                     newUc.Add(ucAreaPart)
                 End If
                 currIndex += 1
@@ -73,7 +73,7 @@ Public Class ClassCustomerGroup
             For i = currIndex To flpApp.Controls.Count - 1
                 Try
                     Dim ucAreaPart = CType(flpApp.Controls.Item(i), UcCusGroup)
-                    ucAreaPart.Width = flpApp.Width - diff
+                    ucAreaPart.Width = flpApp.Width - widthMargin
                     ' Tags are cleared so a hidden button keeps no reference to a group that is no
                     ' longer listed.
                     ucAreaPart.btnCusGroup.Tag = Nothing
@@ -99,7 +99,7 @@ Public Class ClassCustomerGroup
             For Each zone In zones
                 Dim ucTable As New UcCusGroupName()
                 ucTable.SetItem(zone)
-                ucTable.Width = flpApp.Width - diff
+                ucTable.Width = flpApp.Width - widthMargin
                 flpApp.Controls.Add(ucTable)
             Next
         Catch ex As Exception
@@ -109,7 +109,7 @@ Public Class ClassCustomerGroup
         ' be entered.
         Dim ucTable1 As New UcCusGroupName()
         ucTable1.InitItem()
-        ucTable1.Width = flpApp.Width - diff
+        ucTable1.Width = flpApp.Width - widthMargin
         flpApp.Controls.Add(ucTable1)
         flpApp.ResumeLayout()
     End Sub
@@ -131,8 +131,8 @@ Public Class ClassCustomerGroup
                                                                                  newUc.Add(ucAreaPart)
 
 
-                                                                                 Dim CallFrom = New Rservice()
-                                                                                 Dim CusGroups = CallFrom.GetCusGroupInit()
+                                                                                 Dim svc = New Rservice()
+                                                                                 Dim CusGroups = svc.GetCusGroupInit()
                                                                                  ' Builds one slot more than there are groups. With 3
                                                                                  ' groups the panel gets 5 buttons: "all" plus 4
                                                                                  ' numbered 1 to 4.
@@ -163,18 +163,18 @@ Public Class ClassConfig
         Dim configs = ServiceFrom.LoadConfigs(serch)
         For Each config In configs
             Dim ucConfig As UcConfig = Nothing
-            Dim flag As Boolean = False
+            Dim isNew As Boolean = False
             Try
                 ucConfig = CType(flpApp.Controls.Item(index:=currIndex), UcConfig)
             Catch ex As Exception
             End Try
             If (ucConfig Is Nothing) Then
                 ucConfig = New UcConfig()
-                flag = True
+                isNew = True
                 ucConfig.Name = "UcCtrl" & currIndex
             End If
             ucConfig.SetItem(config)
-            If (flag) Then
+            If (isNew) Then
                 flpApp.Controls.Add(ucConfig)
             End If
             ' Cleared only after SetItem has filled the row.

@@ -1,4 +1,4 @@
-Imports SYSncC = System.Collections.Generic.List(Of System.Windows.Forms.Control)
+Imports ControlList = System.Collections.Generic.List(Of System.Windows.Forms.Control)
 Imports SYSsql = System.Data.SqlClient
 Imports O = System.Object
 Imports DORVOLIO
