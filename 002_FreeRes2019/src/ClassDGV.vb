@@ -8,11 +8,11 @@ Public Class ClassDGV
         Dim mycon As New SqlConnection(con)
         mycon.Open()
         '创建一个SqlDataAdapater
-        Dim a As New SqlDataAdapter(Sql, con)
+        Dim adapter As New SqlDataAdapter(Sql, con)
         Dim myTable As New DataTable
         ' The adapter was built from the connection string, so Fill opens and closes its own
         ' connection. SQL errors propagate to the caller.
-        a.Fill(myTable)
+        adapter.Fill(myTable)
         Return myTable
 
     End Function

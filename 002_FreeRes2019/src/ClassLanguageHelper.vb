@@ -79,18 +79,18 @@ Public Class ClassLanguageHelper
                 Next
 
             ElseIf TypeOf Control2 Is TreeView Then
-                For Each TreeViewZ As TreeNode In CType(Control2, TreeView).Nodes
+                For Each node As TreeNode In CType(Control2, TreeView).Nodes
                     Try
 
 
-                        resources.ApplyResources(TreeViewZ, TreeViewZ.Name, New Globalization.CultureInfo(gstrAppCulture))
+                        resources.ApplyResources(node, node.Name, New Globalization.CultureInfo(gstrAppCulture))
 
 
                     Catch ex As Exception
 
                     Finally
-                        If TypeOf TreeViewZ Is TreeNode Then
-                            If TreeViewZ.Nodes.Count > 0 Then
+                        If TypeOf node Is TreeNode Then
+                            If node.Nodes.Count > 0 Then
 
                                 Debug.Print("")
 
@@ -179,15 +179,15 @@ Public Class ClassLanguageHelper
     Public Shared Sub HiDpiSize(ctrl As Object, gstrAppCulture As String, resources As ComponentResourceManager)
         If gstrAppCulture Is Nothing OrElse gstrAppCulture = "" Then gstrAppCulture = Threading.Thread.CurrentThread.CurrentUICulture.Name
 
-        Dim temp As Size?
-        temp = Nothing
+        Dim savedSize As Size?
+        savedSize = Nothing
 
         ' ApplyResources can restore the designer Size, so button and label sizes are saved here
         ' and put back at the end. This only happens when G.dpirate is not 1.
         If TypeOf ctrl Is Button OrElse TypeOf ctrl Is Label Then
 
             If G.dpirate <> 1 Then
-                temp = ctrl.Size
+                savedSize = ctrl.Size
             End If
         End If
 
@@ -196,10 +196,10 @@ Public Class ClassLanguageHelper
             ' Objects with a Text property get only their text, so their layout is left alone. An
             ' empty lookup keeps the current text, and either tag value blocks translation.
             If ctrl.GetType().GetProperty("Text") IsNot Nothing Then
-                Dim strT As String = resources.GetString(ctrl.Name.ToString & ".Text")
+                Dim translatedText As String = resources.GetString(ctrl.Name.ToString & ".Text")
 
 
-                If strT <> "" Then
+                If translatedText <> "" Then
                     If ctrl.Tag <> "noTrans" AndAlso ctrl.Tag <> "不翻译" Then
                         ctrl.Text = resources.GetString(ctrl.Name.ToString & ".Text")
                     End If
@@ -219,7 +219,7 @@ Public Class ClassLanguageHelper
         End Try
 
 
-        If temp.HasValue Then ctrl.Size = temp
+        If savedSize.HasValue Then ctrl.Size = savedSize
 
     End Sub
 

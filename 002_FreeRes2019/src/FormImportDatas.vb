@@ -130,12 +130,12 @@ Public Class FormImportDatas
 
     Private Sub btn导出_Click(sender As Object, e As EventArgs) Handles btn导出.Click
         Try
-            Dim f = IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Desktop, "导出.xlsx")
+            Dim exportPath = IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.Desktop, "导出.xlsx")
             ' The last argument overwrites an existing 导出.xlsx. Whatever the grid is bound to is
             ' exported.
-            MiniExcel.SaveAs(f, Me.DgvProducts.DataSource, True, "Sheet1", ExcelType.UNKNOWN, Nothing, True)
+            MiniExcel.SaveAs(exportPath, Me.DgvProducts.DataSource, True, "Sheet1", ExcelType.UNKNOWN, Nothing, True)
             MsgBox("导出到桌面成功")
-            f.Locatefile()
+            exportPath.Locatefile()
         Catch ex As Exception
             MsgBox("导出失败," & ex.Message)
         End Try

@@ -39,11 +39,11 @@ Partial Public Class FormRes
     Private Sub btnPrnA1A5_Click(sender As Object, e As EventArgs) Handles btnPrnA1.Click, btnPrnA2.Click, btnPrnA3.Click, btnPrnA4.Click, btnPrnA5.Click, btnPrnA0.Click
         ' The button Tag picks both the combo and the config key. Tag 3 reads cbPrn3 and saves
         ' Printer3, so the control names and keys must stay in step.
-        Dim cbc As ComboBox = CType(ConfigTlp.Controls($"cbPrn{sender.Tag}"), ComboBox)
-        Dim strError As String = Printer_ESC_POS.PrintTicketEscpos(cbc.Text, strOutputData, Now, Now, True, "SPR-350", 42, 42, False, 0, Nothing, "", False, False, False, False, False, False, 4)
+        Dim printerCombo As ComboBox = CType(ConfigTlp.Controls($"cbPrn{sender.Tag}"), ComboBox)
+        Dim strError As String = Printer_ESC_POS.PrintTicketEscpos(printerCombo.Text, strOutputData, Now, Now, True, "SPR-350", 42, 42, False, 0, Nothing, "", False, False, False, False, False, False, 4)
         If strError.StartsWith("ERR:") Then MsgBox(strError, MsgBoxStyle.Exclamation)
         ' Unlike the bar and invoice tests, this saves the choice whatever UseLocalPrinter says.
-        service.SetConfig($"Printer{sender.Tag}", cbc.Text)
+        service.SetConfig($"Printer{sender.Tag}", printerCombo.Text)
         service.loadCfg(True)
     End Sub
 
@@ -127,9 +127,9 @@ Partial Public Class FormRes
     End Sub
 
     Private Sub ButtonDb_Click(sender As Object, e As EventArgs) Handles btnCfgDb.Click
-        Dim ss As String
-        ss = InputBox("PASSWORD", Me.Text)
-        If ss <> "<DB_CONFIG_PASSWORD>" Then
+        Dim password As String
+        password = InputBox("PASSWORD", Me.Text)
+        If password <> "<DB_CONFIG_PASSWORD>" Then
             MsgBox("Incorecto.")
             Exit Sub
         End If
@@ -368,13 +368,13 @@ Partial Public Class FormRes
     End Sub
 
     Private Sub ButtonSyncPhoto_Click(sender As Object, e As EventArgs) Handles ButtonSyncPhoto.Click
-        Dim result2 = MsgBox("按[确定]同步图片" & Environment.NewLine & Environment.NewLine & "按[否]强制上传本地图片替换数据库图片" & Environment.NewLine & Environment.NewLine & "按[取消]只下载图片", MsgBoxStyle.YesNoCancel, "同步图片")
+        Dim choice = MsgBox("按[确定]同步图片" & Environment.NewLine & Environment.NewLine & "按[否]强制上传本地图片替换数据库图片" & Environment.NewLine & Environment.NewLine & "按[取消]只下载图片", MsgBoxStyle.YesNoCancel, "同步图片")
 
-        If result2 = MsgBoxResult.Yes Then
+        If choice = MsgBoxResult.Yes Then
             ' (True, False) syncs both ways, (True, True) uploads local photos over the database
             ' ones, and (False, False) only downloads.
             ClassProduct.initMenuPhoto(True, False)
-        ElseIf result2 = MsgBoxResult.No Then
+        ElseIf choice = MsgBoxResult.No Then
             ClassProduct.initMenuPhoto(True, True)
         Else
             ClassProduct.initMenuPhoto(False, False)
@@ -405,14 +405,14 @@ Partial Public Class FormRes
             打印服务器ToolStripMenuItem.BackColor = Button打印服务器_BackColor
         End If
         Dim lst = service.GetTaskList
-        For Each i In lst
+        For Each queuedTask In lst
             ' A task such as "name=arg" becomes {"name", "arg"}, and the whole array goes to
             ' selectWebFun.
-            Dim sa() As String = i.Task.Split("="c)
-            selectWebFun(sa)
+            Dim taskParts() As String = queuedTask.Task.Split("="c)
+            selectWebFun(taskParts)
             ' A task is marked done only after selectWebFun returns. If the handler throws, the
             ' task keeps its state and the rest of the batch is skipped.
-            service.UpdateTaskList(i.ID, "done")
+            service.UpdateTaskList(queuedTask.ID, "done")
         Next
         TimerChkWebPrint.Enabled = True
 
