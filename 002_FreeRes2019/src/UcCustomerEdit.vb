@@ -47,7 +47,7 @@ Public Class UcCustomerEdit
         End If
         ' If no group is selected, SelectedValue is Nothing and this line throws. The outer Catch
         ' shows the message and nothing is saved.
-        CusGroupID = Convert.ToInt32(CategoryID.SelectedValue.GetHashCode())
+        CusGroupID = CategoryID.SelectedValue.GetHashCode()
         item.CustomerID = EditCustomerID
         item.CompanyName = CompanyNameTb.Text
         item.City = CityTb.Text
@@ -114,7 +114,7 @@ Public Class UcCustomerEdit
 
       ' If no group is selected, SelectedValue is Nothing and this line throws. The outer Catch
       ' shows the message and no customer is added.
-      CusGroupID = Convert.ToInt32(CategoryID.SelectedValue.GetHashCode())
+      CusGroupID = CategoryID.SelectedValue.GetHashCode()
 
       EditCustomerID = CustomerIDTb.Text
       item.CustomerID = EditCustomerID

@@ -49,7 +49,7 @@ Public Class UcMenuEdit
                     ' The delete path never falls through to the save below.
                     Exit Sub
                 End If
-                ProductCategoryID = Convert.ToInt32(CategoryID.SelectedValue.GetHashCode())
+                ProductCategoryID = CategoryID.SelectedValue.GetHashCode()
                 item.UserCode = Code.Text
                 item.BarCode = Code.Text
 
