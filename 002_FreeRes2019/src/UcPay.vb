@@ -460,7 +460,7 @@ Public Class UcPay
                 SQL_quiry1(sql)
 
                 Me.TextBoxCash.Focus()
-                If (Pay_mode = 0 OrElse Pay_mode = PayModes.打印预览) Then
+                If (Pay_mode = PayModes.默认 OrElse Pay_mode = PayModes.打印预览) Then
                     FormRes.TabControlMain.SelectedIndex = 0
                 Else
                     G.Global_OrderID_SplitTicket = ""
@@ -469,7 +469,7 @@ Public Class UcPay
                 ' The order ID is cleared only after both updates. Anything that needs it must
                 ' come before this line.
                 Pay_OrderID = ""
-                Pay_mode = 0
+                Pay_mode = PayModes.默认
                 Pay_result = 1
                 If service.GetConfigBool(ConfigKey.PrintCajonEnable) Then
                     Printer_ESC_POS.Prn_pulse(G.CFG_Printer) '--- Open  drawer

@@ -96,12 +96,12 @@ Public Class UcConfig
         Me.Descr.Text = item.Descr
         Me.cfgTableName = cfgTableName
 
-        If item.KeyType = 2 Then
+        If item.KeyType = KeyType.Boolean Then
             kevalue.Visible = False
             CheckBox1.Visible = True
             ' The stored text must convert to Boolean, e.g. "True" or "1"; other text throws.
             CheckBox1.Checked = item.kevalue
-        ElseIf item.KeyType = 1 Then
+        ElseIf item.KeyType = KeyType.Number Then
             CheckBox1.Visible = False
             kevalue.Visible = True
             kevalue.Text = item.kevalue
@@ -136,7 +136,7 @@ Public Class UcConfig
     ''' Only KeyType 1 is checked, and focus stays here until the text matches pattern.
     ''' </summary>
     Private Sub kevalue_Validating(sender As Object, e As CancelEventArgs) Handles kevalue.Validating
-        If item.KeyType = 1 Then
+        If item.KeyType = KeyType.Number Then
             If System.Text.RegularExpressions.Regex.IsMatch(kevalue.Text, pattern) = False Then
                 e.Cancel = True
                 kevalue.Focus()
