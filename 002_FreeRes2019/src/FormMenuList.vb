@@ -45,7 +45,7 @@ Public Class FormMenuList
     Private Sub FormMenuList_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
     End Sub
 
-    Private Sub btn导出_Click(sender As Object, e As EventArgs) Handles btn退出.Click
+    Private Sub btn退出_Click(sender As Object, e As EventArgs) Handles btn退出.Click
         MyBase.Close()
     End Sub
 

@@ -3,7 +3,7 @@ Imports DORVOLIO
 Public Class FormMonitor2
     Private starttime As DateTime = Now
     Private SQL_UserCode As String = ""
-    Private Sub FormMonitor1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FormMonitor2_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim mythread As New Threading.Thread(New Threading.ThreadStart(AddressOf init1))
         mythread.Start()
     End Sub

@@ -16,7 +16,7 @@ Public Class FormRepostTicketBai
         ' 在 InitializeComponent() 调用之后添加任何初始化。
 
     End Sub
-    Private Sub FormImportDatas_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FormRepostTicketBai_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The range defaults to the first of the current month; DateEnd keeps the picker's
         ' default.
         Me.DateStart.Value = New Date(Now.Year, Now.Month, 1)

@@ -126,7 +126,7 @@ Partial Public Class FormRes
         ClassReport.loadReportDay(flpReportDay, ComboBox1.Text, DateTimePicker1.Value.Date, "")
     End Sub
 
-    Private Sub ButtonDb_Click(sender As Object, e As EventArgs) Handles btnCfgDb.Click
+    Private Sub btnCfgDb_Click(sender As Object, e As EventArgs) Handles btnCfgDb.Click
         Dim password As String
         password = InputBox("PASSWORD", Me.Text)
         If password <> "<DB_CONFIG_PASSWORD>" Then
@@ -157,7 +157,7 @@ Partial Public Class FormRes
         End Try
     End Sub
 
-    Private Sub ButtonKeyBoard_Click(sender As Object, e As EventArgs) Handles btnKeyBoard.Click
+    Private Sub btnKeyBoard_Click(sender As Object, e As EventArgs) Handles btnKeyBoard.Click
         SplitContainerMain.Panel2Collapsed = Not SplitContainerMain.Panel2Collapsed
     End Sub
 
@@ -171,7 +171,7 @@ Partial Public Class FormRes
     End Sub
 
     '解决滚动条和鼠滚动不联动的问题
-    Private Sub VScrollBar1_Scroll(sender As Object, e As ScrollEventArgs) Handles VScroll_flpReportDay.Scroll
+    Private Sub VScroll_flpReportDay_Scroll(sender As Object, e As ScrollEventArgs) Handles VScroll_flpReportDay.Scroll
         Try
             ' An out-of-range Value makes the scroll properties throw. The exception is swallowed,
             ' so the panel simply keeps its position.
@@ -182,7 +182,7 @@ Partial Public Class FormRes
         End Try
     End Sub
 
-    Private Sub VScrollBar2_Scroll(sender As Object, e As ScrollEventArgs) Handles VScroll_flpOrdersMenu.Scroll
+    Private Sub VScroll_flpOrdersMenu_Scroll(sender As Object, e As ScrollEventArgs) Handles VScroll_flpOrdersMenu.Scroll
         Try
             flpOrdersMenu.VerticalScroll.Value = VScroll_flpOrdersMenu.Value
 
@@ -193,7 +193,7 @@ Partial Public Class FormRes
 
     End Sub
 
-    Private Sub VScrollBar3_Scroll(sender As Object, e As ScrollEventArgs) Handles VScroll_flpCategory.Scroll
+    Private Sub VScroll_flpCategory_Scroll(sender As Object, e As ScrollEventArgs) Handles VScroll_flpCategory.Scroll
         Try
             flpCategory.VerticalScroll.Value = VScroll_flpCategory.Value
 
@@ -308,7 +308,7 @@ Partial Public Class FormRes
         ClassReport.loadReportDay(flpReportDay, ComboBox1.Text, DateTimePicker1.Value.Date, "")
     End Sub
 
-    Private Sub btnSingle_Click(sender As Object, e As EventArgs) Handles btnHistoryByDay.Click
+    Private Sub btnHistoryByDay_Click(sender As Object, e As EventArgs) Handles btnHistoryByDay.Click
 
         If G.isReportHistoryByDay Then
             G.isReportHistoryByDay = False
@@ -485,7 +485,7 @@ Partial Public Class FormRes
     Public Sub ReportDIY(reporttype As ReportType)
         ClassReport.loadReportDIY(FlowLayoutPanel1, reporttype)
     End Sub
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btn销售排行.Click
+    Private Sub btn销售排行_Click(sender As Object, e As EventArgs) Handles btn销售排行.Click
         ReportDIY(ReportType.销售排行榜)
     End Sub
 

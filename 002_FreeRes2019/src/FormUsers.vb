@@ -72,7 +72,7 @@ Public Class FormUsers
             RefreshUserRes()
         End If
     End Sub
-    Private Sub UcCmdButtonSave_Click(sender As Object, e As EventArgs) Handles UcCmdButtonAdd.Click
+    Private Sub UcCmdButtonAdd_Click(sender As Object, e As EventArgs) Handles UcCmdButtonAdd.Click
         Dim userID As String = InputBox("新添用户", "提示")
         ' The match is exact and case-sensitive, and it is checked against the list loaded by the
         ' last refresh.

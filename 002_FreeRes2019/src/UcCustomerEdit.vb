@@ -141,7 +141,7 @@ Public Class UcCustomerEdit
   End Sub
 
 
-  Private Sub TextBox1_MouseClick(sender As Object, e As MouseEventArgs) Handles lbColor.MouseClick
+  Private Sub lbColor_MouseClick(sender As Object, e As MouseEventArgs) Handles lbColor.MouseClick
     ColorDialog1.Color = lbColor.BackColor
     ' Cancel keeps the current colour.
     If ColorDialog1.ShowDialog = DialogResult.Cancel Then

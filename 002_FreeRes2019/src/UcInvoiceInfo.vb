@@ -64,7 +64,7 @@ Public Class UcInvoiceInfo
         End If
     End Sub
 
-    Private Sub TextBox1_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBoxCif.KeyUp
+    Private Sub TextBoxCif_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBoxCif.KeyUp
         If (e.KeyCode = Keys.Enter) Then
             SendKeys.Send("{Tab}")
         ElseIf (e.KeyCode = Keys.Up) Then
@@ -78,7 +78,7 @@ Public Class UcInvoiceInfo
             SendKeys.Send("+{TAB}")
         End If
     End Sub
-    Private Sub CityTextBox_KeyUp(sender As Object, e As KeyEventArgs) Handles AdressTextBox.KeyUp
+    Private Sub AdressTextBox_KeyUp(sender As Object, e As KeyEventArgs) Handles AdressTextBox.KeyUp
         If (e.KeyCode = Keys.Enter) Then
             SendKeys.Send("{Tab}")
         ElseIf (e.KeyCode = Keys.Up) Then

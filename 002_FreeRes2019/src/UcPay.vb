@@ -228,7 +228,7 @@ Public Class UcPay
     End Sub
 
     Dim service As New Rservice
-    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles TimerCdown.Tick
+    Private Sub TimerCdown_Tick(sender As Object, e As EventArgs) Handles TimerCdown.Tick
         ' This counts the seconds left for the label only. Hiding is done by TimerHide.
         cdown -= 1
         If cdown = 0 Then
@@ -239,7 +239,7 @@ Public Class UcPay
         End If
     End Sub
 
-    Private Sub Timer2_Tick(sender As Object, e As EventArgs) Handles TimerHide.Tick
+    Private Sub TimerHide_Tick(sender As Object, e As EventArgs) Handles TimerHide.Tick
         ' The timer is one-shot. Cash gets focus so the next showing starts there.
         TimerHide.Enabled = False
         TextBoxCash.Focus()
@@ -396,7 +396,7 @@ Public Class UcPay
         Me.Hide()
     End Sub
 
-    Private Async Sub Button1PayOk_Click(sender As Object, e As EventArgs) Handles ButtonPayOk.Click
+    Private Async Sub ButtonPayOk_Click(sender As Object, e As EventArgs) Handles ButtonPayOk.Click
 
         Try
             caculator_total()

@@ -6,7 +6,7 @@ Public Class UcSearch
 
     Public remark As String = Nothing
 
-    Private Sub btnSerch_Click(sender As Object, e As EventArgs) Handles btnClean.Click
+    Private Sub btnClean_Click(sender As Object, e As EventArgs) Handles btnClean.Click
         Me.SearchTextBox.Text = ""
         ' Single quotes are removed from the text before it is passed on.
         BtnClickII(type, {type.ToString, Me.SearchTextBox.Text.Replace("'", "")})

@@ -298,7 +298,7 @@ Public Class UcMenuEdit
         ForeachPanelControls(Me)
     End Sub
 
-    Private Sub Label1_Click(sender As Object, e As EventArgs) Handles LabelPhoto.Click
+    Private Sub LabelPhoto_Click(sender As Object, e As EventArgs) Handles LabelPhoto.Click
         改变图片()
     End Sub
 
@@ -436,7 +436,7 @@ Public Class UcMenuEdit
 
 
 
-    Private Sub TextBox1_MouseClick(sender As Object, e As MouseEventArgs) Handles lbColor.MouseClick
+    Private Sub lbColor_MouseClick(sender As Object, e As MouseEventArgs) Handles lbColor.MouseClick
         ColorDialog1.Color = lbColor.BackColor
         ' Cancel keeps the current colour.
         If ColorDialog1.ShowDialog = Windows.Forms.DialogResult.Cancel Then Return
