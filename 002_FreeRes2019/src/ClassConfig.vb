@@ -40,22 +40,22 @@ Public Class ClassCustomerGroup
             ' index 1 is then hidden below.
             For Each item In items
                 Dim isNew As Boolean = False
-                Dim ucAreaPart As UcCusGroup = Nothing
+                Dim groupButton As UcCusGroup = Nothing
                 Try
-                    ' Item throws when currIndex is past the last control, which leaves ucAreaPart
+                    ' Item throws when currIndex is past the last control, which leaves groupButton
                     ' as Nothing so a new button is built below.
-                    ucAreaPart = CType(flpApp.Controls.Item(index:=currIndex), UcCusGroup)
-                    ucAreaPart.Visible = True
+                    groupButton = CType(flpApp.Controls.Item(index:=currIndex), UcCusGroup)
+                    groupButton.Visible = True
                 Catch ex As Exception
                 End Try
-                If (ucAreaPart Is Nothing) Then
-                    ucAreaPart = InitUc()
+                If (groupButton Is Nothing) Then
+                    groupButton = InitUc()
                     isNew = True
-                    ucAreaPart.Name = "UcCusGroup" & currIndex
+                    groupButton.Name = "UcCusGroup" & currIndex
                 End If
-                ucAreaPart.SetItem(item)
+                groupButton.SetItem(item)
                 If (isNew) Then
-                    newUc.Add(ucAreaPart)
+                    newUc.Add(groupButton)
                 End If
                 currIndex += 1
             Next
@@ -72,14 +72,14 @@ Public Class ClassCustomerGroup
             ' later refresh can reuse them.
             For i = currIndex To flpApp.Controls.Count - 1
                 Try
-                    Dim ucAreaPart = CType(flpApp.Controls.Item(i), UcCusGroup)
-                    ucAreaPart.Width = flpApp.Width - widthMargin
+                    Dim groupButton = CType(flpApp.Controls.Item(i), UcCusGroup)
+                    groupButton.Width = flpApp.Width - widthMargin
                     ' Tags are cleared so a hidden button keeps no reference to a group that is no
                     ' longer listed.
-                    ucAreaPart.btnCusGroup.Tag = Nothing
-                    ucAreaPart.Tag = Nothing
-                    If (ucAreaPart IsNot Nothing) Then
-                        ucAreaPart.HideItem(i)
+                    groupButton.btnCusGroup.Tag = Nothing
+                    groupButton.Tag = Nothing
+                    If (groupButton IsNot Nothing) Then
+                        groupButton.HideItem(i)
                     End If
                 Catch ex As Exception
                 End Try
@@ -97,20 +97,20 @@ Public Class ClassCustomerGroup
             Dim rService = New Rservice()
             Dim zones = rService.GetCusGroup()
             For Each zone In zones
-                Dim ucTable As New UcCusGroupName()
-                ucTable.SetItem(zone)
-                ucTable.Width = flpApp.Width - widthMargin
-                flpApp.Controls.Add(ucTable)
+                Dim groupNameEditor As New UcCusGroupName()
+                groupNameEditor.SetItem(zone)
+                groupNameEditor.Width = flpApp.Width - widthMargin
+                flpApp.Controls.Add(groupNameEditor)
             Next
         Catch ex As Exception
 
         End Try
         ' One blank editor is always added last, even when loading fails, so a new group name can
         ' be entered.
-        Dim ucTable1 As New UcCusGroupName()
-        ucTable1.InitItem()
-        ucTable1.Width = flpApp.Width - widthMargin
-        flpApp.Controls.Add(ucTable1)
+        Dim blankEditor As New UcCusGroupName()
+        blankEditor.InitItem()
+        blankEditor.Width = flpApp.Width - widthMargin
+        flpApp.Controls.Add(blankEditor)
         flpApp.ResumeLayout()
     End Sub
 
@@ -126,9 +126,9 @@ Public Class ClassCustomerGroup
             Dim ucCustomerGroupControls As List(Of Control) = Await Task.Run(Function()
                                                                                  Dim newUc As New List(Of Control)
 
-                                                                                 Dim ucAreaPart = InitUc()
-                                                                                 ucAreaPart.ItemAll()
-                                                                                 newUc.Add(ucAreaPart)
+                                                                                 Dim groupButton = InitUc()
+                                                                                 groupButton.ItemAll()
+                                                                                 newUc.Add(groupButton)
 
 
                                                                                  Dim svc = New Rservice()
@@ -137,9 +137,9 @@ Public Class ClassCustomerGroup
                                                                                  ' groups the panel gets 5 buttons: "all" plus 4
                                                                                  ' numbered 1 to 4.
                                                                                  For i = 1 To CusGroups.Count + 1
-                                                                                     ucAreaPart = InitUc()
-                                                                                     ucAreaPart.InitItem(i)
-                                                                                     newUc.Add(ucAreaPart)
+                                                                                     groupButton = InitUc()
+                                                                                     groupButton.InitItem(i)
+                                                                                     newUc.Add(groupButton)
                                                                                  Next
                                                                                  Return newUc
                                                                              End Function)

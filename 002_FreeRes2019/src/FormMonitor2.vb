@@ -62,23 +62,23 @@ Public Class FormMonitor2
                 Do While mydr.Read
                     Try
 
-                        Dim _Btn As New UcMonitor2Done
-                        _Btn.Name = String.Format("UcOrderDetails{0}", i)
-                        _Btn.ProductNameTb.Text = mydr.Item("CompanyName").ToString
-                        _Btn.ProductName2.Text = " X " & FormatNumber(mydr.Item("Quantity"), 0, TriState.UseDefault, TriState.UseDefault, TriState.False)
-                        _Btn.UnitPrice.Text = ""
+                        Dim doneItem As New UcMonitor2Done
+                        doneItem.Name = String.Format("UcOrderDetails{0}", i)
+                        doneItem.ProductNameTb.Text = mydr.Item("CompanyName").ToString
+                        doneItem.ProductName2.Text = " X " & FormatNumber(mydr.Item("Quantity"), 0, TriState.UseDefault, TriState.UseDefault, TriState.False)
+                        doneItem.UnitPrice.Text = ""
 
                         ' The labels cover most of the item, so they get the handler and the same
                         ' Tag too, because the handler reads sender.Tag.
-                        AddHandler _Btn.ProductNameTb.MouseClick, AddressOf BtnMonitor2DoneClick
-                        AddHandler _Btn.ProductName2.MouseClick, AddressOf BtnMonitor2DoneClick
-                        AddHandler _Btn.MouseClick, AddressOf BtnMonitor2DoneClick
+                        AddHandler doneItem.ProductNameTb.MouseClick, AddressOf BtnMonitor2DoneClick
+                        AddHandler doneItem.ProductName2.MouseClick, AddressOf BtnMonitor2DoneClick
+                        AddHandler doneItem.MouseClick, AddressOf BtnMonitor2DoneClick
 
-                        _Btn.ProductNameTb.Tag = mydr.Item("OrderID").ToString
-                        _Btn.ProductName2.Tag = mydr.Item("OrderID").ToString
-                        _Btn.Tag = mydr.Item("OrderID").ToString
+                        doneItem.ProductNameTb.Tag = mydr.Item("OrderID").ToString
+                        doneItem.ProductName2.Tag = mydr.Item("OrderID").ToString
+                        doneItem.Tag = mydr.Item("OrderID").ToString
 
-                        _Controlist.Add(_Btn)
+                        _Controlist.Add(doneItem)
                         ' Advances only when a row was added, so a failed row leaves no gap in the
                         ' names.
                         i += 1
