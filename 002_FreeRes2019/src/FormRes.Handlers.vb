@@ -39,11 +39,11 @@ Partial Public Class FormRes
     Private Sub btnPrnA1A5_Click(sender As Object, e As EventArgs) Handles btnPrnA1.Click, btnPrnA2.Click, btnPrnA3.Click, btnPrnA4.Click, btnPrnA5.Click, btnPrnA0.Click
         ' The button Tag picks both the combo and the config key. Tag 3 reads cbPrn3 and saves
         ' Printer3, so the control names and keys must stay in step.
-        Dim cbc As ComboBox = CType(ConfigTlp.Controls($"cbPrn{sender.Tag}"), ComboBox)
-        Dim strError As String = Printer_ESC_POS.PrintTicketEscpos(cbc.Text, strOutputData, Now, Now, True, "SPR-350", 42, 42, False, 0, Nothing, "", False, False, False, False, False, False, 4)
+        Dim printerCombo As ComboBox = CType(ConfigTlp.Controls($"cbPrn{sender.Tag}"), ComboBox)
+        Dim strError As String = Printer_ESC_POS.PrintTicketEscpos(printerCombo.Text, strOutputData, Now, Now, True, "SPR-350", 42, 42, False, 0, Nothing, "", False, False, False, False, False, False, 4)
         If strError.StartsWith("ERR:") Then MsgBox(strError, MsgBoxStyle.Exclamation)
         ' Unlike the bar and invoice tests, this saves the choice whatever UseLocalPrinter says.
-        service.SetConfig($"Printer{sender.Tag}", cbc.Text)
+        service.SetConfig($"Printer{sender.Tag}", printerCombo.Text)
         service.loadCfg(True)
     End Sub
 
@@ -126,10 +126,10 @@ Partial Public Class FormRes
         ClassReport.loadReportDay(flpReportDay, ComboBox1.Text, DateTimePicker1.Value.Date, "")
     End Sub
 
-    Private Sub ButtonDb_Click(sender As Object, e As EventArgs) Handles btnCfgDb.Click
-        Dim ss As String
-        ss = InputBox("PASSWORD", Me.Text)
-        If ss <> "<DB_CONFIG_PASSWORD>" Then
+    Private Sub btnCfgDb_Click(sender As Object, e As EventArgs) Handles btnCfgDb.Click
+        Dim password As String
+        password = InputBox("PASSWORD", Me.Text)
+        If password <> "<DB_CONFIG_PASSWORD>" Then
             MsgBox("Incorecto.")
             Exit Sub
         End If
@@ -157,7 +157,7 @@ Partial Public Class FormRes
         End Try
     End Sub
 
-    Private Sub ButtonKeyBoard_Click(sender As Object, e As EventArgs) Handles btnKeyBoard.Click
+    Private Sub btnKeyBoard_Click(sender As Object, e As EventArgs) Handles btnKeyBoard.Click
         SplitContainerMain.Panel2Collapsed = Not SplitContainerMain.Panel2Collapsed
     End Sub
 
@@ -171,7 +171,7 @@ Partial Public Class FormRes
     End Sub
 
     '解决滚动条和鼠滚动不联动的问题
-    Private Sub VScrollBar1_Scroll(sender As Object, e As ScrollEventArgs) Handles VScroll_flpReportDay.Scroll
+    Private Sub VScroll_flpReportDay_Scroll(sender As Object, e As ScrollEventArgs) Handles VScroll_flpReportDay.Scroll
         Try
             ' An out-of-range Value makes the scroll properties throw. The exception is swallowed,
             ' so the panel simply keeps its position.
@@ -182,7 +182,7 @@ Partial Public Class FormRes
         End Try
     End Sub
 
-    Private Sub VScrollBar2_Scroll(sender As Object, e As ScrollEventArgs) Handles VScroll_flpOrdersMenu.Scroll
+    Private Sub VScroll_flpOrdersMenu_Scroll(sender As Object, e As ScrollEventArgs) Handles VScroll_flpOrdersMenu.Scroll
         Try
             flpOrdersMenu.VerticalScroll.Value = VScroll_flpOrdersMenu.Value
 
@@ -193,7 +193,7 @@ Partial Public Class FormRes
 
     End Sub
 
-    Private Sub VScrollBar3_Scroll(sender As Object, e As ScrollEventArgs) Handles VScroll_flpCategory.Scroll
+    Private Sub VScroll_flpCategory_Scroll(sender As Object, e As ScrollEventArgs) Handles VScroll_flpCategory.Scroll
         Try
             flpCategory.VerticalScroll.Value = VScroll_flpCategory.Value
 
@@ -308,7 +308,7 @@ Partial Public Class FormRes
         ClassReport.loadReportDay(flpReportDay, ComboBox1.Text, DateTimePicker1.Value.Date, "")
     End Sub
 
-    Private Sub btnSingle_Click(sender As Object, e As EventArgs) Handles btnHistoryByDay.Click
+    Private Sub btnHistoryByDay_Click(sender As Object, e As EventArgs) Handles btnHistoryByDay.Click
 
         If G.isReportHistoryByDay Then
             G.isReportHistoryByDay = False
@@ -368,13 +368,13 @@ Partial Public Class FormRes
     End Sub
 
     Private Sub ButtonSyncPhoto_Click(sender As Object, e As EventArgs) Handles ButtonSyncPhoto.Click
-        Dim result2 = MsgBox("按[确定]同步图片" & Environment.NewLine & Environment.NewLine & "按[否]强制上传本地图片替换数据库图片" & Environment.NewLine & Environment.NewLine & "按[取消]只下载图片", MsgBoxStyle.YesNoCancel, "同步图片")
+        Dim choice = MsgBox("按[确定]同步图片" & Environment.NewLine & Environment.NewLine & "按[否]强制上传本地图片替换数据库图片" & Environment.NewLine & Environment.NewLine & "按[取消]只下载图片", MsgBoxStyle.YesNoCancel, "同步图片")
 
-        If result2 = MsgBoxResult.Yes Then
+        If choice = MsgBoxResult.Yes Then
             ' (True, False) syncs both ways, (True, True) uploads local photos over the database
             ' ones, and (False, False) only downloads.
             ClassProduct.initMenuPhoto(True, False)
-        ElseIf result2 = MsgBoxResult.No Then
+        ElseIf choice = MsgBoxResult.No Then
             ClassProduct.initMenuPhoto(True, True)
         Else
             ClassProduct.initMenuPhoto(False, False)
@@ -405,14 +405,14 @@ Partial Public Class FormRes
             打印服务器ToolStripMenuItem.BackColor = Button打印服务器_BackColor
         End If
         Dim lst = service.GetTaskList
-        For Each i In lst
+        For Each queuedTask In lst
             ' A task such as "name=arg" becomes {"name", "arg"}, and the whole array goes to
             ' selectWebFun.
-            Dim sa() As String = i.Task.Split("="c)
-            selectWebFun(sa)
+            Dim taskParts() As String = queuedTask.Task.Split("="c)
+            selectWebFun(taskParts)
             ' A task is marked done only after selectWebFun returns. If the handler throws, the
             ' task keeps its state and the rest of the batch is skipped.
-            service.UpdateTaskList(i.ID, "done")
+            service.UpdateTaskList(queuedTask.ID, "done")
         Next
         TimerChkWebPrint.Enabled = True
 
@@ -485,7 +485,7 @@ Partial Public Class FormRes
     Public Sub ReportDIY(reporttype As ReportType)
         ClassReport.loadReportDIY(FlowLayoutPanel1, reporttype)
     End Sub
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btn销售排行.Click
+    Private Sub btn销售排行_Click(sender As Object, e As EventArgs) Handles btn销售排行.Click
         ReportDIY(ReportType.销售排行榜)
     End Sub
 

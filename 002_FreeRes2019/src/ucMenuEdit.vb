@@ -49,7 +49,7 @@ Public Class UcMenuEdit
                     ' The delete path never falls through to the save below.
                     Exit Sub
                 End If
-                ProductCategoryID = Convert.ToInt32(CategoryID.SelectedValue.GetHashCode())
+                ProductCategoryID = CategoryID.SelectedValue.GetHashCode()
                 item.UserCode = Code.Text
                 item.BarCode = Code.Text
 
@@ -298,7 +298,7 @@ Public Class UcMenuEdit
         ForeachPanelControls(Me)
     End Sub
 
-    Private Sub Label1_Click(sender As Object, e As EventArgs) Handles LabelPhoto.Click
+    Private Sub LabelPhoto_Click(sender As Object, e As EventArgs) Handles LabelPhoto.Click
         改变图片()
     End Sub
 
@@ -436,7 +436,7 @@ Public Class UcMenuEdit
 
 
 
-    Private Sub TextBox1_MouseClick(sender As Object, e As MouseEventArgs) Handles lbColor.MouseClick
+    Private Sub lbColor_MouseClick(sender As Object, e As MouseEventArgs) Handles lbColor.MouseClick
         ColorDialog1.Color = lbColor.BackColor
         ' Cancel keeps the current colour.
         If ColorDialog1.ShowDialog = Windows.Forms.DialogResult.Cancel Then Return
