@@ -82,8 +82,7 @@ namespace DORVOLIO.Restaurant
             {
                 if (fsqlCloud != null && ConnectionString != null)
                 {
-                    var fsql444444 = fsqlCloud.Use(ConnectionString);
-                    return fsql444444;
+                    return fsqlCloud.Use(ConnectionString);
                 }
                 return Startup.fsql(G, S);
             }
