@@ -23,33 +23,33 @@ namespace DORVOLIO.Restaurant
         /// callback returns true, the raw text is returned as a single command instead of ESC/POS
         /// output.
         /// </summary>
-        public async Task<List<PrintCommand>> BuildTicket(int orderID, EnumsRes.PrintType prntype, PrintOptions somethins, bool forceEInvoice = false, Func<string, string, string, bool> 打印预览 = null, string printer = null, bool cmdsOnly = false, bool AppOrder = false)
+        public async Task<List<PrintCommand>> BuildTicket(int orderID, EnumsRes.PrintType prntype, PrintOptions options, bool forceEInvoice = false, Func<string, string, string, bool> 打印预览 = null, string printer = null, bool cmdsOnly = false, bool AppOrder = false)
         {
-            var d = new { orderID, somethins };
+            var d = new { orderID, options };
             var cmds = new List<PrintCommand>();
             // Customer data is loaded only when the caller did not supply it. App orders then
             // append their pay mode and client info to that object.
-            if (somethins.CustomerInfo == null)
+            if (options.CustomerInfo == null)
             {
                 var customer = GetCustomerInfo(d.orderID, AppOrder);
-                somethins.CustomerInfo = customer;
+                options.CustomerInfo = customer;
                 if (AppOrder)
                 {
                     var info = fsql.Select<ResAppOrders>().Where(a => a.OrderID == d.orderID).First(a => new { a.ClientInfo, a.PayMode });
                     // Uses += so the app pay mode is appended to any payment type the customer
                     // record already holds.
-                    somethins.CustomerInfo.PaymentType += info.PayMode;
-                    somethins.CustomerInfo.ShipType += $" (App:{d.orderID}-{info.ClientInfo})";
+                    options.CustomerInfo.PaymentType += info.PayMode;
+                    options.CustomerInfo.ShipType += $" (App:{d.orderID}-{info.ClientInfo})";
                 }
             }
             if (!AppOrder && prntype != EnumsRes.PrintType.Reprint)
             {
-                PrintAuto(d.orderID, false, false, somethins.MiniFace);
-                SQL_quiry1($"SELECT CASE WHEN InvoiceLabel IS NOT NULL THEN ' [' + InvoiceLabel +']'  else '' end + case when FacturaID is not null then cast(FacturaID as varchar(max))  else '' end as FacturaID  FROM Orders where OrderID={somethins.OrderID}");
+                PrintAuto(d.orderID, false, false, options.MiniFace);
+                SQL_quiry1($"SELECT CASE WHEN InvoiceLabel IS NOT NULL THEN ' [' + InvoiceLabel +']'  else '' end + case when FacturaID is not null then cast(FacturaID as varchar(max))  else '' end as FacturaID  FROM Orders where OrderID={options.OrderID}");
             }
             // 单号 can be null here. A reprint still dereferences its OrderDate further down, so a
             // reprint needs an existing ticket.
-            var 单号 = GetTicket(somethins.OrderID, AppOrder);
+            var 单号 = GetTicket(options.OrderID, AppOrder);
             var FacturaID = (单号 == null) ? "" : ((ResOrdersLite)单号).FacturaID?.ToString() ?? "";
             var InvoiceLabel = "";
             var Qr = "";
@@ -57,12 +57,12 @@ namespace DORVOLIO.Restaurant
             var TbaiFacturaID = "";
             if (AppOrder == false && GetConfigBool(EnumsRes.ConfigKey.InvoiceA5))
             {
-                InvoiceLabel = $"SELECT FacturaID  FROM Orders where OrderID={somethins.OrderID} and FacturaID>0 and DATALENGTH(InvoiceLabel)>0";
+                InvoiceLabel = $"SELECT FacturaID  FROM Orders where OrderID={options.OrderID} and FacturaID>0 and DATALENGTH(InvoiceLabel)>0";
                 InvoiceLabel = SQL_quiry1(InvoiceLabel);
             }
             if (AppOrder == false && !string.IsNullOrEmpty(GetConfig(EnumsRes.ConfigKey.TicketBAI)))
             {
-                处理票号(ref Qr, somethins.OrderID, ref tmpQr, ref TbaiFacturaID);
+                处理票号(ref Qr, options.OrderID, ref tmpQr, ref TbaiFacturaID);
                 // The e-invoice is exported only when forced and no TicketBAI number exists yet.
                 // 处理票号 is then called again so Qr, tmpQr and TbaiFacturaID pick up the new
                 // invoice.
@@ -70,11 +70,11 @@ namespace DORVOLIO.Restaurant
                 {
                     // The configured series value is divided by 100 with integer division, so for
                     // example 1234 is passed as 12.
-                    var r = await 导出TicketBAI(somethins.OrderID, GetConfig(EnumsRes.ConfigKey.NIF), GetConfigInt(EnumsRes.ConfigKey.TicketBAI_Serie) / 100);
+                    var r = await 导出TicketBAI(options.OrderID, GetConfig(EnumsRes.ConfigKey.NIF), GetConfigInt(EnumsRes.ConfigKey.TicketBAI_Serie) / 100);
                     if (r.ErrorCode == 0)
                     {
                         var url = r.factura.qr;
-                        处理票号(ref Qr, somethins.OrderID, ref tmpQr, ref TbaiFacturaID);
+                        处理票号(ref Qr, options.OrderID, ref tmpQr, ref TbaiFacturaID);
                     }
                     else
                     {
@@ -104,8 +104,8 @@ namespace DORVOLIO.Restaurant
             string str06 = null;
             // The second argument is true only for a normal print of a non-app order, the same
             // condition that guards the other database updates.
-            var total = OrderTotal(somethins.OrderID, !AppOrder && prntype != EnumsRes.PrintType.Reprint, AppOrder);
-            if (somethins.PrnTicketFootNvLogo)
+            var total = OrderTotal(options.OrderID, !AppOrder && prntype != EnumsRes.PrintType.Reprint, AppOrder);
+            if (options.PrnTicketFootNvLogo)
             {
                 str02 = Printer_ESC_POS.PrnNVlogo(str02) + Environment.NewLine;
             }
@@ -114,13 +114,13 @@ namespace DORVOLIO.Restaurant
             {
                 // HisTotal only ever rises to SubTotal and never falls, so it keeps the highest
                 // subtotal printed.
-                var sql = $"Update  Orders set  HisTotal=SubTotal where (HisTotal<SubTotal or HisTotal is null) and OrderID={somethins.OrderID}";
+                var sql = $"Update  Orders set  HisTotal=SubTotal where (HisTotal<SubTotal or HisTotal is null) and OrderID={options.OrderID}";
                 SQL_quiry1(sql);
             }
-            小票抬头(somethins, ref str02, ref str03, str04, str05);
-            if (forceEInvoice == false || string.IsNullOrWhiteSpace(somethins.InvoiceInfo))
+            小票抬头(options, ref str02, ref str03, str04, str05);
+            if (forceEInvoice == false || string.IsNullOrWhiteSpace(options.InvoiceInfo))
             {
-                抬头客户资料(somethins, 内容分割线, ref str03, false);
+                抬头客户资料(options, 内容分割线, ref str03, false);
             }
             var 时间 = prntype == EnumsRes.PrintType.Reprint ? 单号.OrderDate.Value.ToString("dd/MM/yyyy") : DateTime.Now.ToString(GetConfig(EnumsRes.ConfigKey.Date));
 
@@ -130,9 +130,9 @@ namespace DORVOLIO.Restaurant
             // The header line follows a priority order: a caller-supplied head, then an empty
             // header when a TicketBAI QR exists, then a bill label, then an invoice number, then
             // the order number.
-            if (somethins.Head != null)
+            if (options.Head != null)
             {
-                str06 = somethins.Head;
+                str06 = options.Head;
             }
             else if (tmpQr != null && tmpQr.Length > 0){
                 // With a TicketBAI QR both the date line and the number line are blanked, because
@@ -140,7 +140,7 @@ namespace DORVOLIO.Restaurant
                 str07 = "";
                 str06 = "" ;
             }
-            else if (InvoiceLabel?.Length > 0 || (somethins.InvoiceInfo != null && string.IsNullOrWhiteSpace(somethins.InvoiceInfo)))
+            else if (InvoiceLabel?.Length > 0 || (options.InvoiceInfo != null && string.IsNullOrWhiteSpace(options.InvoiceInfo)))
             {
                 str06 = $"{GetConfig(EnumsRes.ConfigKey.Bill)}{FacturaID}";
             }
@@ -150,7 +150,7 @@ namespace DORVOLIO.Restaurant
             }
             else
             {
-                str06 = $"{GetConfig(EnumsRes.ConfigKey.DocumentNo)}{somethins?.OrderID}";
+                str06 = $"{GetConfig(EnumsRes.ConfigKey.DocumentNo)}{options?.OrderID}";
             }
 
             str06 = $"{str06?.PadRight(小票长度, ' ')}{Environment.NewLine}";
@@ -164,9 +164,9 @@ namespace DORVOLIO.Restaurant
             }
             var HeadContent = $"{票头}{str03}{str07}{str06}";
             //--加入小票客户资料 
-            if (string.IsNullOrWhiteSpace(somethins.InvoiceInfo) == false)
+            if (string.IsNullOrWhiteSpace(options.InvoiceInfo) == false)
             {
-                HeadContent += $"{内容分割线}{somethins.InvoiceInfo}{内容分割线}{Environment.NewLine}";
+                HeadContent += $"{内容分割线}{options.InvoiceInfo}{内容分割线}{Environment.NewLine}";
             }
 
             //--内容头 数量 品名 单价 金额
@@ -184,7 +184,7 @@ namespace DORVOLIO.Restaurant
             body += 内容分割线;
 
             var totalAmount = 0;
-            var tmpDetails = GetTicketDetails(somethins.OrderID, AppOrder);
+            var tmpDetails = GetTicketDetails(options.OrderID, AppOrder);
             foreach (var xq in tmpDetails)
             {
                 totalAmount += 1;
@@ -232,7 +232,7 @@ namespace DORVOLIO.Restaurant
                     {
                         // This runs once per detail line, although it takes only the order ID, so
                         // the same order is cleared repeatedly.
-                        await 打印后取消对应标记(somethins.OrderID, prntype);
+                        await 打印后取消对应标记(options.OrderID, prntype);
                     }
                 }
             }
@@ -248,7 +248,7 @@ namespace DORVOLIO.Restaurant
                 tipo2 = "";
                 // A null ship or payment type falls back to takeaway and cash. Unknown values map
                 // to the same defaults.
-                switch (somethins.ShipType ?? "takeaway")
+                switch (options.ShipType ?? "takeaway")
                 {
                     case "takeaway":
                         tipo2 = "外卖";
@@ -267,7 +267,7 @@ namespace DORVOLIO.Restaurant
                         break;
                 }
                 metodoPago = "";
-                switch (somethins.PaymentType ?? "cash")
+                switch (options.PaymentType ?? "cash")
                 {
                     case "cash":
                         metodoPago = "现金";
@@ -289,14 +289,14 @@ namespace DORVOLIO.Restaurant
                 if (!AppOrder && prntype != EnumsRes.PrintType.Reprint)
                 {
                     var order = fsql.GetRepository<ResOrders>();
-                    var r = order.Select.Where(a => a.OrderID == somethins.OrderID).First();
+                    var r = order.Select.Where(a => a.OrderID == options.OrderID).First();
                     // Only pending or processing orders are moved to Processing and stamped with
                     // the remark, type, payment, dates and the current total. Orders in any other
                     // state are left untouched.
                     if (r.Status == OrderStatus.Pending || r.Status == OrderStatus.Processing)
                     {
                         r.Status = OrderStatus.Processing;
-                        r.Remark = somethins.Remark;
+                        r.Remark = options.Remark;
                         r.ShipType = tipo2;
                         r.PaymentType = metodoPago;
                         r.OrderDate = DateTime.Now.Date;
@@ -306,18 +306,18 @@ namespace DORVOLIO.Restaurant
                     }
                 }
                 printIndicaciones = $"Tipo：{tipo2}{Environment.NewLine}Metodo de pago： {metodoPago}{Environment.NewLine}" +
-                    $"{(string.IsNullOrWhiteSpace(ClientTPV) ? "" : " Impresion：")}{ClientTPV}{Environment.NewLine}{somethins.Remark}";
+                    $"{(string.IsNullOrWhiteSpace(ClientTPV) ? "" : " Impresion：")}{ClientTPV}{Environment.NewLine}{options.Remark}";
             }
             else if (AppOrder || prntype == EnumsRes.PrintType.Delivery)
             {
-                tipo2 += somethins.CustomerInfo.ShipType;
-                metodoPago = somethins.CustomerInfo.PaymentType;
+                tipo2 += options.CustomerInfo.ShipType;
+                metodoPago = options.CustomerInfo.PaymentType;
                 printIndicaciones = $"Tipo：{tipo2}{Environment.NewLine}Metodo de pago： {metodoPago}{Environment.NewLine}" +
-                    $"{(string.IsNullOrWhiteSpace(ClientTPV) ? "" : " Impresion：")}{ClientTPV}{Environment.NewLine}{somethins.Remark}";
+                    $"{(string.IsNullOrWhiteSpace(ClientTPV) ? "" : " Impresion：")}{ClientTPV}{Environment.NewLine}{options.Remark}";
             }
             else
             {
-                printIndicaciones = $"{(string.IsNullOrWhiteSpace(ClientTPV) ? "" : "Impresion：")}{ClientTPV}{Environment.NewLine}{somethins.Remark}";
+                printIndicaciones = $"{(string.IsNullOrWhiteSpace(ClientTPV) ? "" : "Impresion：")}{ClientTPV}{Environment.NewLine}{options.Remark}";
             }
 
             //--尾部发票额外信息
@@ -344,16 +344,16 @@ namespace DORVOLIO.Restaurant
                 }
             }
 
-            printIndicaciones = 票脚(somethins, printIndicaciones);
+            printIndicaciones = 票脚(options, printIndicaciones);
             var toPay = "";
             decimal Discount = 0;
             if (!AppOrder)
             {
-                Discount = ObjectExtensions.ToDecimal(fsql.Select<ResOrders>().Where(a => a.OrderID == d.somethins.OrderID).First(a => a.Discount ?? 0));
+                Discount = ObjectExtensions.ToDecimal(fsql.Select<ResOrders>().Where(a => a.OrderID == d.options.OrderID).First(a => a.Discount ?? 0));
             }
             else
             {
-                Discount = ObjectExtensions.ToDecimal(fsql.Select<ResAppOrders>().Where(a => a.OrderID == d.somethins.OrderID).First(a => a.Discount ?? 0));
+                Discount = ObjectExtensions.ToDecimal(fsql.Select<ResAppOrders>().Where(a => a.OrderID == d.options.OrderID).First(a => a.Discount ?? 0));
             }
 
             // The stored total already has the discount taken off, so the subtotal adds it back.
@@ -363,7 +363,7 @@ namespace DORVOLIO.Restaurant
             toPay = $"{descuentos}{GetConfig(EnumsRes.ConfigKey.ToPay)}{total:N2}{Environment.NewLine}";
             if (GetConfigBool(EnumsRes.ConfigKey.PrintKitchenNo1))//--显示厨师单号
             {
-                var abc = somethins.OrderID.ToString();
+                var abc = options.OrderID.ToString();
                 try
                 {
                     // Keeps the last three digits of the order ID, so 12345 prints as 345. The

@@ -36,22 +36,22 @@ namespace DORVOLIO.Restaurant
         /// still has to send (PrnQty: a dish is one line of the order), sent to the printer of the
         /// type; the marks are then cleared.
         /// </summary>
-        public async Task<List<PrintCommand>> PrintoneBig(PrintType prntype, PrintOptions somethins, Func<string, string, string, bool> 打印预览, bool cmdsOnly = false)
+        public async Task<List<PrintCommand>> PrintoneBig(PrintType prntype, PrintOptions options, Func<string, string, string, bool> 打印预览, bool cmdsOnly = false)
         {
             string PrintTypeStr = "", Printer = "";
             int PrinterLineWords = 42;
             选择打印机(prntype, false, ref PrintTypeStr, ref Printer, ref PrinterLineWords);
-            var lines = GetTicketCookDetails(somethins.OrderID, prntype, GetConfigBool(ConfigKey.OrderByPrintGroup));
+            var lines = GetTicketCookDetails(options.OrderID, prntype, GetConfigBool(ConfigKey.OrderByPrintGroup));
             if (lines.Count == 0) return new List<PrintCommand>();
-            var title = $"{GetConfig("PrintStrDesk")}{somethins.CustomerInfo?.CompanyName}{Environment.NewLine}{DateTime.Now:dd/MM/yyyy HH:mm}{Environment.NewLine}";
+            var title = $"{GetConfig("PrintStrDesk")}{options.CustomerInfo?.CompanyName}{Environment.NewLine}{DateTime.Now:dd/MM/yyyy HH:mm}{Environment.NewLine}";
             var printtxt = string.Join(Environment.NewLine, lines.Select(a => $"{a.PrnQty ?? 0:0.##} {a.ProductName}")) + Environment.NewLine;
-            var foot = string.IsNullOrWhiteSpace(somethins.Remark) ? "" : somethins.Remark + Environment.NewLine;
+            var foot = string.IsNullOrWhiteSpace(options.Remark) ? "" : options.Remark + Environment.NewLine;
             var cmds = new List<PrintCommand>();
             if (打印预览 != null && 打印预览(title + printtxt + foot, PrintTypeStr, Printer))
                 cmds.Add(new PrintCommand(title + printtxt + foot));
             else
                 cmds.AddRange(厨单分组打印(PrintTypeStr, Printer, "", title, printtxt, null, foot, cmdsOnly));
-            await PrintProdDetailsToComanda(somethins.OrderID, prntype);
+            await PrintProdDetailsToComanda(options.OrderID, prntype);
             return cmds;
         }
 

@@ -349,14 +349,14 @@ namespace DORVOLIO.Restaurant
 
 
         //自动打印 print auto
-        public async Task<List<PrintCommand>> PrintAuto(int SQL_OrderID, string ticket_txt, PrintOptions somethins,
+        public async Task<List<PrintCommand>> PrintAuto(int SQL_OrderID, string ticket_txt, PrintOptions options,
             Func<string, string, string, bool> 打印预览, Action<int> onRefresh, bool cmdsOnly = false, bool cookOnly = false, bool forceEInvoice = false)
         {
             List<PrintCommand> commands = new List<PrintCommand>();
 
             var customerInfo = this.GetCustomerInfo(SQL_OrderID, false);
-            somethins.OrderID = SQL_OrderID;
-            somethins.CustomerInfo = customerInfo;
+            options.OrderID = SQL_OrderID;
+            options.CustomerInfo = customerInfo;
 
             //如果需要种类打印，就种类打印返回
             var res = this.GetTicketActions(SQL_OrderID);
@@ -367,7 +367,7 @@ namespace DORVOLIO.Restaurant
             {
                 commands.AddRange(await this.PrintoneBig(
                     EnumsTools.ToPrintTypeEnum(action),
-                    somethins, 打印预览, cmdsOnly));
+                    options, 打印预览, cmdsOnly));
                 is_print = true;
 
             }
@@ -393,7 +393,7 @@ namespace DORVOLIO.Restaurant
             // a kitchen-only run.
             if (!is_print && !cookOnly)
             {
-                commands.AddRange(await this.BuildTicket(SQL_OrderID, PrintType.结账Ticket, somethins, forceEInvoice,
+                commands.AddRange(await this.BuildTicket(SQL_OrderID, PrintType.结账Ticket, options, forceEInvoice,
                     打印预览, null,
                     cmdsOnly));
             }

@@ -17,7 +17,7 @@ namespace DORVOLIO.Restaurant
         /// <summary>
         /// 打印盘点
         /// </summary>
-        public PrintCommand PrintDayReport(DORVOLIO.EnumsRes.PrintType prntype, PrintOptions somethins, DateTime orderDate1, Func<string, string, string, bool> 打印预览, bool cmdsOnly = false, ResReportFull datas = null)
+        public PrintCommand PrintDayReport(DORVOLIO.EnumsRes.PrintType prntype, PrintOptions options, DateTime orderDate1, Func<string, string, string, bool> 打印预览, bool cmdsOnly = false, ResReportFull datas = null)
         {
             var reportInput = new ReportOptions
             {
@@ -49,7 +49,7 @@ namespace DORVOLIO.Restaurant
             string strHead = "";
             string strRemark = "";
             string printHead = "";
-            小票抬头(somethins, ref strRestaurant, ref strMesa, strRemark, printHead);
+            小票抬头(options, ref strRestaurant, ref strMesa, strRemark, printHead);
 
             var strDate = $"{DateTime.Now:dd/MM/yyyy HH:mm:ss}";
             strMesa = strMesa.PadRight(PrinterLineWords, ' ') + Environment.NewLine + Environment.NewLine;
@@ -57,8 +57,8 @@ namespace DORVOLIO.Restaurant
             strDatetime = $"Fecha: {strDate}";
             strDatetime = strDatetime.PadRight(PrinterLineWords, ' ') + Environment.NewLine;
 
-            if (somethins.Head != null)
-                strHead = somethins.Head;
+            if (options.Head != null)
+                strHead = options.Head;
             strHead = strHead.PadRight(PrinterLineWords, ' ') + Environment.NewLine;
 
             string ticket_head1 = strRestaurant;
@@ -66,8 +66,8 @@ namespace DORVOLIO.Restaurant
             ticket_head2 += strMesa;
             ticket_head2 += strDatetime;
             ticket_head2 += strHead;
-            if (!string.IsNullOrWhiteSpace(somethins.InvoiceInfo))
-                ticket_head2 += ($"{boderChar_}{somethins.InvoiceInfo}{boderChar_}{Environment.NewLine}");
+            if (!string.IsNullOrWhiteSpace(options.InvoiceInfo))
+                ticket_head2 += ($"{boderChar_}{options.InvoiceInfo}{boderChar_}{Environment.NewLine}");
 
             //===============================================================
             string products_head = "";
@@ -100,7 +100,7 @@ namespace DORVOLIO.Restaurant
             //===============================================================
 
 
-            var ticket_foot = 票脚(somethins, "");
+            var ticket_foot = 票脚(options, "");
 
             //===============================================================
             //合计
@@ -381,7 +381,7 @@ namespace DORVOLIO.Restaurant
 
             string ticket_txt = "";
 
-            var somethins = new PrintOptions
+            var options = new PrintOptions
             {
                 OrderID = orderID ?? 0,
                 ShipType = "",
@@ -399,7 +399,7 @@ namespace DORVOLIO.Restaurant
                 {
                     try
                     {
-                        var res = fsql.Select<ResOrders>().Where(a => a.OrderID == somethins.OrderID).Count();
+                        var res = fsql.Select<ResOrders>().Where(a => a.OrderID == options.OrderID).Count();
                         // A null return, rather than an error result, signals that the order does
                         // not exist. Lookup exceptions are ignored and printing continues with an
                         // empty remark.
@@ -411,7 +411,7 @@ namespace DORVOLIO.Restaurant
 
                     try
                     {
-                        somethins.Remark = fsql.Select<ResOrders>().Where(a => a.OrderID == somethins.OrderID).First(a => a.Remark ?? "");
+                        options.Remark = fsql.Select<ResOrders>().Where(a => a.OrderID == options.OrderID).First(a => a.Remark ?? "");
                     }
                     catch
                     {
@@ -421,7 +421,7 @@ namespace DORVOLIO.Restaurant
                 {
                     try
                     {
-                        var res = fsql.Select<ResAppOrders>().Where(a => a.OrderID == somethins.OrderID).Count();
+                        var res = fsql.Select<ResAppOrders>().Where(a => a.OrderID == options.OrderID).Count();
                         if (res == 0) return null;
                     }
                     catch
@@ -430,7 +430,7 @@ namespace DORVOLIO.Restaurant
 
                     try
                     {
-                        somethins.Remark = fsql.Select<ResAppOrders>().Where(a => a.OrderID == somethins.OrderID).First(a => a.Remark ?? "");
+                        options.Remark = fsql.Select<ResAppOrders>().Where(a => a.OrderID == options.OrderID).First(a => a.Remark ?? "");
                     }
                     catch
                     {
@@ -445,7 +445,7 @@ namespace DORVOLIO.Restaurant
             {
                 Result.Result = "标签打印";
 
-                var reportData = GetLabelList(somethins.OrderID);
+                var reportData = GetLabelList(options.OrderID);
 
                 int index = 0;
                 foreach (var item in reportData)
@@ -454,7 +454,7 @@ namespace DORVOLIO.Restaurant
                     // Label fields are joined with '‰' as the separator. "[i/n]" is added only
                     // when there is more than one label.
                     PrintCommand labels = new PrintCommand("Label",
-                        $"ID:{somethins.OrderID}{(reportData.Count > 1 ? $"[{index}/{reportData.Count}]" : "")}‰" +
+                        $"ID:{options.OrderID}{(reportData.Count > 1 ? $"[{index}/{reportData.Count}]" : "")}‰" +
                         $"{StripPermille(item.ProductName)}‰" +
                         $"{StripPermille(item.Remark)}‰" +
                         $"{item.Quantity}‰" +
@@ -469,27 +469,27 @@ namespace DORVOLIO.Restaurant
             if (datas != null)
             {
 
-                Result.AddCommand(PrintDayReport(prntype, somethins, orderDate1 ?? DateTime.Now.Date, 打印预览, cmdsOnly, datas));
+                Result.AddCommand(PrintDayReport(prntype, options, orderDate1 ?? DateTime.Now.Date, 打印预览, cmdsOnly, datas));
             }
             else switch (prntype)
             {
                 case DORVOLIO.EnumsRes.PrintType.接单:
-                    Result.AddCommands(await BuildTicket(somethins.OrderID, prntype, somethins, forceEInvoice, 打印预览, printer, cmdsOnly));
+                    Result.AddCommands(await BuildTicket(options.OrderID, prntype, options, forceEInvoice, 打印预览, printer, cmdsOnly));
                     break;
                 case DORVOLIO.EnumsRes.PrintType.自动页结账:
-                    Result.AddCommands(await PrintAuto(somethins.OrderID, ticket_txt, somethins, 打印预览, onRefresh, cmdsOnly));
+                    Result.AddCommands(await PrintAuto(options.OrderID, ticket_txt, options, 打印预览, onRefresh, cmdsOnly));
                     break;
                 case DORVOLIO.EnumsRes.PrintType.日报表:
-                    Result.AddCommand(PrintDayReport(prntype, somethins, orderDate1 ?? DateTime.Now.Date, 打印预览, cmdsOnly));
+                    Result.AddCommand(PrintDayReport(prntype, options, orderDate1 ?? DateTime.Now.Date, 打印预览, cmdsOnly));
                     break;
                 case DORVOLIO.EnumsRes.PrintType.IOS日报表:
-                    Result.AddCommand(PrintDayReport(prntype, somethins, orderDate1 ?? DateTime.Now.Date, 打印预览, cmdsOnly));
+                    Result.AddCommand(PrintDayReport(prntype, options, orderDate1 ?? DateTime.Now.Date, 打印预览, cmdsOnly));
                     break;
                 case DORVOLIO.EnumsRes.PrintType.APP日报表:
-                    Result.AddCommand(PrintDayReport(prntype, somethins, orderDate1 ?? DateTime.Now.Date, 打印预览, cmdsOnly));
+                    Result.AddCommand(PrintDayReport(prntype, options, orderDate1 ?? DateTime.Now.Date, 打印预览, cmdsOnly));
                     break;
                 case DORVOLIO.EnumsRes.PrintType.历史打印:
-                    Result.AddCommand(PrintoneHistory(somethins.OrderID, prntype, somethins, forceEInvoice, 打印预览, cmdsOnly));
+                    Result.AddCommand(PrintoneHistory(options.OrderID, prntype, options, forceEInvoice, 打印预览, cmdsOnly));
                     break;
                 case DORVOLIO.EnumsRes.PrintType.Reprint:
                 case DORVOLIO.EnumsRes.PrintType.APP打印:
@@ -497,24 +497,24 @@ namespace DORVOLIO.Restaurant
                     // G.isReportHistory decides here.
                     if (G.isReportHistory || prntype == DORVOLIO.EnumsRes.PrintType.历史打印)
                     {
-                        Result.AddCommand(PrintoneHistory(somethins.OrderID, prntype, somethins, forceEInvoice, 打印预览, cmdsOnly));
+                        Result.AddCommand(PrintoneHistory(options.OrderID, prntype, options, forceEInvoice, 打印预览, cmdsOnly));
                     }
                     else
                     {
-                        Result.AddCommands(await BuildTicket(somethins.OrderID, prntype, somethins, forceEInvoice, 打印预览, printer, cmdsOnly));
+                        Result.AddCommands(await BuildTicket(options.OrderID, prntype, options, forceEInvoice, 打印预览, printer, cmdsOnly));
                     }
                     break;
                 case DORVOLIO.EnumsRes.PrintType.自动线上完成:
-                    Result.AddCommands(await BuildTicket(somethins.OrderID, prntype, somethins, forceEInvoice, 打印预览, printer, cmdsOnly, true));
+                    Result.AddCommands(await BuildTicket(options.OrderID, prntype, options, forceEInvoice, 打印预览, printer, cmdsOnly, true));
                     // After the online order is printed, an order that FinishOrderID names is also
                     // printed through the auto path.
-                    if (FinishOrderID != null) Result.AddCommands(await PrintAuto(FinishOrderID.Value, ticket_txt, somethins, 打印预览, onRefresh, cmdsOnly, true));
+                    if (FinishOrderID != null) Result.AddCommands(await PrintAuto(FinishOrderID.Value, ticket_txt, options, 打印预览, onRefresh, cmdsOnly, true));
                     break;
                 case DORVOLIO.EnumsRes.PrintType.厨房吧台菜单2:
-                    Result.AddCommands(await PrintAuto(somethins.OrderID, ticket_txt, somethins, 打印预览, onRefresh, cmdsOnly, true));
+                    Result.AddCommands(await PrintAuto(options.OrderID, ticket_txt, options, 打印预览, onRefresh, cmdsOnly, true));
                     break;
                 default:
-                    Result.AddCommands(await PrintAuto(somethins.OrderID, ticket_txt, somethins, 打印预览, onRefresh, cmdsOnly, forceEInvoice: forceEInvoice));
+                    Result.AddCommands(await PrintAuto(options.OrderID, ticket_txt, options, 打印预览, onRefresh, cmdsOnly, forceEInvoice: forceEInvoice));
                     break;
             }
 

@@ -270,25 +270,25 @@ namespace DORVOLIO.Restaurant
         }
 
         /// <summary>
-        /// The history row is loaded from somethins.OrderID, not from orderID, and OrderDate must
+        /// The history row is loaded from options.OrderID, not from orderID, and OrderDate must
         /// have a value or the date line throws.
         /// </summary>
-        public PrintCommand PrintoneHistory(int orderID, PrintType prntype, PrintOptions somethins, bool forceEInvoice, Func<string, string, string, bool> 打印预览, bool cmdsOnly = false)
+        public PrintCommand PrintoneHistory(int orderID, PrintType prntype, PrintOptions options, bool forceEInvoice, Func<string, string, string, bool> 打印预览, bool cmdsOnly = false)
         {
             /*订单号*/
-            Orders_hitory orderList_hitory = GetTicketHitory(somethins.OrderID);
+            Orders_hitory orderList_hitory = GetTicketHitory(options.OrderID);
 
             string _facturaID = orderList_hitory.FacturaID?.ToString() ?? "";
 
             string _invoiceID = "", _qrHead = "", _url = "", _qrText = "";
             if (GetConfigBool(ConfigKey.CFG_CheckInvoice))
             {
-                _invoiceID = string.Format("SELECT FacturaID  FROM Orders_hitory where FacturaID={0} and FacturaID>0 and DATALENGTH(txtInvoice)>0", somethins.OrderID);
+                _invoiceID = string.Format("SELECT FacturaID  FROM Orders_hitory where FacturaID={0} and FacturaID>0 and DATALENGTH(txtInvoice)>0", options.OrderID);
                 _invoiceID = SQL_quiry1(_invoiceID);
             }
             if (!string.IsNullOrEmpty(GetConfig(ConfigKey.CFG_InvoiceQrProvider)))
             {
-                处理票号(ref _qrHead, somethins.OrderID, ref _url, ref _qrText, null);
+                处理票号(ref _qrHead, options.OrderID, ref _url, ref _qrText, null);
             }
 
             string printtxt = "";
@@ -303,12 +303,12 @@ namespace DORVOLIO.Restaurant
             string line = "-".PadRight(width, '-') + Environment.NewLine;
             string head = "";
             string head2 = null, dateLine = null, ticketNo = null, guid = null, companyName = null;
-            if (somethins.PrnTicketFootNvLogo)
+            if (options.PrnTicketFootNvLogo)
             {
                 head = Printer_ESC_POS.PrnNVlogo(head) + Environment.NewLine;
             }
-            小票抬头(somethins, ref head, ref head2, guid, companyName);
-            抬头客户资料(somethins, line, ref head2, true);
+            小票抬头(options, ref head, ref head2, guid, companyName);
+            抬头客户资料(options, line, ref head2, true);
             try
             {
                 string txtInvoice = orderList_hitory.txtInvoice;
@@ -317,7 +317,7 @@ namespace DORVOLIO.Restaurant
                 if (!string.IsNullOrWhiteSpace(txtInvoice) && txtInvoice.Contains(":"))
                 {
                     string[] invoiceParts = txtInvoice.Split(':');
-                    somethins.InvoiceInfo = "Cliente: \r\n  " + invoiceParts[0] + "\r\n  CIF: " + invoiceParts[1] + "\r\n  " + invoiceParts[2] + "   " + invoiceParts[5] + invoiceParts[3] + "\r\n  Tlf: " + invoiceParts[4] + "\r\n";
+                    options.InvoiceInfo = "Cliente: \r\n  " + invoiceParts[0] + "\r\n  CIF: " + invoiceParts[1] + "\r\n  " + invoiceParts[2] + "   " + invoiceParts[5] + invoiceParts[3] + "\r\n  Tlf: " + invoiceParts[4] + "\r\n";
                 }
             }
             catch { }
@@ -326,16 +326,16 @@ namespace DORVOLIO.Restaurant
             head2 = head2.PadRight(width, ' ') + Environment.NewLine + Environment.NewLine;
             dateLine = GetConfig(ConfigKey.CFG_RP_Date) + orderList_hitory.OrderDate.Value.ToString("dd/MM/yyyy");
             dateLine = dateLine.PadRight(width, ' ') + Environment.NewLine;
-            if (somethins.Head != null)
+            if (options.Head != null)
             {
-                ticketNo = somethins.Head;
+                ticketNo = options.Head;
             }
             else if (_url != null && _url.Length > 0)
             {
                 dateLine = "";
                 ticketNo = "";
             }
-            else if (!string.IsNullOrEmpty(_invoiceID) || (somethins.InvoiceInfo != null && string.IsNullOrWhiteSpace(somethins.InvoiceInfo)))
+            else if (!string.IsNullOrEmpty(_invoiceID) || (options.InvoiceInfo != null && string.IsNullOrWhiteSpace(options.InvoiceInfo)))
             {
                 ticketNo = GetConfig(ConfigKey.CFG_RP_Invoice) + _facturaID;
             }
@@ -345,7 +345,7 @@ namespace DORVOLIO.Restaurant
             }
             else
             {
-                ticketNo = GetConfig(ConfigKey.CFG_RP_OrderNo) + somethins.OrderID.ToString();
+                ticketNo = GetConfig(ConfigKey.CFG_RP_OrderNo) + options.OrderID.ToString();
             }
             // A null ticketNo stays null, so the result is just the newline.
             ticketNo = ticketNo?.PadRight(width, ' ') + Environment.NewLine;
@@ -360,9 +360,9 @@ namespace DORVOLIO.Restaurant
             header += head2;
             header += dateLine;
             header += ticketNo;
-            if (!string.IsNullOrWhiteSpace(somethins.InvoiceInfo))
+            if (!string.IsNullOrWhiteSpace(options.InvoiceInfo))
             {
-                header = header + line + somethins.InvoiceInfo + line + Environment.NewLine;
+                header = header + line + options.InvoiceInfo + line + Environment.NewLine;
             }
 
             string body = "";
@@ -376,7 +376,7 @@ namespace DORVOLIO.Restaurant
             body += GetConfig(ConfigKey.CFG_RP_Amount).PadLeft(6, pad);
             body += Environment.NewLine;
             body += line;
-            List<Orders_hitory_Details> orderDetList_hitory = GetTicketDetailsHitory(somethins.OrderID);
+            List<Orders_hitory_Details> orderDetList_hitory = GetTicketDetailsHitory(options.OrderID);
             foreach (Orders_hitory_Details orders_Details in orderDetList_hitory)
             {
                 body += orders_Details.Quantity.ToString("F0").PadRight(4, pad);
@@ -401,7 +401,7 @@ namespace DORVOLIO.Restaurant
             }
             body += line;
 
-            string foot = string.IsNullOrWhiteSpace(_printerName) ? "" : "Impresion：" + _printerName + Environment.NewLine + somethins.Remark;
+            string foot = string.IsNullOrWhiteSpace(_printerName) ? "" : "Impresion：" + _printerName + Environment.NewLine + options.Remark;
             try
             {
                 if (_url != null && _url.Length > 0)
@@ -416,14 +416,14 @@ namespace DORVOLIO.Restaurant
                 }
             }
             catch { }
-            foot = 票脚(somethins, foot);
+            foot = 票脚(options, foot);
 
             string totalPrefix = "";
             decimal subTotal = orderList_hitory.SubTotal.GetValueOrDefault();
             string total = string.Format("{0}{1}{2:N2}{3}", totalPrefix, GetConfig(ConfigKey.CFG_RP_Total), subTotal, Environment.NewLine);
             if (GetConfigBool(ConfigKey.CFG_PrintShortOrderNo))
             {
-                string shortNo = somethins != null ? somethins.OrderID.ToString() : null;
+                string shortNo = options != null ? options.OrderID.ToString() : null;
                 try
                 {
                     // Only the last three digits of the order number are shown, e.g. 12345 prints
@@ -447,49 +447,49 @@ namespace DORVOLIO.Restaurant
         }
 
 
-        string 抬头客户资料(PrintOptions somethins, string input2, ref string head2, bool Orders_hitory = false)
+        string 抬头客户资料(PrintOptions options, string input2, ref string head2, bool Orders_hitory = false)
         {
-            if (somethins.CustomerInfo?.CompanyName?.Length > 0)
+            if (options.CustomerInfo?.CompanyName?.Length > 0)
             {
                 // A null ShipCustomerID comes back as '0', so "0" means the order has no delivery
                 // customer.
-                string shipTotal = SQLservice.SQL_quiry1(string.Format("SELECT case when ShipCustomerID is null then '0' else ShipCustomerID end  FROM {0} where OrderID={1}", Orders_hitory ? "Orders_hitory" : "Orders", somethins.OrderID));
-                var regexPhone = GetConfigBool(ConfigKey.CFG_takeaway_phoneKey) && somethins.CustomerInfo?.Phone?.Length == GetConfigInt(ConfigKey.CFG_takeaway_phoneKeyLength , 0);
-                var takeype = somethins.Remark.Contains("Forma: 外 卖") || somethins.Remark.Contains("Forma: TakeAway") || somethins.Remark.Contains("Forma: Para llevar");
+                string shipTotal = SQLservice.SQL_quiry1(string.Format("SELECT case when ShipCustomerID is null then '0' else ShipCustomerID end  FROM {0} where OrderID={1}", Orders_hitory ? "Orders_hitory" : "Orders", options.OrderID));
+                var regexPhone = GetConfigBool(ConfigKey.CFG_takeaway_phoneKey) && options.CustomerInfo?.Phone?.Length == GetConfigInt(ConfigKey.CFG_takeaway_phoneKeyLength , 0);
+                var takeype = options.Remark.Contains("Forma: 外 卖") || options.Remark.Contains("Forma: TakeAway") || options.Remark.Contains("Forma: Para llevar");
 
                 //这里有顺序，地址，城市/邮编，电话
                 if (shipTotal != "0" && (regexPhone || takeype))
                 {
-                    head2 += Environment.NewLine + input2 + GetConfig(ConfigKey.CFG_RP_Customer) + somethins.CustomerInfo.CompanyName + Environment.NewLine;
-                    if (string.IsNullOrWhiteSpace(somethins.ShipType))
+                    head2 += Environment.NewLine + input2 + GetConfig(ConfigKey.CFG_RP_Customer) + options.CustomerInfo.CompanyName + Environment.NewLine;
+                    if (string.IsNullOrWhiteSpace(options.ShipType))
                     {
-                        somethins.ShipType = "takeaway";
+                        options.ShipType = "takeaway";
                     }
                 }
                 else
                 {
-                    head2 += Environment.NewLine + GetConfig(ConfigKey.CFG_RP_Mesa1) + somethins.CustomerInfo.CompanyName + Environment.NewLine;
-                    if (string.IsNullOrWhiteSpace(somethins.ShipType))
+                    head2 += Environment.NewLine + GetConfig(ConfigKey.CFG_RP_Mesa1) + options.CustomerInfo.CompanyName + Environment.NewLine;
+                    if (string.IsNullOrWhiteSpace(options.ShipType))
                     {
-                        somethins.ShipType = "inside";
+                        options.ShipType = "inside";
                     }
                 }
-                if (!string.IsNullOrWhiteSpace(somethins.CustomerInfo.CompanyTaxNumber))
+                if (!string.IsNullOrWhiteSpace(options.CustomerInfo.CompanyTaxNumber))
                 {
-                    head2 = 读取抬头信息("NIF: "+somethins.CustomerInfo.CompanyTaxNumber, head2);
+                    head2 = 读取抬头信息("NIF: "+options.CustomerInfo.CompanyTaxNumber, head2);
                 }
-                head2 = 读取抬头信息(somethins.CustomerInfo.Address, head2, false, "");
-                head2 = 读取抬头信息(somethins.CustomerInfo.City, head2, false, ",");
-                head2 = 读取抬头信息(somethins.CustomerInfo.PostalCode, head2, true, ",");
+                head2 = 读取抬头信息(options.CustomerInfo.Address, head2, false, "");
+                head2 = 读取抬头信息(options.CustomerInfo.City, head2, false, ",");
+                head2 = 读取抬头信息(options.CustomerInfo.PostalCode, head2, true, ",");
                 // The phone is skipped when it was used as the customer name, to avoid printing it
                 // twice.
-                if (somethins.CustomerInfo.CompanyName != somethins.CustomerInfo.Phone)
+                if (options.CustomerInfo.CompanyName != options.CustomerInfo.Phone)
                 {
-                    head2 = 读取抬头信息(somethins.CustomerInfo.Phone, head2, false, GetConfig(ConfigKey.CFG_RP_Tel));
+                    head2 = 读取抬头信息(options.CustomerInfo.Phone, head2, false, GetConfig(ConfigKey.CFG_RP_Tel));
                 }
-                if (!GetConfigBool(ConfigKey.CFG_NoPrintBarcodePhone) && !string.IsNullOrEmpty(somethins.CustomerInfo.CompanyTaxNumber) && GetConfig(ConfigKey.CFG_Barcode_TextPrint) != GetConfig(ConfigKey.CFG_Barcode_TextKET))
+                if (!GetConfigBool(ConfigKey.CFG_NoPrintBarcodePhone) && !string.IsNullOrEmpty(options.CustomerInfo.CompanyTaxNumber) && GetConfig(ConfigKey.CFG_Barcode_TextPrint) != GetConfig(ConfigKey.CFG_Barcode_TextKET))
                 {
-                    head2 = 读取抬头信息(somethins.CustomerInfo.CompanyTaxNumber, head2, false, GetConfig(ConfigKey.CFG_Barcode_TextPrint));
+                    head2 = 读取抬头信息(options.CustomerInfo.CompanyTaxNumber, head2, false, GetConfig(ConfigKey.CFG_Barcode_TextPrint));
                 }
             }
             return head2;
@@ -519,9 +519,9 @@ namespace DORVOLIO.Restaurant
             return commands;
         }
 
-        string 票脚(PrintOptions somethins, string foot)
+        string 票脚(PrintOptions options, string foot)
         {
-            foot += somethins.Remark;
+            foot += options.Remark;
             if (!string.IsNullOrWhiteSpace(GetConfig(ConfigKey.CFG_Payment_service)))
                 foot += Environment.NewLine + GetConfig(ConfigKey.CFG_Payment_service);
             if (!string.IsNullOrWhiteSpace(GetConfig(ConfigKey.CFG_Ticket_thanks)))
@@ -532,14 +532,14 @@ namespace DORVOLIO.Restaurant
             return foot;
         }
 
-        void 小票抬头(PrintOptions somethins, ref string head, ref string head2, string Guid, string CompanyName)
+        void 小票抬头(PrintOptions options, ref string head, ref string head2, string Guid, string CompanyName)
         {
             // The shop name decides the header source; without it the caller's Head2 is used, then
             // a WeChat line from Guid or CompanyName.
             if (!string.IsNullOrWhiteSpace(GetConfig(ConfigKey.CFG_Shop_name)))
             {
                 head = head + GetConfig(ConfigKey.CFG_Shop_name) + Environment.NewLine;
-                head = 读取抬头信息(somethins.CompanyName2, head, true, "");
+                head = 读取抬头信息(options.CompanyName2, head, true, "");
                 head2 = 读取抬头信息(GetConfig(ConfigKey.CFG_Shop_Owner), head2);
                 head2 = 读取抬头信息(GetConfig(ConfigKey.CFG_Shop_NIF), head2, true);
                 head2 = 读取抬头信息(GetConfig(ConfigKey.CFG_Shop_Addr), head2);
@@ -548,7 +548,7 @@ namespace DORVOLIO.Restaurant
                 head2 = 读取抬头信息(GetConfig(ConfigKey.CFG_Shop_TEL), head2, false, Environment.NewLine + "Tel: ");
                 head2 = 读取抬头信息(GetConfig(ConfigKey.CFG_wechat), head2, false, "  Wechat: ");
             }
-            else if (somethins.Head2 != null) head2 = somethins.Head2;
+            else if (options.Head2 != null) head2 = options.Head2;
             else if (Guid != null && CompanyName == null) head2 = "WeChat: " + Guid;
             else if (CompanyName != null) head2 = "WeChat: " + CompanyName;
         }
