@@ -97,17 +97,17 @@ namespace DORVOLIO.Restaurant
             }
             var 票头 = $"{"=".PadRight(小票长度, '=')}{Environment.NewLine}";
             var 内容分割线 = $"{"-".PadRight(小票长度, '-')}{Environment.NewLine}";
-            var str02 = "";
-            string str03 = null;
-            string str04 = null;
-            string str05 = null;
-            string str06 = null;
+            var head = "";
+            string head2 = null;
+            string guid = null;
+            string companyName = null;
+            string ticketNo = null;
             // The second argument is true only for a normal print of a non-app order, the same
             // condition that guards the other database updates.
             var total = OrderTotal(options.OrderID, !AppOrder && prntype != EnumsRes.PrintType.Reprint, AppOrder);
             if (options.PrnTicketFootNvLogo)
             {
-                str02 = Printer_ESC_POS.PrnNVlogo(str02) + Environment.NewLine;
+                head = Printer_ESC_POS.PrnNVlogo(head) + Environment.NewLine;
             }
 
             if (AppOrder == false && prntype != EnumsRes.PrintType.Reprint)
@@ -117,52 +117,52 @@ namespace DORVOLIO.Restaurant
                 var sql = $"Update  Orders set  HisTotal=SubTotal where (HisTotal<SubTotal or HisTotal is null) and OrderID={options.OrderID}";
                 SQL_quiry1(sql);
             }
-            小票抬头(options, ref str02, ref str03, str04, str05);
+            小票抬头(options, ref head, ref head2, guid, companyName);
             if (forceEInvoice == false || string.IsNullOrWhiteSpace(options.InvoiceInfo))
             {
-                抬头客户资料(options, 内容分割线, ref str03, false);
+                抬头客户资料(options, 内容分割线, ref head2, false);
             }
             var 时间 = prntype == EnumsRes.PrintType.Reprint ? 单号.OrderDate.Value.ToString("dd/MM/yyyy") : DateTime.Now.ToString(GetConfig(EnumsRes.ConfigKey.Date));
 
-            str03 = $"{(str03 ?? "").PadRight(小票长度, ' ')}{Environment.NewLine}{Environment.NewLine}";
-            var str07 = $"{GetConfig(EnumsRes.ConfigKey.DateTimePrint)}{时间}";
-            str07 = $"{str07.PadRight(小票长度, ' ')}{Environment.NewLine}";// 日期时间
+            head2 = $"{(head2 ?? "").PadRight(小票长度, ' ')}{Environment.NewLine}{Environment.NewLine}";
+            var dateLine = $"{GetConfig(EnumsRes.ConfigKey.DateTimePrint)}{时间}";
+            dateLine = $"{dateLine.PadRight(小票长度, ' ')}{Environment.NewLine}";// 日期时间
             // The header line follows a priority order: a caller-supplied head, then an empty
             // header when a TicketBAI QR exists, then a bill label, then an invoice number, then
             // the order number.
             if (options.Head != null)
             {
-                str06 = options.Head;
+                ticketNo = options.Head;
             }
             else if (tmpQr != null && tmpQr.Length > 0){
                 // With a TicketBAI QR both the date line and the number line are blanked, because
                 // the invoice number is printed in the footer next to the QR.
-                str07 = "";
-                str06 = "" ;
+                dateLine = "";
+                ticketNo = "" ;
             }
             else if (InvoiceLabel?.Length > 0 || (options.InvoiceInfo != null && string.IsNullOrWhiteSpace(options.InvoiceInfo)))
             {
-                str06 = $"{GetConfig(EnumsRes.ConfigKey.Bill)}{FacturaID}";
+                ticketNo = $"{GetConfig(EnumsRes.ConfigKey.Bill)}{FacturaID}";
             }
             else if (FacturaID.Length > 0)
             {
-                str06 = $"{GetConfig(EnumsRes.ConfigKey.Invoice)}{FacturaID}";
+                ticketNo = $"{GetConfig(EnumsRes.ConfigKey.Invoice)}{FacturaID}";
             }
             else
             {
-                str06 = $"{GetConfig(EnumsRes.ConfigKey.DocumentNo)}{options?.OrderID}";
+                ticketNo = $"{GetConfig(EnumsRes.ConfigKey.DocumentNo)}{options?.OrderID}";
             }
 
-            str06 = $"{str06?.PadRight(小票长度, ' ')}{Environment.NewLine}";
-            var ToBoss = str02;
+            ticketNo = $"{ticketNo?.PadRight(小票长度, ' ')}{Environment.NewLine}";
+            var logo = head;
             // When the Fr setting is off, the NV logo block and the shop header are dropped
             // entirely.
             if (GetConfigBool(EnumsRes.ConfigKey.Fr) == false)
             {
-                ToBoss = "";
-                str03 = "";
+                logo = "";
+                head2 = "";
             }
-            var HeadContent = $"{票头}{str03}{str07}{str06}";
+            var HeadContent = $"{票头}{head2}{dateLine}{ticketNo}";
             //--加入小票客户资料 
             if (string.IsNullOrWhiteSpace(options.InvoiceInfo) == false)
             {
@@ -380,7 +380,7 @@ namespace DORVOLIO.Restaurant
                 }
             }
 
-            var message = $"{ToBoss}{HeadContent}{body}{toPay}{Environment.NewLine}{printIndicaciones}";
+            var message = $"{logo}{HeadContent}{body}{toPay}{Environment.NewLine}{printIndicaciones}";
             if (打印预览?.Invoke(message, ClientTPV, null) == true)
             {
                 // The extra copy is made only for kitchen sends whose type resolved to takeaway,
@@ -393,11 +393,11 @@ namespace DORVOLIO.Restaurant
                 cmds.Add(new PrintCommand(pnrt, message));
                 return cmds;
             }
-            cmds.Add(Printer_ESC_POS.PrnTicket(this, ToBoss, HeadContent, body, toPay, printIndicaciones, pnrt, "9100", true, true, false,0,null, cmdsOnly));
+            cmds.Add(Printer_ESC_POS.PrnTicket(this, logo, HeadContent, body, toPay, printIndicaciones, pnrt, "9100", true, true, false,0,null, cmdsOnly));
 
             if (GetConfigBool(EnumsRes.ConfigKey.Copy) && tipo2 == "外卖")
             {
-                cmds.Add(Printer_ESC_POS.PrnTicket(this, ToBoss, HeadContent, body, toPay, printIndicaciones, pnrt, "9100", true, true, false, 1, $"<Copia>", cmdsOnly));
+                cmds.Add(Printer_ESC_POS.PrnTicket(this, logo, HeadContent, body, toPay, printIndicaciones, pnrt, "9100", true, true, false, 1, $"<Copia>", cmdsOnly));
             }
 
             return cmds;
