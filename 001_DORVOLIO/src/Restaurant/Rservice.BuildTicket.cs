@@ -171,31 +171,31 @@ namespace DORVOLIO.Restaurant
 
             //--内容头 数量 品名 单价 金额
             var body = "";
-            var char1 = ' ';
+            var pad = ' ';
             // With the default width of 48, this leaves 32 columns for the name after 4 for
             // quantity and 6 each for unit price and total. The header puts "Price" in only 5
             // columns, so it sits one column left of the price values.
-            var priceCountLen = 小票长度 - 4 - 6 - 6;
-            body += GetConfig(EnumsRes.ConfigKey.qty).PadRight(4, char1);
-            body += GetConfig(EnumsRes.ConfigKey.Name).PadRight(priceCountLen, char1);
-            body += GetConfig(EnumsRes.ConfigKey.Price).PadRight(5, char1);
-            body += GetConfig(EnumsRes.ConfigKey.Total).PadLeft(6, char1);
+            var nameWidth = 小票长度 - 4 - 6 - 6;
+            body += GetConfig(EnumsRes.ConfigKey.qty).PadRight(4, pad);
+            body += GetConfig(EnumsRes.ConfigKey.Name).PadRight(nameWidth, pad);
+            body += GetConfig(EnumsRes.ConfigKey.Price).PadRight(5, pad);
+            body += GetConfig(EnumsRes.ConfigKey.Total).PadLeft(6, pad);
             body += Environment.NewLine;
             body += 内容分割线;
 
-            var totalAmount = 0;
+            var lineCount = 0;
             var tmpDetails = GetTicketDetails(options.OrderID, AppOrder);
             foreach (var xq in tmpDetails)
             {
-                totalAmount += 1;
+                lineCount += 1;
                 // Kitchen tickets show PrnQty, the quantity still to send; bills and reprints the full Quantity.
                 if (prntype == EnumsRes.PrintType.sendcook)
                 {
-                    body += xq.PrnQty.GetValueOrDefault().ToString("F0").PadRight(4, char1);
+                    body += xq.PrnQty.GetValueOrDefault().ToString("F0").PadRight(4, pad);
                 }
                 else
                 {
-                    body += xq.Quantity.GetValueOrDefault().ToString("F0").PadRight(4, char1);
+                    body += xq.Quantity.GetValueOrDefault().ToString("F0").PadRight(4, pad);
                 }
 
                 // A name containing '*' holds several language variants. Part 0 is chosen for the
@@ -212,10 +212,10 @@ namespace DORVOLIO.Restaurant
                         xq.ProductName = GetNamePart(xq.ProductName, 1);
                     }
                 }
-                xq.ProductName = GetSubStringList(xq.ProductName, priceCountLen, ' ');
+                xq.ProductName = GetSubStringList(xq.ProductName, nameWidth, ' ');
                 body += xq.ProductName;
-                body += xq.UnitPrice.ToString("N2").PadLeft(6, char1);
-                body += xq.Total.ToString("N2").PadLeft(6, char1);
+                body += xq.UnitPrice.ToString("N2").PadLeft(6, pad);
+                body += xq.Total.ToString("N2").PadLeft(6, pad);
                 //--内容数据   
                 body += Environment.NewLine;
                 if (!AppOrder && prntype != EnumsRes.PrintType.Reprint)
@@ -363,19 +363,19 @@ namespace DORVOLIO.Restaurant
             toPay = $"{descuentos}{GetConfig(EnumsRes.ConfigKey.ToPay)}{total:N2}{Environment.NewLine}";
             if (GetConfigBool(EnumsRes.ConfigKey.PrintKitchenNo1))//--显示厨师单号
             {
-                var abc = options.OrderID.ToString();
+                var orderNo = options.OrderID.ToString();
                 try
                 {
                     // Keeps the last three digits of the order ID, so 12345 prints as 345. The
                     // catch prints the full ID.
                     toPay += $@"{Environment.NewLine}{GetConfig(EnumsRes.ConfigKey.KitchenNo)} : {
-                        (abc.Length > 3 ? abc.Substring(abc.Length - 3, 3) : abc)
+                        (orderNo.Length > 3 ? orderNo.Substring(orderNo.Length - 3, 3) : orderNo)
                     }{Environment.NewLine}";
                 }
                 catch
                 {
                     toPay += $@"{Environment.NewLine}{GetConfig(EnumsRes.ConfigKey.KitchenNo)} : {
-                        (abc)
+                        (orderNo)
                     }{Environment.NewLine}";
                 }
             }
