@@ -25,26 +25,25 @@ namespace DORVOLIO.Restaurant
         /// </summary>
         public async Task<List<PrintCommand>> BuildTicket(int orderID, EnumsRes.PrintType prntype, PrintOptions options, bool forceEInvoice = false, Func<string, string, string, bool> 打印预览 = null, string printer = null, bool cmdsOnly = false, bool AppOrder = false)
         {
-            var d = new { orderID, options };
             var cmds = new List<PrintCommand>();
             // Customer data is loaded only when the caller did not supply it. App orders then
             // append their pay mode and client info to that object.
             if (options.CustomerInfo == null)
             {
-                var customer = GetCustomerInfo(d.orderID, AppOrder);
+                var customer = GetCustomerInfo(orderID, AppOrder);
                 options.CustomerInfo = customer;
                 if (AppOrder)
                 {
-                    var info = fsql.Select<ResAppOrders>().Where(a => a.OrderID == d.orderID).First(a => new { a.ClientInfo, a.PayMode });
+                    var info = fsql.Select<ResAppOrders>().Where(a => a.OrderID == orderID).First(a => new { a.ClientInfo, a.PayMode });
                     // Uses += so the app pay mode is appended to any payment type the customer
                     // record already holds.
                     options.CustomerInfo.PaymentType += info.PayMode;
-                    options.CustomerInfo.ShipType += $" (App:{d.orderID}-{info.ClientInfo})";
+                    options.CustomerInfo.ShipType += $" (App:{orderID}-{info.ClientInfo})";
                 }
             }
             if (!AppOrder && prntype != EnumsRes.PrintType.Reprint)
             {
-                PrintAuto(d.orderID, false, false, options.MiniFace);
+                PrintAuto(orderID, false, false, options.MiniFace);
                 SQL_quiry1($"SELECT CASE WHEN InvoiceLabel IS NOT NULL THEN ' [' + InvoiceLabel +']'  else '' end + case when FacturaID is not null then cast(FacturaID as varchar(max))  else '' end as FacturaID  FROM Orders where OrderID={options.OrderID}");
             }
             // 单号 can be null here. A reprint still dereferences its OrderDate further down, so a
@@ -349,11 +348,11 @@ namespace DORVOLIO.Restaurant
             decimal Discount = 0;
             if (!AppOrder)
             {
-                Discount = ObjectExtensions.ToDecimal(fsql.Select<ResOrders>().Where(a => a.OrderID == d.options.OrderID).First(a => a.Discount ?? 0));
+                Discount = ObjectExtensions.ToDecimal(fsql.Select<ResOrders>().Where(a => a.OrderID == options.OrderID).First(a => a.Discount ?? 0));
             }
             else
             {
-                Discount = ObjectExtensions.ToDecimal(fsql.Select<ResAppOrders>().Where(a => a.OrderID == d.options.OrderID).First(a => a.Discount ?? 0));
+                Discount = ObjectExtensions.ToDecimal(fsql.Select<ResAppOrders>().Where(a => a.OrderID == options.OrderID).First(a => a.Discount ?? 0));
             }
 
             // The stored total already has the discount taken off, so the subtotal adds it back.
