@@ -27,7 +27,7 @@ namespace DORVOLIO.Restaurant.Service
     {
         public IEnumerable<ProductsImportRes> BritelixProdtctRes(string constr, string IncludeByPropertyName = null)
         {
-            IFreeSql freeqls = new FreeSqlBuilder()
+            IFreeSql fsql = new FreeSqlBuilder()
                     .UseConnectionString(DataType.MySql, constr)
                     .UseMonitorCommand(
                         cmd => Console.WriteLine("\r\n SQL==> \r\n" + cmd.CommandText))
@@ -37,15 +37,15 @@ namespace DORVOLIO.Restaurant.Service
             {
                 // Sets the MySQL session character set before any query runs, so the text comes back
                 // in a known encoding before it is repaired.
-                freeqls.Ado.ExecuteNonQuery("set names utf8");
+                fsql.Ado.ExecuteNonQuery("set names utf8");
 
 
-                List<ProductsImportRes>  y = freeqls.Select<DalsaVex.ProductsDalsaVex>()
+                List<ProductsImportRes>  products = fsql.Select<DalsaVex.ProductsDalsaVex>()
                   .IncludeByPropertyNameIf(IncludeByPropertyName != null, IncludeByPropertyName)
                   .OrderBy(a => a.Categories.NombreES)
                   .ToList(a => new ProductsImportRes() { CategoryName = a.Categories.NombreES, Tax = 0.10f });
 
-                y.ForEach(a =>
+                products.ForEach(a =>
                 {
                     // The name and category name are decoded again here; other text fields are left as
                     // they were read.
@@ -53,11 +53,11 @@ namespace DORVOLIO.Restaurant.Service
                     a.CategoryName = a.CategoryName.Latin1ToGB2312();
 
                 });
-                return y;
+                return products;
             }
             finally
             {
-                freeqls.Dispose();
+                fsql.Dispose();
             }
         }
 
