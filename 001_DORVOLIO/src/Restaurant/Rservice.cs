@@ -25,9 +25,9 @@ namespace DORVOLIO.Restaurant
         public bool 清空非服务中单据()
         {
             var ids = fsql.Select<ResAppOrders>().Where(a => a.Status != OrderStatus.服务中).ToList(a => a.OrderID);
-            var tt1 = fsql.Delete<ResAppOrderDetails>().Where(a => ids.Contains(a.OrderID.Value)).ExecuteAffrows();
-            var tt2 = fsql.Delete<ResAppOrders>().Where(a => a.Status != OrderStatus.服务中).ExecuteAffrows();
-            return (tt1 > 0 || tt2 > 0);
+            var deletedDetails = fsql.Delete<ResAppOrderDetails>().Where(a => ids.Contains(a.OrderID.Value)).ExecuteAffrows();
+            var deletedOrders = fsql.Delete<ResAppOrders>().Where(a => a.Status != OrderStatus.服务中).ExecuteAffrows();
+            return (deletedDetails > 0 || deletedOrders > 0);
         }
         
         public List<ResCategories> LoadCategories()
@@ -153,16 +153,16 @@ namespace DORVOLIO.Restaurant
         }
         public bool GetConfigBool(string keyname)
         {
-            var k1 = GetConfigBase(keyname);
-            if (k1 != null)
+            var value = GetConfigBase(keyname);
+            if (value != null)
             {
                 try
                 {
-                    return k1.ToObject<bool>();
+                    return value.ToObject<bool>();
                 }
                 catch
                 {
-                    var strvalue = k1.ToObject<string>();
+                    var strvalue = value.ToObject<string>();
                     var boolValue = (strvalue == "1");
                     SetConfig(keyname, boolValue.ToString());
 
@@ -183,23 +183,23 @@ namespace DORVOLIO.Restaurant
         }
         public int GetConfigInt(string keyname, int defaultValue = 0, ConfigKey? key = null)
         {
-            var k1 = GetConfigBase(keyname);
-            if (k1 != null)
+            var value = GetConfigBase(keyname);
+            if (value != null)
             {
-                if (IsNumeric(k1))
+                if (IsNumeric(value))
                 {
                     try
                     {
-                        return k1.ToObject<int>();
+                        return value.ToObject<int>();
                     }
                     catch
                     {
-                        return ConfigStringToInt(keyname, defaultValue, key, k1);
+                        return ConfigStringToInt(keyname, defaultValue, key, value);
                     }
                 }
                 else
                 {
-                    return ConfigStringToInt(keyname, defaultValue, key, k1);
+                    return ConfigStringToInt(keyname, defaultValue, key, value);
                 }
 
             }
@@ -214,23 +214,23 @@ namespace DORVOLIO.Restaurant
 
         private int ConfigStringToInt(string keyname, int defaultValue, ConfigKey? key, JToken value)
         {
-            var partnerTaskId = (value).ToString() == "false" ? 0 : defaultValue;
+            var intValue = (value).ToString() == "false" ? 0 : defaultValue;
             DelSetting(keyname);
             if (key == null)
             {
-                AddInt(keyname, partnerTaskId, keyname);
+                AddInt(keyname, intValue, keyname);
             }
             else
             {
-                AddInt(key.Value, partnerTaskId, null);
+                AddInt(key.Value, intValue, null);
             }
 
             JObject jObj = new JObject();
-            jObj.Add(new JProperty(keyname, partnerTaskId.ToString()));
+            jObj.Add(new JProperty(keyname, intValue.ToString()));
             var s1 = jObj;
             _cfgs.Merge(s1);
 
-            return partnerTaskId;
+            return intValue;
         }
 
         public void DelSetting(string keyname)
