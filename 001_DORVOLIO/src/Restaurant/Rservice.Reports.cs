@@ -284,14 +284,12 @@ namespace DORVOLIO.Restaurant
             // Round-trips through JSON, so the table's columns come from the serialized property
             // names.
             var str = Newtonsoft.Json.JsonConvert.SerializeObject(list);
-            var dt = (DataTable)Newtonsoft.Json.JsonConvert.DeserializeObject(str, typeof(DataTable));
-            return dt;
+            return (DataTable)Newtonsoft.Json.JsonConvert.DeserializeObject(str, typeof(DataTable));
         }
         public IList<T> DataTableToGeneric<T>(DataTable dt)
         {
             var str = Newtonsoft.Json.JsonConvert.SerializeObject(dt);
-            var dt2 = Newtonsoft.Json.JsonConvert.DeserializeObject<IList<T>>(str);
-            return dt2;
+            return Newtonsoft.Json.JsonConvert.DeserializeObject<IList<T>>(str);
         }
         #endregion 导入导出Excel
 

@@ -250,8 +250,7 @@ namespace DORVOLIO.Restaurant
             Console.WriteLine("ProductType.FacturasAnulacion  Data: " + jsondata);
             string result = await _restService.fetch(urlTicketBAI + "/factura/anulacion", jsondata, "POST", "application/json", "access-token", "", "Bearer", "");
            
-            FormatoRetornoRespone result_ = JsonConvert.DeserializeObject<FormatoRetornoRespone>(result);
-            return result_;
+            return JsonConvert.DeserializeObject<FormatoRetornoRespone>(result);
         }
 
         #endregion

@@ -217,8 +217,7 @@ namespace DORVOLIO.Restaurant
             if (dcount % 2 != 0) dcount++;
             // PadRight throws if totalByteCount - dcount is negative, and returns str unchanged
             // when it is already at least that long.
-            string w = str.PadRight(totalByteCount - dcount, inputSP);
-            return w;
+            return str.PadRight(totalByteCount - dcount, inputSP);
         }
         /// <summary>
         /// 获得字符串中，根据字节获得是中文还是空格，因为PadRightCN(String.Empty.PadRight(r) 明细打印会导致横向排版不合理所以用该方法

@@ -168,8 +168,7 @@ namespace DORVOLIO.Restaurant
 
                     JObject jObj = new JObject();
                     jObj.Add(new JProperty(keyname, boolValue.ToString()));
-                    var s1 = jObj;
-                    _cfgs.Merge(s1);
+                    _cfgs.Merge(jObj);
 
                     return boolValue;
                 }
@@ -227,8 +226,7 @@ namespace DORVOLIO.Restaurant
 
             JObject jObj = new JObject();
             jObj.Add(new JProperty(keyname, intValue.ToString()));
-            var s1 = jObj;
-            _cfgs.Merge(s1);
+            _cfgs.Merge(jObj);
 
             return intValue;
         }
@@ -369,8 +367,7 @@ namespace DORVOLIO.Restaurant
 
         public int SetConfig(string keyname,string kevalue)
         {
-            var ret = fsql.Update<ConfigWebLite>().Set(a => a.kevalue, kevalue).Where(a => a.keyname == keyname).ExecuteAffrows();
-            return ret;
+            return fsql.Update<ConfigWebLite>().Set(a => a.kevalue, kevalue).Where(a => a.keyname == keyname).ExecuteAffrows();
         }
         public int SetConfig(ConfigKey key,string kevalue)
         {

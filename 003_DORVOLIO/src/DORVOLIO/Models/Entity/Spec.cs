@@ -102,8 +102,7 @@ namespace DORVOLIO.Models.Entity
             if (childList == null) return string.Empty;
             // Joins option names with commas and no spaces; null names become empty entries. For
             // example, options "S", "M" and "L" give "S,M,L".
-            var ss = string.Join(",", childList.Select(a => a.SpecChildName));
-            return ss;
+            return string.Join(",", childList.Select(a => a.SpecChildName));
         }
     }
 }

@@ -155,8 +155,7 @@ namespace DORVOLIO.Models.Entity
         public static string childListToString(List<SpecChildList> childList)
         {
             if (childList == null) return string.Empty;
-            var ss = string.Join(",", childList.Select(a => a.SpecChildName));
-            return ss;
+            return string.Join(",", childList.Select(a => a.SpecChildName));
         }
     }
 }
