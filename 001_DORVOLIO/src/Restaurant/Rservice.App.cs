@@ -53,7 +53,7 @@ namespace DORVOLIO.Restaurant
         {
             // Without group 2, cancelled and settled orders are excluded. With group 2, cancelled
             // and not-yet-opened orders are excluded.
-            var data2 = fsql.Select<ResAppOrders>().WhereIf(_reportOptions.IsSelectCusGroup2 == false, a => a.Status != (OrderStatus)OrderStatus.已取消 && a.Status != (OrderStatus)OrderStatus.已结账)
+            var appOrders = fsql.Select<ResAppOrders>().WhereIf(_reportOptions.IsSelectCusGroup2 == false, a => a.Status != (OrderStatus)OrderStatus.已取消 && a.Status != (OrderStatus)OrderStatus.已结账)
                 .WhereIf(_reportOptions.IsSelectCusGroup2 == true, a => a.Status != (OrderStatus)OrderStatus.已取消 && a.Status != (OrderStatus)OrderStatus.未开单)
                 .ToList(a => new
             {
@@ -68,30 +68,30 @@ namespace DORVOLIO.Restaurant
             var list = GetCustomers(_reportOptions);
             List<ResCustomersDto> data3 = new List<ResCustomersDto>();
             // Orders without a customer are ignored.
-            foreach (var ordersDto2 in data2.Where(a => a.CustomerID != null).ToList())
+            foreach (var appOrder in appOrders.Where(a => a.CustomerID != null).ToList())
             {
                 // The matching customer entry in the list is changed in place with the order's
                 // data.
-                var cus = list.AsParallel().Where(a => a.CustomerID == ordersDto2.CustomerID).FirstOrDefault();
+                var cus = list.AsParallel().Where(a => a.CustomerID == appOrder.CustomerID).FirstOrDefault();
                 if (cus != null)
                 {
-                    cus.Status = ordersDto2.Status;
-                    cus.OrderID = ordersDto2.OrderID;
-                    cus.RequiredDate = ordersDto2.RequiredDate;
-                    cus.ShipType = ordersDto2.ShipType;
-                    cus.SubTotal = ordersDto2.SubTotal.GetValueOrDefault();
-                    cus.ShipCustomerID = ordersDto2.FingerCode;
+                    cus.Status = appOrder.Status;
+                    cus.OrderID = appOrder.OrderID;
+                    cus.RequiredDate = appOrder.RequiredDate;
+                    cus.ShipType = appOrder.ShipType;
+                    cus.SubTotal = appOrder.SubTotal.GetValueOrDefault();
+                    cus.ShipCustomerID = appOrder.FingerCode;
                     cus.ShipCustomerInfo = cus.CompanyName + Environment.NewLine + cus.Phone + Environment.NewLine + cus.Address + ", " + cus.City;
-                    if (!string.IsNullOrWhiteSpace(ordersDto2.FingerCode))
+                    if (!string.IsNullOrWhiteSpace(appOrder.FingerCode))
                     {
-                        cus.ShipCustomerStr = $"{ordersDto2.FingerCode} ({cus.CompanyName})";
+                        cus.ShipCustomerStr = $"{appOrder.FingerCode} ({cus.CompanyName})";
                     }
                     else
                     {
                         cus.ShipCustomerStr = cus.CompanyName;
                     }
                 }
-                if (cus != null && list.AsParallel().Where(a => a.CustomerID == ordersDto2.CustomerID).FirstOrDefault() == null)
+                if (cus != null && list.AsParallel().Where(a => a.CustomerID == appOrder.CustomerID).FirstOrDefault() == null)
                 {
                     list.Add(cus);
                 }
@@ -116,12 +116,12 @@ namespace DORVOLIO.Restaurant
             }
             // The count is taken before the page limit is applied, so DeskConut reports every
             // matching table.
-            var c = list.Count;
+            var deskCount = list.Count;
             if (_reportOptions.PageLimit.HasValue)
             {
                 list = list.Take(_reportOptions.PageLimit.Value).ToList();
             }
-            return new DeskRes { DeskList = list, DeskConut = c };
+            return new DeskRes { DeskList = list, DeskConut = deskCount };
         }
 
         /// <summary>
@@ -223,11 +223,11 @@ DORVOLIO.EnumsRes.PayModes Pay_mode = 0, Action actionReprint = null, Action<str
                 .Where(a => a.Status == OrderStatus.已结账)
                 .ToList(a => a.OrderID);
             // A detail row with a null OrderID is compared as 0.
-            var m1 = fsql.Delete<ResAppOrderDetails>().Where(a => ids.Contains(a.OrderID ?? 0)).ExecuteAffrows();
-            var m2 = fsql.Delete<ResAppOrders>()
+            var deletedDetails = fsql.Delete<ResAppOrderDetails>().Where(a => ids.Contains(a.OrderID ?? 0)).ExecuteAffrows();
+            var deletedOrders = fsql.Delete<ResAppOrders>()
       .Where(a => a.Status == OrderStatus.已结账).ExecuteAffrows();
             // Returns true if either delete removed at least one row.
-            return m1 > 0 || m2 > 0;
+            return deletedDetails > 0 || deletedOrders > 0;
         }
     }
 }
