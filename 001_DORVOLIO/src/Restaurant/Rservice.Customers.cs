@@ -24,13 +24,13 @@ namespace DORVOLIO.Restaurant
             {
                 string Ivas = string.Empty;
                 // Invoices whose customer name is "Retorno" are left out of the VAT summary.
-                var listR = fsql.Select<E_Invoice>().Where(a => ListEInvoiceUUID.Contains(a.UUID) && (a.CustomerName == null || a.CustomerName != "Retorno")).ToList(a => a.ResponseTbai);
-                if (listR.Any())
+                var responses = fsql.Select<E_Invoice>().Where(a => ListEInvoiceUUID.Contains(a.UUID) && (a.CustomerName == null || a.CustomerName != "Retorno")).ToList(a => a.ResponseTbai);
+                if (responses.Any())
                 {
                     var listIvas = new List<FacturasRespone.Iva>();
                     // Only invoices the tax authority accepted, with error code 0, contribute
                     // their VAT lines.
-                    listR.Where(a => a.ErrorCode == 0).Select(a => a.ivas).ToList().ForEach(a => a.ForEach(b => listIvas.Add(b)));
+                    responses.Where(a => a.ErrorCode == 0).Select(a => a.ivas).ToList().ForEach(a => a.ForEach(b => listIvas.Add(b)));
 
 
                     // Lines are merged per VAT rate; for example two 21% lines with bases 10.00
@@ -46,8 +46,8 @@ namespace DORVOLIO.Restaurant
                     });
                     // With no equivalence surcharge on any rate, the shorter four-column layout is
                     // printed; otherwise the REQ columns are added.
-                    bool isRevisa = listIvasGroup.Sum(a => a.cuota_re) == 0;
-                    if (isRevisa)
+                    bool noSurcharge = listIvasGroup.Sum(a => a.cuota_re) == 0;
+                    if (noSurcharge)
                     {
                         ObjectUtils.AddNewLine(ref Ivas, "Tipo" + "   Base ".PadLeft(8) + "   IVA  ".PadLeft(8) + "   Total".PadLeft(10), false);
                     }
@@ -59,7 +59,7 @@ namespace DORVOLIO.Restaurant
                     }
                     foreach (var item in listIvasGroup.OrderBy(a => a.tipo_iva))
                     {
-                        if (isRevisa)
+                        if (noSurcharge)
                         {
                             ObjectUtils.AddNewLine(ref Ivas, item.tipo_iva.Format2Num(3, 0) + "%"
                                 + item._base.Format2Num(8, 2)
@@ -113,7 +113,7 @@ namespace DORVOLIO.Restaurant
         }
         public DeskRes DeskInit(MesasOptions _reportOptions)
         {
-            var webSql = fsql.Select<ResOrders>()
+            var openOrders = fsql.Select<ResOrders>()
                 .WhereIf(!_reportOptions.IsSelectCusGroup2, a => !(a.Status == OrderStatus.Deleted || a.Status == OrderStatus.Close || a.Status == OrderStatus.已结账 || a.Status == OrderStatus.已取消))
                 .WhereIf(_reportOptions.IsSelectCusGroup2, a => !(a.Status == OrderStatus.Deleted || a.Status == OrderStatus.Close || a.Status == OrderStatus.已结账 || a.Status == OrderStatus.已取消))
                 .ToList(a => new
@@ -133,7 +133,7 @@ namespace DORVOLIO.Restaurant
 
             // A customer with several open orders keeps only the fields of the last one in this
             // loop.
-            foreach (var item in webSql.Where(a => a.CustomerID != null).ToList())
+            foreach (var item in openOrders.Where(a => a.CustomerID != null).ToList())
             {
                 var dsk = lst.AsParallel().FirstOrDefault(a => a.CustomerID == item.CustomerID);
                 if (dsk != null)
@@ -175,7 +175,7 @@ namespace DORVOLIO.Restaurant
             }
             // The total count is taken before paging so the caller can show how many rows exist
             // beyond the page.
-            var all = lst.Count;
+            var deskCount = lst.Count;
             if (_reportOptions.PageLimit.HasValue)
             {
                 lst = lst.Take(_reportOptions.PageLimit.Value).ToList();
@@ -183,7 +183,7 @@ namespace DORVOLIO.Restaurant
             DeskRes r = new DeskRes()
             {
                 DeskList = lst,
-                DeskConut = all
+                DeskConut = deskCount
             };
             return r;
         }
@@ -228,13 +228,13 @@ namespace DORVOLIO.Restaurant
         {
             // New IDs start right after the current row count, so 500 existing customers give IDs
             // 501 to 1500.
-            var customers = fsql.Select<ResCustomersLite>().Count() + 1;
+            var firstID = fsql.Select<ResCustomersLite>().Count() + 1;
             List<ResCustomersLite> res = new List<ResCustomersLite>();
             for (int i = 0; i < 1000; i++)
             {
-                var fakeID = (Convert.ToInt32(customers) + i).ToString();
+                var fakeID = (Convert.ToInt32(firstID) + i).ToString();
                 // The fake phone is 888800000 plus the ID, so ID 501 gets 888800501.
-                var fakePhone = (888800_000 + Convert.ToInt32(customers) + i).ToString();
+                var fakePhone = (888800_000 + Convert.ToInt32(firstID) + i).ToString();
                 var newRow = new ResCustomersLite()
                 {
                     username = fakeID,
