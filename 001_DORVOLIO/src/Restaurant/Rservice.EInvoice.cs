@@ -55,12 +55,12 @@ namespace DORVOLIO.Restaurant
 
                 bool isTaxFree = false;
 
-                var Ivas = fsql.Select<ResOrderDetails>().Where(a => a.OrderID == (int?)OrderID);
+                var orderLines = fsql.Select<ResOrderDetails>().Where(a => a.OrderID == (int?)OrderID);
                            
                 // Tax is read scaled by 100, so a stored 0.10 becomes 10. DiscountedPrice is
                 // UnitPrice times Discount over 100, so 20 at 15 gives 3. A null quantity is sent
                 // as 0.
-                var listres = Ivas.ToList(a => new
+                var lines = orderLines.ToList(a => new
                 {
                     Quantity = a.Quantity ?? 0,
                     ProductName = a.ProductName,
@@ -73,7 +73,7 @@ namespace DORVOLIO.Restaurant
                 
 
                 List<FacturasAlta.Detalle> detalles = new List<FacturasAlta.Detalle>();
-                listres.ForEach(a => {
+                lines.ForEach(a => {
                     // A negative-priced line named "DM2", in any letter case, is sent as a
                     // non-subject line with no discount and no tax rate. All other lines take the
                     // taxed path below.
