@@ -294,12 +294,12 @@ namespace DORVOLIO.Restaurant
                     }
                 };
 
-                var activeJosn = JsonConvert.SerializeObject(model, setting);
-                var activeJosn2 = JsonConvert.SerializeObject(model, setting2);
-                Console.WriteLine(activeJosn2.Green());
+                var activeJson = JsonConvert.SerializeObject(model, setting);
+                var activeJson2 = JsonConvert.SerializeObject(model, setting2);
+                Console.WriteLine(activeJson2.Green());
 
-                var responJosn = await VerificarFactura(activeJosn);
-                FacturaExistRespone fr = JsonConvert.DeserializeObject<FacturaExistRespone>(responJosn);
+                var responJson = await VerificarFactura(activeJson);
+                FacturaExistRespone fr = JsonConvert.DeserializeObject<FacturaExistRespone>(responJson);
                 if (fr == null)
                 {
                     fr = new FacturaExistRespone()
