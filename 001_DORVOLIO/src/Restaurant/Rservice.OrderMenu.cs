@@ -52,7 +52,7 @@ namespace DORVOLIO.Restaurant
         {
             var wherestr = "";
             var Quantity = "Quantity";
-            var groupby = "";
+            var searchFilter = "";
             // "Cook" matches by prefix, so any Action starting with Cook is included, while other
             // print types must match exactly. With any print type the summed column switches from
             // Quantity to PrnQty, the amount still to print. An empty print type (全部) is no filter.
@@ -60,10 +60,9 @@ namespace DORVOLIO.Restaurant
             { wherestr = $" and [Action] like '{prntype}%'"; Quantity = "PrnQty"; }
             else if (!string.IsNullOrEmpty(prntype))
             { wherestr = " and [Action]=@prntype"; Quantity = "PrnQty"; }
-            // The search filter is added to the WHERE clause through the @searchText parameter,
-            // even though the variable is named groupby.
+            // The search filter is added to the WHERE clause through the @searchText parameter.
             if (searchText != null)
-            { groupby = " and [Order Details].ProductName like '%' + @searchText + '%'"; }
+            { searchFilter = " and [Order Details].ProductName like '%' + @searchText + '%'"; }
 
 
 
@@ -72,7 +71,7 @@ namespace DORVOLIO.Restaurant
             if (GetConfigBool(ConfigKey.passPrecator))
             {
                 if (searchText != null)
-                { groupby = " and [Order Details].ProductName like '%' + @searchText + '%'"; }
+                { searchFilter = " and [Order Details].ProductName like '%' + @searchText + '%'"; }
                 // Construir la consulta SQL usando una variable temporal para Quantity
                 string sql = $@"
 SELECT   
@@ -88,7 +87,7 @@ SELECT
 FROM Categories RIGHT OUTER JOIN
     Products ON Categories.CategoryID = Products.CategoryID RIGHT OUTER JOIN
     [Order Details] ON Products.ProductID = [Order Details].ProductID
-WHERE OrderID = {orderID}{wherestr}{groupby} 
+WHERE OrderID = {orderID}{wherestr}{searchFilter} 
 GROUP BY Categories.PrintGroup,[Order Details].UserCode, [Order Details].Remark,Products.Remark, [Order Details].Action, [Order Details].ProductName, [Order Details].UnitPrice
 HAVING(SUM([Order Details].Quantity) <> 0)";
 
@@ -117,7 +116,7 @@ SELECT
     SUM([Order Details].PrnQty) AS PrnQty, 
     0 AS PrintGroup 
 FROM [Order Details] RIGHT OUTER JOIN Products ON Products.ProductID = [Order Details].ProductID 
-WHERE (OrderID = {orderID}) {wherestr} {groupby} 
+WHERE (OrderID = {orderID}) {wherestr} {searchFilter} 
     GROUP BY [Order Details].UserCode, [Order Details].Remark,Products.Remark, [Order Details].Action, [Order Details].ProductName, [Order Details].UnitPrice
 HAVING(SUM([Order Details].Quantity) <> 0)";
 
@@ -142,7 +141,7 @@ HAVING(SUM([Order Details].Quantity) <> 0)";
             // This returns the name of the price column, UnitPrice or UnitPrice2, chosen by the
             // customer group of the order's customer. It falls back to UnitPrice when no row or an
             // empty value comes back.
-            var add = $@"SELECT 
+            var priceColumn = $@"SELECT 
 case when CusGroupName.UsePrice2 is null or CusGroupName.UsePrice2=0 
     then 'UnitPrice' 
     else 'UnitPrice2' end 
@@ -150,40 +149,40 @@ case when CusGroupName.UsePrice2 is null or CusGroupName.UsePrice2=0
 FROM Customers INNER JOIN
     CusGroupName ON Customers.CusGroup = CusGroupName.CusGroupID 
 where Customers.CustomerID = (select CustomerID from Orders where OrderID ={orderID})";
-            add = SQL_quiry1(add);
-            if (add is null || add.Length == 0)
-            { add = "UnitPrice"; }
-            var categori = "";
-            var where0 = "";
-            // Filters on category, search text or both. where0 is appended after categori, and
+            priceColumn = SQL_quiry1(priceColumn);
+            if (priceColumn is null || priceColumn.Length == 0)
+            { priceColumn = "UnitPrice"; }
+            var categoryWhere = "";
+            var productWhere = "";
+            // Filters on category, search text or both. productWhere is appended after categoryWhere, and
             // both are placed in the query text.
             if (categoryID.HasValue && SearchText is object)
             {
-                categori = $" where Categories.CategoryID={categoryID} and ProductName like '%' + @SearchText + '%'";
-                where0 = " where Products.ProductName like '%' + @SearchText + '%'";
+                categoryWhere = $" where Categories.CategoryID={categoryID} and ProductName like '%' + @SearchText + '%'";
+                productWhere = " where Products.ProductName like '%' + @SearchText + '%'";
             }
             else if (categoryID.HasValue)
             {
-                categori = $" where Categories.CategoryID={categoryID}";
+                categoryWhere = $" where Categories.CategoryID={categoryID}";
             }
             else if (SearchText is object)
             {
-                categori = " where ProductName like '%' + @SearchText + '%'";
-                where0 = " where Products.ProductName like '%' + @SearchText + '%'";
+                categoryWhere = " where ProductName like '%' + @SearchText + '%'";
+                productWhere = " where Products.ProductName like '%' + @SearchText + '%'";
             }
 
             var printGroup = GetConfigBool(ConfigKey.passPrecator) ? "Categories.PrintGroup," : "";
             var idPrintGroup = GetConfigBool(ConfigKey.passPrecator) ? "Categories.PrintGroup" : "null";
 
             // When OrderMenu is on, products are not sorted by category first.
-            var orderbyCaterori = GetConfigBool(ConfigKey.OrderMenu) ? "" : "Products.CategoryID,";
+            var orderByCategory = GetConfigBool(ConfigKey.OrderMenu) ? "" : "Products.CategoryID,";
             string sql = $@"SELECT 
                 Products.ProductID,
                 Products.UserCode, 
                 Products.ProductName, 
                 Products.Remark as PRemark,
                 Products.ProductName2, 
-                Products.{add} as UnitPrice, 
+                Products.{priceColumn} as UnitPrice, 
                 Products.CategoryID, 
                 Products.Step, 
                 Products.limitQty, 
@@ -201,13 +200,13 @@ where Customers.CustomerID = (select CustomerID from Orders where OrderID ={orde
                     FROM [Order Details]
                     WHERE OrderID ={orderID} 
                     GROUP BY UserCode,Remark,[action]) AS derivedtbl_1 ON derivedtbl_1.UserCode = Products.UserCode
-                    {categori} {where0}
+                    {categoryWhere} {productWhere}
                     GROUP BY {printGroup}
                     Products.UserCode,  Products.ProductName, Products.Remark,  Products.ProductName2,
-                    Products.{add},    Products.ProductID, Products.CategoryID,    Products.Step,
+                    Products.{priceColumn},    Products.ProductID, Products.CategoryID,    Products.Step,
                     Products.limitQty,     derivedtbl_1.Quantity,  derivedtbl_1.Remark,    derivedtbl_1.[action],
                     CAST(Products.Picture AS varchar(MAX)),Products.Color,Categories.CategoryName";
-            string order = $" order by {printGroup} {orderbyCaterori}LEN(Products.UserCode),Products.UserCode";
+            string order = $" order by {printGroup} {orderByCategory}LEN(Products.UserCode),Products.UserCode";
 
             return fsql.Select<ResOrdersMenu>().WithSql(sql, new { SearchText })
                 .OrderByIf(GetConfigBool(ConfigKey.passPrecator), a => a.PrintGroup)
