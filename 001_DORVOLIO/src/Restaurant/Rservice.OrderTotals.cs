@@ -35,7 +35,7 @@ namespace DORVOLIO.Restaurant
             // Only detail lines whose order has a nonzero FacturaID and a CustomerID go to
             // history. FacturaID becomes the history OrderID, and Quantity and Discount are
             // narrowed to int and float.
-            var q = fsql.Select<ResOrderDetails>().Where(a => a.Orders.FacturaID != 0 && a.Orders.CustomerID != null).OrderBy(x => x.Orders.FacturaID).ToList(x => new Orders_hitory_Details
+            var historyDetails = fsql.Select<ResOrderDetails>().Where(a => a.Orders.FacturaID != 0 && a.Orders.CustomerID != null).OrderBy(x => x.Orders.FacturaID).ToList(x => new Orders_hitory_Details
             {
                 OrderID = x.Orders.FacturaID,
                 UserCode = x.UserCode,
@@ -48,7 +48,7 @@ namespace DORVOLIO.Restaurant
             // Details are written before their order headers. Both are sorted by FacturaID, so
             // history keeps invoice order; both are keyed by FacturaID, as the history report and
             // reprint look them up.
-            fsql.Insert(q).ExecuteAffrows();
+            fsql.Insert(historyDetails).ExecuteAffrows();
             fsql.Insert(fsql.Select<ResOrders>().Where(a => a.FacturaID != 0 && a.CustomerID != null)
                 .OrderBy(x => x.FacturaID).ToList(x => new Orders_hitory { OrderID = x.FacturaID ?? 0 }))
                 .ExecuteAffrows();
@@ -146,11 +146,11 @@ namespace DORVOLIO.Restaurant
             {
                 try
                 {
-                    decimal multiple = OrderDiscount(orderID);
+                    decimal discount = OrderDiscount(orderID);
                     // Each line is priced as UnitPrice × Quantity × (100 − Discount) / 100, then
                     // the order discount is subtracted. For example, 10% off a 5.00 item with
                     // quantity 2 gives 9.00, and an order discount of 1.00 leaves 8.00.
-                    total = fsql.Select<ResOrderDetails>().Where(a => a.OrderID == orderID).Sum(g => (100 - g.Discount ?? 0) / 100m * g.UnitPrice * (g.Quantity ?? 0)) - multiple;
+                    total = fsql.Select<ResOrderDetails>().Where(a => a.OrderID == orderID).Sum(g => (100 - g.Discount ?? 0) / 100m * g.UnitPrice * (g.Quantity ?? 0)) - discount;
                 }
                 catch
                 {
@@ -165,8 +165,8 @@ namespace DORVOLIO.Restaurant
             {
                 // App orders are computed with the same formula but their total is never stored,
                 // whatever update says.
-                decimal multiple = fsql.Select<ResAppOrders>().Where(x => x.OrderID == orderID).First(x => x.Discount ?? 0).ToDecimal();
-                total = fsql.Select<ResAppOrderDetails>().Where(a => a.OrderID == orderID).Sum(g => (100 - g.Discount ?? 0) / 100 * g.UnitPrice * (g.Quantity ?? 0)) - multiple;
+                decimal discount = fsql.Select<ResAppOrders>().Where(x => x.OrderID == orderID).First(x => x.Discount ?? 0).ToDecimal();
+                total = fsql.Select<ResAppOrderDetails>().Where(a => a.OrderID == orderID).Sum(g => (100 - g.Discount ?? 0) / 100 * g.UnitPrice * (g.Quantity ?? 0)) - discount;
             }
             return total;
         }
