@@ -38,65 +38,65 @@ namespace DORVOLIO.Restaurant
             选择打印机(prntype, false, ref PrintTypeStr, ref Printer, ref PrinterLineWords);
 
             // 基本信息
-            var boderChar = "=";
-            boderChar = boderChar.PadRight(PrinterLineWords, '=') + Environment.NewLine;
-            var boderChar_ = "-";
-            boderChar_ = boderChar_.PadRight(PrinterLineWords, '-') + Environment.NewLine;
+            var doubleLine = "=";
+            doubleLine = doubleLine.PadRight(PrinterLineWords, '=') + Environment.NewLine;
+            var line = "-";
+            line = line.PadRight(PrinterLineWords, '-') + Environment.NewLine;
 
-            string strRestaurant = "";
-            var strMesa = "";
-            var strDatetime = "";
+            string head = "";
+            var head2 = "";
+            var dateLine = "";
             string strHead = "";
-            string strRemark = "";
-            string printHead = "";
-            小票抬头(options, ref strRestaurant, ref strMesa, strRemark, printHead);
+            string guid = "";
+            string companyName = "";
+            小票抬头(options, ref head, ref head2, guid, companyName);
 
             var strDate = $"{DateTime.Now:dd/MM/yyyy HH:mm:ss}";
-            strMesa = strMesa.PadRight(PrinterLineWords, ' ') + Environment.NewLine + Environment.NewLine;
+            head2 = head2.PadRight(PrinterLineWords, ' ') + Environment.NewLine + Environment.NewLine;
 
-            strDatetime = $"Fecha: {strDate}";
-            strDatetime = strDatetime.PadRight(PrinterLineWords, ' ') + Environment.NewLine;
+            dateLine = $"Fecha: {strDate}";
+            dateLine = dateLine.PadRight(PrinterLineWords, ' ') + Environment.NewLine;
 
             if (options.Head != null)
                 strHead = options.Head;
             strHead = strHead.PadRight(PrinterLineWords, ' ') + Environment.NewLine;
 
-            string ticket_head1 = strRestaurant;
-            string ticket_head2 = boderChar;
-            ticket_head2 += strMesa;
-            ticket_head2 += strDatetime;
-            ticket_head2 += strHead;
+            string logo = head;
+            string header = doubleLine;
+            header += head2;
+            header += dateLine;
+            header += strHead;
             if (!string.IsNullOrWhiteSpace(options.InvoiceInfo))
-                ticket_head2 += ($"{boderChar_}{options.InvoiceInfo}{boderChar_}{Environment.NewLine}");
+                header += ($"{line}{options.InvoiceInfo}{line}{Environment.NewLine}");
 
             //===============================================================
-            string products_head = "";
+            string body = "";
 
             char spChar = ' ';
             // The middle column takes whatever is left after the 23-char date and 10-char
-            // subtotal. At 48 columns that is 15. A width below 33 makes w negative.
-            var w = PrinterLineWords - 23 - 10;
-            products_head += "Fecha ".PadRight(23, spChar);
-            products_head += "Factura ".PadRight(w, spChar);
-            products_head += "Subtotal".PadLeft(10, spChar);
-            products_head += Environment.NewLine;
+            // subtotal. At 48 columns that is 15. A width below 33 makes facturaWidth negative.
+            var facturaWidth = PrinterLineWords - 23 - 10;
+            body += "Fecha ".PadRight(23, spChar);
+            body += "Factura ".PadRight(facturaWidth, spChar);
+            body += "Subtotal".PadLeft(10, spChar);
+            body += Environment.NewLine;
 
-            products_head += boderChar_;
+            body += line;
 
             //===============================================================
 
             foreach (var item in report.ResReport)
             {
-                products_head += item.OrderDateStrES.PadRight(23, spChar);
+                body += item.OrderDateStrES.PadRight(23, spChar);
                 // The electronic invoice number is preferred. It falls back to FacturaID, then to
                 // an empty string.
                 var Factura = !string.IsNullOrWhiteSpace(item.EInvoiceNumber) ? item.EInvoiceNumber : item.FacturaID?.ToString() ?? "";
-                Factura = GetSubStringList(Factura, w, spChar);
-                products_head += Factura;
-                products_head += item.SubTotal.ToString("N2").PadLeft(10, spChar);
-                products_head += Environment.NewLine;
+                Factura = GetSubStringList(Factura, facturaWidth, spChar);
+                body += Factura;
+                body += item.SubTotal.ToString("N2").PadLeft(10, spChar);
+                body += Environment.NewLine;
             }
-            products_head += boderChar_;
+            body += line;
             //===============================================================
 
 
@@ -126,9 +126,9 @@ namespace DORVOLIO.Restaurant
 
 
 
-            ticket_txt = ticket_head1 +
-                ticket_head2 +
-                products_head +
+            ticket_txt = logo +
+                header +
+                body +
                 sumStr +
                 Environment.NewLine +
                 ticket_foot;
@@ -141,7 +141,7 @@ namespace DORVOLIO.Restaurant
             if (打印预览(ticket_txt, null, null))
                 return new PrintCommand(ticket_txt);
 
-            var cmd = Services.Printer_ESC_POS.PrnTicket(this, ticket_head1, ticket_head2, products_head, sumStr, ticket_foot,
+            var cmd = Services.Printer_ESC_POS.PrnTicket(this, logo, header, body, sumStr, ticket_foot,
                 /*output*/Printer, "9100", true, true, false, 0, null, cmdsOnly);
 
             return cmd;
