@@ -243,7 +243,7 @@ namespace DORVOLIO.Restaurant
         {
             try
             {
-                var tk = "";
+                var labelSet = "";
                 if (miniFace == 100)
                 {
                     visa = true;
@@ -261,7 +261,7 @@ namespace DORVOLIO.Restaurant
                     var InvoiceIILabel = SQL_quiry1("SELECT kevalue FROM configWeb where keyname = 'InvoiceIILabel'");
                     // Single quotes are doubled because the label is pasted straight into the
                     // UPDATE text. When the label is null, this produces InvoiceLabel=''.
-                    tk = isPrntxtInvoice ? ",InvoiceLabel='" + InvoiceIILabel?.Replace("'", "''") + "'" : "";
+                    labelSet = isPrntxtInvoice ? ",InvoiceLabel='" + InvoiceIILabel?.Replace("'", "''") + "'" : "";
                 }
                 else
                 {
@@ -285,7 +285,7 @@ namespace DORVOLIO.Restaurant
                     {
                         sqlqry = "SELECT case when max(FacturaID) is null then 0 else max(FacturaID) end +1 FROM Orders where DATALENGTH(InvoiceLabel)>0";
                     }
-                    SQL_quiry1(string.Format("Update Orders set FacturaID=({0}) {1} where OrderID={2}", sqlqry, tk, OrderID));
+                    SQL_quiry1(string.Format("Update Orders set FacturaID=({0}) {1} where OrderID={2}", sqlqry, labelSet, OrderID));
                     return true;
                 }
                 else if (visa && !orderFacturaID.HasValue)
@@ -296,14 +296,14 @@ namespace DORVOLIO.Restaurant
                 int? orderAlbaranID = 0;
 
 
-                var artExists = fsql
+                var existingAlbaranID = fsql
                     .Select<ResOrders>()
                     .Where(a => a.OrderID == OrderID && a.AlbaranID > 0)
                     .First(a => a.AlbaranID);
 
                 // Only orders that have neither a delivery-note number nor an invoice number take
                 // part in the percentage split.
-                if (!artExists.HasValue && !orderFacturaID.HasValue)
+                if (!existingAlbaranID.HasValue && !orderFacturaID.HasValue)
                 {
                     // Both totals cover today's orders in either closed status, matched on the
                     // yyyy-mm-dd form of RequiredDate against GETDATE(). The CASE turns an empty
@@ -313,8 +313,8 @@ namespace DORVOLIO.Restaurant
 
                     // Example: 300.00 invoiced out of 1000.00 gives 30. If TotalAll is 0, decimal
                     // division throws, the catch swallows it, and the method returns false.
-                    var tkz = TotalInvoice / TotalAll * 100;
-                    if (tkz < miniFace)
+                    var invoicedPercent = TotalInvoice / TotalAll * 100;
+                    if (invoicedPercent < miniFace)
                     {
                         int newFID;
 
@@ -334,14 +334,14 @@ namespace DORVOLIO.Restaurant
 
                         // The invoice number is written twice: first through FreeSql, then by raw
                         // SQL. The second write is needed because it also applies the InvoiceLabel
-                        // fragment held in tk.
+                        // fragment held in labelSet.
                         fsql.Update<ResOrders>()
                         .Set(a => a.FacturaID == newFID)
                         .Where(a => a.OrderID == OrderID)
                         .ExecuteAffrows();
 
 
-                        SQL_quiry1(string.Format("Update Orders set FacturaID=({0}) {1} where OrderID={2}", newFID, tk, OrderID));
+                        SQL_quiry1(string.Format("Update Orders set FacturaID=({0}) {1} where OrderID={2}", newFID, labelSet, OrderID));
 
                         return true;
                     }
@@ -543,8 +543,8 @@ namespace DORVOLIO.Restaurant
             {
                 // With queueing, the test is only queued. An AddTaskList result other than 1 is
                 // shown as "[出错]".
-                var x = AddTaskList(null, EnumsRes.打印队列格式.打印测试, printerName);
-                return "使用打印队列 " + (x == 1 ? "" : "[出错]");
+                var added = AddTaskList(null, EnumsRes.打印队列格式.打印测试, printerName);
+                return "使用打印队列 " + (added == 1 ? "" : "[出错]");
             }
             else
             {
