@@ -338,17 +338,17 @@ namespace DORVOLIO.Restaurant
         }
 
 
-        public  void 处理票号(ref string strOutputData, int OrderID, ref string guidsn2, ref string UUID, string? EInvoiceCertificationMark = null)
+        public  void 处理票号(ref string strOutputData, int OrderID, ref string qrUrl, ref string UUID, string? EInvoiceCertificationMark = null)
         {
             // Picks the newest non-"Retorno" invoice, so a cancellation row never replaces the
             // issued invoice on the ticket.
             var invoice = 查询TicketBAI_不含退单(OrderID);
             // Only a stored response whose ErrorCode is 0 prints the summary; with no invoice or
-            // an error response, strOutputData, guidsn2 and UUID keep the caller's values.
+            // an error response, strOutputData, qrUrl and UUID keep the caller's values.
             if (invoice?.ResponseTbai != null&& invoice?.ResponseTbai?.ErrorCode == 0)
             {
                 UUID = invoice.UUID;
-                guidsn2 = invoice.Url;
+                qrUrl = invoice.Url;
                 ObjectUtils.AddNewLine(ref strOutputData, invoice.IsTicket?" - Factura Simplificada - ":" - Factura - ", true);
                 ObjectUtils.AddNewLine(ref strOutputData, "Numero de factura : " + invoice.serie + "/" + invoice.numero, true);
                 ObjectUtils.AddNewLine(ref strOutputData, "Fecha de factura : " + invoice.ResponseTbai.factura.fecha + " " + invoice.ResponseTbai.factura.hora , true);
