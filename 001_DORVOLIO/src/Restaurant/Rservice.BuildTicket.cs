@@ -52,7 +52,7 @@ namespace DORVOLIO.Restaurant
             var FacturaID = (单号 == null) ? "" : ((ResOrdersLite)单号).FacturaID?.ToString() ?? "";
             var InvoiceLabel = "";
             var Qr = "";
-            var tmpQr = "";
+            var qrUrl = "";
             var TbaiFacturaID = "";
             if (AppOrder == false && GetConfigBool(EnumsRes.ConfigKey.InvoiceA5))
             {
@@ -61,9 +61,9 @@ namespace DORVOLIO.Restaurant
             }
             if (AppOrder == false && !string.IsNullOrEmpty(GetConfig(EnumsRes.ConfigKey.TicketBAI)))
             {
-                处理票号(ref Qr, options.OrderID, ref tmpQr, ref TbaiFacturaID);
+                处理票号(ref Qr, options.OrderID, ref qrUrl, ref TbaiFacturaID);
                 // The e-invoice is exported only when forced and no TicketBAI number exists yet.
-                // 处理票号 is then called again so Qr, tmpQr and TbaiFacturaID pick up the new
+                // 处理票号 is then called again so Qr, qrUrl and TbaiFacturaID pick up the new
                 // invoice.
                 if (forceEInvoice && string.IsNullOrEmpty(TbaiFacturaID))
                 {
@@ -73,7 +73,7 @@ namespace DORVOLIO.Restaurant
                     if (r.ErrorCode == 0)
                     {
                         var url = r.factura.qr;
-                        处理票号(ref Qr, options.OrderID, ref tmpQr, ref TbaiFacturaID);
+                        处理票号(ref Qr, options.OrderID, ref qrUrl, ref TbaiFacturaID);
                     }
                     else
                     {
@@ -133,7 +133,7 @@ namespace DORVOLIO.Restaurant
             {
                 ticketNo = options.Head;
             }
-            else if (tmpQr != null && tmpQr.Length > 0){
+            else if (qrUrl != null && qrUrl.Length > 0){
                 // With a TicketBAI QR both the date line and the number line are blanked, because
                 // the invoice number is printed in the footer next to the QR.
                 dateLine = "";
@@ -326,10 +326,10 @@ namespace DORVOLIO.Restaurant
                 // prints with the footer built so far.
                 try
                 {
-                    if (tmpQr != null && tmpQr.Length > 0)
+                    if (qrUrl != null && qrUrl.Length > 0)
                     {
                         Qr = $"{Qr}{TbaiFacturaID}\r\n";
-                        Qr = $"{Qr}{Printer_ESC_POS.QrCode(tmpQr, 7)}\r\n\r\n";
+                        Qr = $"{Qr}{Printer_ESC_POS.QrCode(qrUrl, 7)}\r\n\r\n";
                         printIndicaciones = Qr;
                     }
                     else if (GetConfigBool(EnumsRes.ConfigKey.PrintTaxRates) | FacturaID.Length > 0)
