@@ -16,10 +16,10 @@ namespace DORVOLIO.Restaurant
     {
         /// <summary>
         /// Without CFG_Print_Details only a plain text summary line is appended and returned as one
-        /// command; with it one ticket goes to PrinterAA plus CFG_TicketAmt - 1 further copies. Any
+        /// command; with it one ticket goes to Printer plus CFG_TicketAmt - 1 further copies. Any
         /// exception leaves the commands built so far.
         /// </summary>
-        List<PrintCommand> 厨单分开打印(string ticket_txt, string PrintTypeStr, string titleBig, string title, string printtxt, string printtxtCookSplit, PrintChannel? Option2, string PrinterAA, string footCookSplit, bool cmdsOnly = false)
+        List<PrintCommand> 厨单分开打印(string ticket_txt, string PrintTypeStr, string titleBig, string title, string printtxt, string printtxtCookSplit, PrintChannel? Option2, string Printer, string footCookSplit, bool cmdsOnly = false)
         {
             List<PrintCommand> prncmds = new List<PrintCommand>();
             Debug.WriteLine("厨单分开打印");
@@ -32,13 +32,13 @@ namespace DORVOLIO.Restaurant
                 }
                 else
                 {
-                    prncmds.Add(Printer_ESC_POS.PrnTicket(this, null, null, null, null, titleBig + title + printtxt + footCookSplit, PrinterAA, "9100", false, false, GetConfigBool(ConfigKey.CFG_UseGBK), 1, PrintTypeStr + (Option2 == PrintChannel.None ? "" : $" [{Option2}]"), cmdsOnly));
+                    prncmds.Add(Printer_ESC_POS.PrnTicket(this, null, null, null, null, titleBig + title + printtxt + footCookSplit, Printer, "9100", false, false, GetConfigBool(ConfigKey.CFG_UseGBK), 1, PrintTypeStr + (Option2 == PrintChannel.None ? "" : $" [{Option2}]"), cmdsOnly));
 
                     // CFG_TicketAmt counts total tickets, so 3 adds two more after the first; 0 or
                     // 1 adds none.
                     if (GetConfigInt(ConfigKey.CFG_TicketAmt) > 1) for (int i = 0; i < GetConfigInt(ConfigKey.CFG_TicketAmt) - 1; i++)
                         {
-                            prncmds.Add(Printer_ESC_POS.PrnTicket(this, null, null, null, null, titleBig + title + printtxt + footCookSplit, PrinterAA, "9100", false, false, GetConfigBool(ConfigKey.CFG_UseGBK), 1, PrintTypeStr + (Option2 == PrintChannel.None ? "" : $" [{Option2}]"), cmdsOnly));
+                            prncmds.Add(Printer_ESC_POS.PrnTicket(this, null, null, null, null, titleBig + title + printtxt + footCookSplit, Printer, "9100", false, false, GetConfigBool(ConfigKey.CFG_UseGBK), 1, PrintTypeStr + (Option2 == PrintChannel.None ? "" : $" [{Option2}]"), cmdsOnly));
                         }
                 }
             }
@@ -58,22 +58,22 @@ namespace DORVOLIO.Restaurant
             Debug.WriteLine("厨单分组打印");
             if (GetConfigBool(ConfigKey.renamePrinter))
             {
-                string a;
+                string targetPrinter;
                 if (Option2 == PrintChannel.None)
                 {
-                    a = Printer;
+                    targetPrinter = Printer;
                 }
                 else
                 {
                     // The key is built from the enum name, so renaming a PrintChannel member
                     // changes which setting is read.
-                    a = GetConfig($"Printer{Option2}");
+                    targetPrinter = GetConfig($"Printer{Option2}");
                 }
-                prncmds.Add(Printer_ESC_POS.PrnTicket(this, null, null, null, null, titleBig + title + printtxt + foot, a, "9100", false, false, GetConfigBool(ConfigKey.CFG_UseGBK), 1, PrintTypeStr + (Option2 == PrintChannel.None ? "" : $" [{Option2}]"), cmdsOnly));
+                prncmds.Add(Printer_ESC_POS.PrnTicket(this, null, null, null, null, titleBig + title + printtxt + foot, targetPrinter, "9100", false, false, GetConfigBool(ConfigKey.CFG_UseGBK), 1, PrintTypeStr + (Option2 == PrintChannel.None ? "" : $" [{Option2}]"), cmdsOnly));
 
                 if (GetConfigInt(ConfigKey.CFG_TicketAmt) > 1) for (int i = 0; i < GetConfigInt(ConfigKey.CFG_TicketAmt) - 1; i++)
                     {
-                        prncmds.Add(Printer_ESC_POS.PrnTicket(this, null, null, null, null, titleBig + title + printtxt + foot, a, "9100", false, false, GetConfigBool(ConfigKey.CFG_UseGBK), 1, PrintTypeStr + (Option2 == PrintChannel.None ? "" : $" [{Option2}]") + " <Copia>", cmdsOnly));
+                        prncmds.Add(Printer_ESC_POS.PrnTicket(this, null, null, null, null, titleBig + title + printtxt + foot, targetPrinter, "9100", false, false, GetConfigBool(ConfigKey.CFG_UseGBK), 1, PrintTypeStr + (Option2 == PrintChannel.None ? "" : $" [{Option2}]") + " <Copia>", cmdsOnly));
                     }
             }
             else
@@ -188,10 +188,10 @@ namespace DORVOLIO.Restaurant
             // Names of the form "a*b" keep only the chosen part; a name without '*' is returned
             // unchanged. firstPart must be within the split, otherwise an index exception is
             // thrown.
-            string[] _pringnewName = TProductName.Split('*');
-            if(_pringnewName.Length > 1)
+            string[] nameParts = TProductName.Split('*');
+            if(nameParts.Length > 1)
             {
-                TProductName = _pringnewName[firstPart];
+                TProductName = nameParts[firstPart];
             }
             return TProductName;
         }
