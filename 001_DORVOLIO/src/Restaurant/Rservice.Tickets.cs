@@ -190,9 +190,9 @@ namespace DORVOLIO.Restaurant
                          $"{g.Sum(a => a.TaxTotal):N2}    " +
                          $"{g.Sum(a => a.Total):N2}").ToList();
 
-            var Line1 = "Tipo    Base    IVA    Total" + Environment.NewLine;
-            taxlist.ForEach(a => { Line1 += a + Environment.NewLine; });
-            return Line1;
+            var taxTable = "Tipo    Base    IVA    Total" + Environment.NewLine;
+            taxlist.ForEach(a => { taxTable += a + Environment.NewLine; });
+            return taxTable;
         }
 
         public string 单据税率(List<Orders_hitory_Details> items)
@@ -201,9 +201,9 @@ namespace DORVOLIO.Restaurant
                          $"{g.Sum(a => a.BaseTotal):N2}    " +
                          $"{g.Sum(a => a.TaxTotal):N2}    " +
                          $"{g.Sum(a => a.Total):N2}").ToList();
-            var Line1 = "Tipo    Base    IVA    Total" + Environment.NewLine;
-            taxlist.ForEach(a => { Line1 += a + Environment.NewLine; });
-            return Line1;
+            var taxTable = "Tipo    Base    IVA    Total" + Environment.NewLine;
+            taxlist.ForEach(a => { taxTable += a + Environment.NewLine; });
+            return taxTable;
         }
 
         public long  OrderUnFinishCount() {
