@@ -446,20 +446,20 @@ namespace DORVOLIO.Restaurant
         }
 
 
-        string 抬头客户资料(PrintOptions options, string input2, ref string head2, bool Orders_hitory = false)
+        string 抬头客户资料(PrintOptions options, string separator, ref string head2, bool Orders_hitory = false)
         {
             if (options.CustomerInfo?.CompanyName?.Length > 0)
             {
                 // A null ShipCustomerID comes back as '0', so "0" means the order has no delivery
                 // customer.
-                string shipTotal = SQLservice.SQL_quiry1(string.Format("SELECT case when ShipCustomerID is null then '0' else ShipCustomerID end  FROM {0} where OrderID={1}", Orders_hitory ? "Orders_hitory" : "Orders", options.OrderID));
+                string shipCustomerID = SQLservice.SQL_quiry1(string.Format("SELECT case when ShipCustomerID is null then '0' else ShipCustomerID end  FROM {0} where OrderID={1}", Orders_hitory ? "Orders_hitory" : "Orders", options.OrderID));
                 var regexPhone = GetConfigBool(ConfigKey.CFG_takeaway_phoneKey) && options.CustomerInfo?.Phone?.Length == GetConfigInt(ConfigKey.CFG_takeaway_phoneKeyLength , 0);
-                var takeype = options.Remark.Contains("Forma: 外 卖") || options.Remark.Contains("Forma: TakeAway") || options.Remark.Contains("Forma: Para llevar");
+                var isTakeaway = options.Remark.Contains("Forma: 外 卖") || options.Remark.Contains("Forma: TakeAway") || options.Remark.Contains("Forma: Para llevar");
 
                 //这里有顺序，地址，城市/邮编，电话
-                if (shipTotal != "0" && (regexPhone || takeype))
+                if (shipCustomerID != "0" && (regexPhone || isTakeaway))
                 {
-                    head2 += Environment.NewLine + input2 + GetConfig(ConfigKey.CFG_RP_Customer) + options.CustomerInfo.CompanyName + Environment.NewLine;
+                    head2 += Environment.NewLine + separator + GetConfig(ConfigKey.CFG_RP_Customer) + options.CustomerInfo.CompanyName + Environment.NewLine;
                     if (string.IsNullOrWhiteSpace(options.ShipType))
                     {
                         options.ShipType = "takeaway";
