@@ -77,12 +77,12 @@ namespace DORVOLIO.Models.Restaurant
 
         public bool IsSelectCusGroup2 { get; set; } = false;
         public string DeskSearch { get; set; } = "";
-        int? rj = null;
+        int? editCusGroup = null;
 
         public int? EditCusGroup
         {
-            get => rj;
-            set => rj = value;
+            get => editCusGroup;
+            set => editCusGroup = value;
         }
 
         /// <summary>
