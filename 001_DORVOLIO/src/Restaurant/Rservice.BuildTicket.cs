@@ -238,31 +238,31 @@ namespace DORVOLIO.Restaurant
             Console.WriteLine($"商品内容:\n\n{body}");
             body += 内容分割线;
             //--外卖情况下的相应数据
-            var tipo2 = "";
+            var tipo = "";
             var metodoPago = "";
             var printIndicaciones = "";
 
             if (!AppOrder && prntype == EnumsRes.PrintType.sendcook)
             {
-                tipo2 = "";
+                tipo = "";
                 // A null ship or payment type falls back to takeaway and cash. Unknown values map
                 // to the same defaults.
                 switch (options.ShipType ?? "takeaway")
                 {
                     case "takeaway":
-                        tipo2 = "外卖";
+                        tipo = "外卖";
                         break;
 
                     case "inside":
-                        tipo2 = "店内";
+                        tipo = "店内";
                         break;
 
                     case "takemyself":
-                        tipo2 = "自提";
+                        tipo = "自提";
                         break;
 
                     default:
-                        tipo2 = "外卖";
+                        tipo = "外卖";
                         break;
                 }
                 metodoPago = "";
@@ -296,7 +296,7 @@ namespace DORVOLIO.Restaurant
                     {
                         r.Status = OrderStatus.Processing;
                         r.Remark = options.Remark;
-                        r.ShipType = tipo2;
+                        r.ShipType = tipo;
                         r.PaymentType = metodoPago;
                         r.OrderDate = DateTime.Now.Date;
                         r.RequiredDate = DateTime.Now;
@@ -304,14 +304,14 @@ namespace DORVOLIO.Restaurant
                         order.Update(r);
                     }
                 }
-                printIndicaciones = $"Tipo：{tipo2}{Environment.NewLine}Metodo de pago： {metodoPago}{Environment.NewLine}" +
+                printIndicaciones = $"Tipo：{tipo}{Environment.NewLine}Metodo de pago： {metodoPago}{Environment.NewLine}" +
                     $"{(string.IsNullOrWhiteSpace(ClientTPV) ? "" : " Impresion：")}{ClientTPV}{Environment.NewLine}{options.Remark}";
             }
             else if (AppOrder || prntype == EnumsRes.PrintType.Delivery)
             {
-                tipo2 += options.CustomerInfo.ShipType;
+                tipo += options.CustomerInfo.ShipType;
                 metodoPago = options.CustomerInfo.PaymentType;
-                printIndicaciones = $"Tipo：{tipo2}{Environment.NewLine}Metodo de pago： {metodoPago}{Environment.NewLine}" +
+                printIndicaciones = $"Tipo：{tipo}{Environment.NewLine}Metodo de pago： {metodoPago}{Environment.NewLine}" +
                     $"{(string.IsNullOrWhiteSpace(ClientTPV) ? "" : " Impresion：")}{ClientTPV}{Environment.NewLine}{options.Remark}";
             }
             else
@@ -383,8 +383,8 @@ namespace DORVOLIO.Restaurant
             if (打印预览?.Invoke(message, ClientTPV, null) == true)
             {
                 // The extra copy is made only for kitchen sends whose type resolved to takeaway,
-                // since tipo2 is set to "外卖" only on that path.
-                if (GetConfigBool(EnumsRes.ConfigKey.Copy) && tipo2 == "外卖")
+                // since tipo is set to "外卖" only on that path.
+                if (GetConfigBool(EnumsRes.ConfigKey.Copy) && tipo == "外卖")
                 {
                     打印预览?.Invoke(message + $"<Copia>", ClientTPV, null);
                 }
@@ -394,7 +394,7 @@ namespace DORVOLIO.Restaurant
             }
             cmds.Add(Printer_ESC_POS.PrnTicket(this, logo, HeadContent, body, toPay, printIndicaciones, pnrt, "9100", true, true, false,0,null, cmdsOnly));
 
-            if (GetConfigBool(EnumsRes.ConfigKey.Copy) && tipo2 == "外卖")
+            if (GetConfigBool(EnumsRes.ConfigKey.Copy) && tipo == "外卖")
             {
                 cmds.Add(Printer_ESC_POS.PrnTicket(this, logo, HeadContent, body, toPay, printIndicaciones, pnrt, "9100", true, true, false, 1, $"<Copia>", cmdsOnly));
             }
