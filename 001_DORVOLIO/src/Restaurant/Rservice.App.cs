@@ -53,8 +53,8 @@ namespace DORVOLIO.Restaurant
         {
             // Without group 2, cancelled and settled orders are excluded. With group 2, cancelled
             // and not-yet-opened orders are excluded.
-            var appOrders = fsql.Select<ResAppOrders>().WhereIf(_reportOptions.IsSelectCusGroup2 == false, a => a.Status != (OrderStatus)OrderStatus.已取消 && a.Status != (OrderStatus)OrderStatus.已结账)
-                .WhereIf(_reportOptions.IsSelectCusGroup2 == true, a => a.Status != (OrderStatus)OrderStatus.已取消 && a.Status != (OrderStatus)OrderStatus.未开单)
+            var appOrders = fsql.Select<ResAppOrders>().WhereIf(_reportOptions.IsSelectCusGroup2 == false, a => a.Status != OrderStatus.已取消 && a.Status != OrderStatus.已结账)
+                .WhereIf(_reportOptions.IsSelectCusGroup2 == true, a => a.Status != OrderStatus.已取消 && a.Status != OrderStatus.未开单)
                 .ToList(a => new
             {
                 a.CustomerID,

@@ -49,7 +49,7 @@ namespace DORVOLIO.Restaurant
             // 单号 can be null here. A reprint still dereferences its OrderDate further down, so a
             // reprint needs an existing ticket.
             var 单号 = GetTicket(options.OrderID, AppOrder);
-            var FacturaID = (单号 == null) ? "" : ((ResOrdersLite)单号).FacturaID?.ToString() ?? "";
+            var FacturaID = (单号 == null) ? "" : 单号.FacturaID?.ToString() ?? "";
             var InvoiceLabel = "";
             var Qr = "";
             var qrUrl = "";

@@ -223,7 +223,7 @@ namespace DORVOLIO.Restaurant
                     // full-row update above.
                     fsql.Update<E_Invoice>()
                         .Set(a => a.ResponseTbai == res)
-                        .Where(a => a.ID == (long)id)
+                        .Where(a => a.ID == id)
                         .ExecuteAffrows();
 
                     // The order stores the number as "series/number", and also stores the API

@@ -86,7 +86,7 @@ namespace DORVOLIO.Restaurant
             return menus.Select(m =>
             {
                 var lines = details.Where(d => d.UserCode == m.UserCode).ToList();
-                var item = (ResOrdersMenu)m.MemberwiseCloneMenu();
+                var item = m.MemberwiseCloneMenu();
                 item.UnitPrice = usePrice2 ? m.UnitPrice2 : m.UnitPrice;
                 item.Quantity = lines.Count == 0 ? null : lines.Sum(d => d.Quantity ?? 0);
                 item.Remark = lines.Select(d => d.Remark).FirstOrDefault(r => !string.IsNullOrEmpty(r));
