@@ -180,12 +180,11 @@ namespace DORVOLIO.Restaurant
             {
                 lst = lst.Take(_reportOptions.PageLimit.Value).ToList();
             }
-            DeskRes r = new DeskRes()
+            return new DeskRes()
             {
                 DeskList = lst,
                 DeskConut = deskCount
             };
-            return r;
         }
         /// <summary>
         /// 获取缓存版本

@@ -179,7 +179,7 @@ namespace DORVOLIO.Restaurant
                 // The order's EInvoiceUUID is set to "0" before the request goes out. It is
                 // replaced by the returned code only on success, so a failed or null response
                 // leaves it at "0".
-                var UpEI = fsql.Update<ResOrders>().Set(a => a.EInvoiceUUID, "0").Where(a => a.OrderID == OrderID).ExecuteAffrows();
+                fsql.Update<ResOrders>().Set(a => a.EInvoiceUUID, "0").Where(a => a.OrderID == OrderID).ExecuteAffrows();
 
 
                 try

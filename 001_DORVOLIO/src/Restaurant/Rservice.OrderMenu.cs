@@ -130,7 +130,7 @@ HAVING(SUM([Order Details].Quantity) <> 0)";
         public List<ResOrdersMenu> GetOrdersMenu(int? orderID, int? categoryID, string SearchText = null, bool AllItems = false)
         {
             // Without an order there is nothing already ordered to merge, and AllItems is ignored.
-            if (orderID is null) { var NoOrderMenu = GetMenus(categoryID, SearchText, false); return NoOrderMenu; }
+            if (orderID is null) { return GetMenus(categoryID, SearchText, false); }
             var Menus = GetMenus(categoryID, SearchText, AllItems);
             //calcular la lista de lo que hay en la comanda
             return NewOrdersMenu(orderID, Menus);
@@ -321,11 +321,10 @@ where Customers.CustomerID = (select CustomerID from Orders where OrderID ={orde
             // A delivery order, which has a ShipCustomerID, is matched on the customer's phone,
             // while other orders are matched on CustomerID. If the order does not exist, id is
             // null and reading its fields throws.
-            var table = fsql.Select<ResCustomersLite>()
+            return fsql.Select<ResCustomersLite>()
                             .WhereIf(!string.IsNullOrWhiteSpace(id.ShipCustomerID), a => a.Phone == id.ShipCustomerID)
                             .WhereIf(string.IsNullOrWhiteSpace(id.ShipCustomerID), a => a.CustomerID == id.CustomerID)
                             .ToOne();
-            return table;
         }
     }
 

@@ -141,10 +141,8 @@ namespace DORVOLIO.Restaurant
             if (打印预览(ticket_txt, null, null))
                 return new PrintCommand(ticket_txt);
 
-            var cmd = Services.Printer_ESC_POS.PrnTicket(this, logo, header, body, sumStr, ticket_foot,
+            return Services.Printer_ESC_POS.PrnTicket(this, logo, header, body, sumStr, ticket_foot,
                 /*output*/Printer, "9100", true, true, false, 0, null, cmdsOnly);
-
-            return cmd;
         }
 
         /// <summary>
@@ -548,9 +546,7 @@ namespace DORVOLIO.Restaurant
             }
             else
             {
-                var res = Printer_ESC_POS.PrintTicketEscpos(printerName, strOutputData, DateTime.Now, DateTime.Now, true, "SPR-350", 42, 42, false, 0, null, "", false, false, false, false, false, false, 4);
-
-                return res;
+                return Printer_ESC_POS.PrintTicketEscpos(printerName, strOutputData, DateTime.Now, DateTime.Now, true, "SPR-350", 42, 42, false, 0, null, "", false, false, false, false, false, false, 4);
             }
         }
 
@@ -588,8 +584,7 @@ namespace DORVOLIO.Restaurant
             byte[] fromBytes = fromEncoding.GetBytes(fromString);
             byte[] toBytes = Encoding.Convert(fromEncoding, toEncoding, fromBytes);
 
-            string toString = toEncoding.GetString(toBytes);
-            return toString;
+            return toEncoding.GetString(toBytes);
         }
 
         public string 厨单测试() => 打印测试(G.CFG_PrinterCook);
@@ -618,10 +613,9 @@ namespace DORVOLIO.Restaurant
 
         public List<ResProducts> GetProductsSql(string sql)
         {
-            var items = fsql.Select<ResProducts>()
+            return fsql.Select<ResProducts>()
                 .WithSql(sql)
                 .ToList();
-            return items;
         }
 
         public List<ResProducts> GetProducts(bool enablePhoto, int? EditCategoryID, string search, bool searchWithPrix)

@@ -244,7 +244,7 @@ namespace DORVOLIO.Restaurant
         /// </summary>
         public ResReportTotal ReportTotal(List<ResReport> report)
         {
-            var Total = new ResReportTotal
+            return new ResReportTotal
             {
                 TicketCount = report.Sum(a => a.TicketCount),
                 Cash = report.Sum(a => a.Cash),
@@ -253,7 +253,6 @@ namespace DORVOLIO.Restaurant
                 Vouchers = report.Sum(a => a.Vouchers),
                 SubTotal = report.Sum(a => a.SubTotal),
             };
-            return Total;
         }
 
         public (List<Orders_hitory_Details> Details, string uUID) ReportDayDetalis(int orderID, bool isReportHistory)

@@ -123,14 +123,12 @@ namespace DORVOLIO.Restaurant
 
         public Orders_hitory GetTicketHitory(int prnOrderID)
         {
-            var vtOrder = fsql.Select<Orders_hitory>().Where(a => a.FacturaID == prnOrderID).First();
-            return vtOrder;
+            return fsql.Select<Orders_hitory>().Where(a => a.FacturaID == prnOrderID).First();
         }
 
         public List<Orders_hitory_Details> GetTicketDetailsHitory(int prnOrderID)
         {
-            var lstOrderDetails = fsql.Select<Orders_hitory_Details>().Where(a => a.OrderID == prnOrderID).OrderBy(a => a.UserCode.Length).OrderBy(a => a.UserCode).ToList();
-            return lstOrderDetails;
+            return fsql.Select<Orders_hitory_Details>().Where(a => a.OrderID == prnOrderID).OrderBy(a => a.UserCode.Length).OrderBy(a => a.UserCode).ToList();
 
         }
 

@@ -456,8 +456,7 @@ namespace DORVOLIO.Restaurant
 
         public List<CusGroupName> GetCusGroupInit()
         {
-            var list = fsql.Select<CusGroupName>().Where(a => a.CusGroupname != "" && a.CusGroupname != "隐藏").ToList();
-            return list;
+            return fsql.Select<CusGroupName>().Where(a => a.CusGroupname != "" && a.CusGroupname != "隐藏").ToList();
         }
 
         public void Init导航关系()

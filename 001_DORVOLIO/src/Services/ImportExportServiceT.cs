@@ -525,7 +525,7 @@ namespace DORVOLIO.Services
             var name = Guid.NewGuid();
             // The query has a two-minute timeout. Purchase price and stock are always exported as
             // 0.
-            var adddata = Startup.fsql().Select<ResProducts>().CommandTimeout(2 * 60).ToList(a => new ProductsImportRes()
+            return Startup.fsql().Select<ResProducts>().CommandTimeout(2 * 60).ToList(a => new ProductsImportRes()
             {
                 UserCode = a.UserCode,
                 BarCode = a.BarCode,
@@ -541,9 +541,6 @@ namespace DORVOLIO.Services
                 UnitPrice2 = a.UnitPrice2,
                 Tax = a.Tax ?? 0,
             });
-
-
-            return adddata;
         }
 
     }
