@@ -30,9 +30,9 @@ namespace DORVOLIO.Restaurant
         {
             // Selects only the Image column. A missing row or a null image returns null and
             // nothing is written.
-            var obj = fsql.Select<ResProductsImage>().Where(a => a.ProductID == ProductID).First(a => a.Image); ;
-            if (obj == null) return null;
-            ResProductsImage item = new ResProductsImage { ProductID = ProductID, UserCode = UserCode, Image = obj };
+            var image = fsql.Select<ResProductsImage>().Where(a => a.ProductID == ProductID).First(a => a.Image); ;
+            if (image == null) return null;
+            ResProductsImage item = new ResProductsImage { ProductID = ProductID, UserCode = UserCode, Image = image };
             return DownloadPhotoFromDB(item, filename);
         }
         public byte[] DownloadPhotoFromDB(ResProductsImage item, string filename)
@@ -161,8 +161,8 @@ namespace DORVOLIO.Restaurant
         public ResReportFull LoadReportDay(ReportOptions _reportOptions = null)
         {
             _reportOptions = _reportOptions ?? Startup.Options;
-            var list = LoadReportDay(out var uUIDs1, _reportOptions);
-            return new ResReportFull { 报表类型 = 报表类型.日报表, ResReport = list, ResReportTotal = new List<ResReportTotal>(1) { ReportTotal(list) }, IvaDetalles = 处理IvaDetalles(uUIDs1) };
+            var list = LoadReportDay(out var uUIDs, _reportOptions);
+            return new ResReportFull { 报表类型 = 报表类型.日报表, ResReport = list, ResReportTotal = new List<ResReportTotal>(1) { ReportTotal(list) }, IvaDetalles = 处理IvaDetalles(uUIDs) };
         }
 
 

@@ -79,25 +79,25 @@ namespace DORVOLIO.Services
                             }
                         }
                     }
-                    var _ds = _data.Split('\t');
+                    var columns = _data.Split('\t');
                     // Three or more columns make a product and one column makes a category header.
                     // Lines with exactly two columns are dropped.
-                    if (_ds.Length > 2)
+                    if (columns.Length > 2)
                     {
                         var model = new ProductsImportRes()
                         {
-                            BarCode = _ds[0],
-                            UserCode = _ds[0],
-                            ProductName = _ds[1].TrimEnd('.'),
+                            BarCode = columns[0],
+                            UserCode = columns[0],
+                            ProductName = columns[1].TrimEnd('.'),
                         };
 
                         // A price that is not numeric leaves UnitPrice at its default.
-                        if (_ds[2].IsNum())
-                            model.UnitPrice = _ds[2].ToDecimal();
+                        if (columns[2].IsNum())
+                            model.UnitPrice = columns[2].ToDecimal();
                         model.CategoryName = CurrentCategory;
                         importDatas.Add(model);
                     }
-                    else if (_ds.Length == 1)
+                    else if (columns.Length == 1)
                     {
                         CurrentCategory = _data.TrimEnd('.').TrimEnd(':');
                     }
