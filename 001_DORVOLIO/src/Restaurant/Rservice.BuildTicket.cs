@@ -184,37 +184,37 @@ namespace DORVOLIO.Restaurant
 
             var lineCount = 0;
             var tmpDetails = GetTicketDetails(options.OrderID, AppOrder);
-            foreach (var xq in tmpDetails)
+            foreach (var detail in tmpDetails)
             {
                 lineCount += 1;
                 // Kitchen tickets show PrnQty, the quantity still to send; bills and reprints the full Quantity.
                 if (prntype == EnumsRes.PrintType.sendcook)
                 {
-                    body += xq.PrnQty.GetValueOrDefault().ToString("F0").PadRight(4, pad);
+                    body += detail.PrnQty.GetValueOrDefault().ToString("F0").PadRight(4, pad);
                 }
                 else
                 {
-                    body += xq.Quantity.GetValueOrDefault().ToString("F0").PadRight(4, pad);
+                    body += detail.Quantity.GetValueOrDefault().ToString("F0").PadRight(4, pad);
                 }
 
                 // A name containing '*' holds several language variants. Part 0 is chosen for the
                 // Spanish label and part 1 for the Catalan label; otherwise the whole name is
                 // kept.
-                if (xq.ProductName.Contains('*'))
+                if (detail.ProductName.Contains('*'))
                 {
                     if (GetConfigBool(EnumsRes.ConfigKey.SpanishLabel))
                     {
-                        xq.ProductName =GetNamePart(xq.ProductName, 0);
+                        detail.ProductName =GetNamePart(detail.ProductName, 0);
                     }
                     else if(GetConfigBool(EnumsRes.ConfigKey.CatalanLabel))
                     {
-                        xq.ProductName = GetNamePart(xq.ProductName, 1);
+                        detail.ProductName = GetNamePart(detail.ProductName, 1);
                     }
                 }
-                xq.ProductName = GetSubStringList(xq.ProductName, nameWidth, ' ');
-                body += xq.ProductName;
-                body += xq.UnitPrice.ToString("N2").PadLeft(6, pad);
-                body += xq.Total.ToString("N2").PadLeft(6, pad);
+                detail.ProductName = GetSubStringList(detail.ProductName, nameWidth, ' ');
+                body += detail.ProductName;
+                body += detail.UnitPrice.ToString("N2").PadLeft(6, pad);
+                body += detail.Total.ToString("N2").PadLeft(6, pad);
                 //--内容数据   
                 body += Environment.NewLine;
                 if (!AppOrder && prntype != EnumsRes.PrintType.Reprint)
@@ -224,7 +224,7 @@ namespace DORVOLIO.Restaurant
                     {
                         // Sending to the kitchen changes the stock count of each product by its
                         // quantity. This runs once per line on every send.
-                        await 结账操作菜品数量(xq.ProductID, (int)xq.Quantity.GetValueOrDefault());
+                        await 结账操作菜品数量(detail.ProductID, (int)detail.Quantity.GetValueOrDefault());
                     }
                     //--取消后厨的相应显示
                     if (prntype != EnumsRes.PrintType.sendcook)
