@@ -127,7 +127,7 @@ namespace DORVOLIO.Restaurant
         /// <summary>
         /// 收银
         /// </summary>
-        public string AppPay(CustomerPayChange payChange, DORVOLIO.EnumsRes.PayModes Pay_mode = 0, Action actionReprint = null, Action<string> actionOrderIDStr = null, Action actionBackHome = null, Action<int> actionFinish = null, bool cmdsOnly = false) => AppPay(payChange.OrderID, payChange.Change, payChange.SubTotal, payChange.Cash, payChange.VISA, payChange.PayOthers, payChange.Vouchers, payChange.PrnTicket, Pay_mode, actionReprint, actionOrderIDStr, actionBackHome, actionFinish, cmdsOnly);
+        public string AppPay(CustomerPayChange payChange, DORVOLIO.EnumsRes.PayModes Pay_mode = DORVOLIO.EnumsRes.PayModes.默认, Action actionReprint = null, Action<string> actionOrderIDStr = null, Action actionBackHome = null, Action<int> actionFinish = null, bool cmdsOnly = false) => AppPay(payChange.OrderID, payChange.Change, payChange.SubTotal, payChange.Cash, payChange.VISA, payChange.PayOthers, payChange.Vouchers, payChange.PrnTicket, Pay_mode, actionReprint, actionOrderIDStr, actionBackHome, actionFinish, cmdsOnly);
         public string AppPay(
 int orderID, decimal change, decimal SubTotal,
 decimal Cash,
@@ -135,7 +135,7 @@ decimal VISA,
 decimal PayOthers,
 decimal Vouchers,
 bool PrnTicket,
-DORVOLIO.EnumsRes.PayModes Pay_mode = 0, Action actionReprint = null, Action<string> actionOrderIDStr = null, Action actionBackHome = null, Action<int> actionFinish = null, bool cmdsOnly = false)
+DORVOLIO.EnumsRes.PayModes Pay_mode = DORVOLIO.EnumsRes.PayModes.默认, Action actionReprint = null, Action<string> actionOrderIDStr = null, Action actionBackHome = null, Action<int> actionFinish = null, bool cmdsOnly = false)
         {
             try
             {
@@ -199,7 +199,7 @@ DORVOLIO.EnumsRes.PayModes Pay_mode = 0, Action actionReprint = null, Action<str
                             .ExecuteAffrows();
                         // The regular order's total is recomputed from the inserted lines.
                         OrderTotal(res.RealOrderID);
-                        Pay_mode = 0;
+                        Pay_mode = DORVOLIO.EnumsRes.PayModes.默认;
                         actionFinish?.Invoke(res.RealOrderID);
                         return msg;
                     }
