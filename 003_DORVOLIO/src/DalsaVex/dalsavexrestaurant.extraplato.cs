@@ -17,108 +17,108 @@ namespace DalsaVex
 		/// the same value again never sends a notification.
 		/// </summary>
 		[JsonProperty] public int Cantidad {
-			get{ return this.dj; }
-			set{ if (this.dj != value){ this.dj = value; this.OnPropertyChanged("Cantidad");}}}
+			get{ return this.cantidad; }
+			set{ if (this.cantidad != value){ this.cantidad = value; this.OnPropertyChanged("Cantidad");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private int dj = 0;
+        		private int cantidad = 0;
 
 		/// <summary>
 		/// Strings are compared ordinally, so a change in letter case alone still counts as a
 		/// change and is notified.
 		/// </summary>
 		[JsonProperty,Column(StringLength = 8, IsNullable = false)] public string Codigo {
-			get{ return this.dk; }
-			set{ if (!string.Equals(this.dk, value, StringComparison.Ordinal)){ this.dk = value; this.OnPropertyChanged("Codigo");}}}
+			get{ return this.codigo; }
+			set{ if (!string.Equals(this.codigo, value, StringComparison.Ordinal)){ this.codigo = value; this.OnPropertyChanged("Codigo");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private string dk;
+        		private string codigo;
 
 		[JsonProperty,Column(IsNullable = false)] public string Comentario {
-			get{ return this.dl; }
-			set{ if (!string.Equals(this.dl, value, StringComparison.Ordinal)){ this.dl = value; this.OnPropertyChanged("Comentario");}}}
+			get{ return this.comentario; }
+			set{ if (!string.Equals(this.comentario, value, StringComparison.Ordinal)){ this.comentario = value; this.OnPropertyChanged("Comentario");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private string dl;
+        		private string comentario;
 
 		/// <summary>
 		/// Stored as float(5,2), so the database keeps at most 5 digits with 2 decimals; a value
 		/// such as 12.345 is rounded to 12.35 when saved.
 		/// </summary>
 		[JsonProperty,Column(DbType = "float(5,2)")] public float Descuento {
-			get{ return this.dm; }
-			set{ if (this.dm != value){ this.dm = value; this.OnPropertyChanged("Descuento");}}}
+			get{ return this.descuento; }
+			set{ if (this.descuento != value){ this.descuento = value; this.OnPropertyChanged("Descuento");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private float dm = 0;
+        		private float descuento = 0;
 
 		[JsonProperty] public uint ExtraNo {
-			get{ return this.dn; }
-			set{ if (this.dn != value){ this.dn = value; this.OnPropertyChanged("ExtraNo");}}}
+			get{ return this.extraNo; }
+			set{ if (this.extraNo != value){ this.extraNo = value; this.OnPropertyChanged("ExtraNo");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private uint dn = 0;
+        		private uint extraNo = 0;
 
 		/// <summary>
 		/// 附属餐品的IVA。
 		/// </summary>
 		[JsonProperty,Column(DbType = "float(5,2)")] public float IVA {
-			get{ return this.dp; }
-			set{ if (this.dp != value){ this.dp = value; this.OnPropertyChanged("IVA");}}}
+			get{ return this.iVA; }
+			set{ if (this.iVA != value){ this.iVA = value; this.OnPropertyChanged("IVA");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private float dp = 0;
+        		private float iVA = 0;
 
 		[JsonProperty,Column(StringLength = 8, IsNullable = false)] public string MenuID {
-			get{ return this.dq; }
-			set{ if (!string.Equals(this.dq, value, StringComparison.Ordinal)){ this.dq = value; this.OnPropertyChanged("MenuID");}}}
+			get{ return this.menuID; }
+			set{ if (!string.Equals(this.menuID, value, StringComparison.Ordinal)){ this.menuID = value; this.OnPropertyChanged("MenuID");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private string dq;
+        		private string menuID;
 
 		/// <summary>
 		/// 附属餐品名称（中文）
 		/// </summary>
 		[JsonProperty,Column(StringLength = 80, IsNullable = false)] public string NombreCN {
-			get{ return this.dr; }
-			set{ if (!string.Equals(this.dr, value, StringComparison.Ordinal)){ this.dr = value; this.OnPropertyChanged("NombreCN");}}}
+			get{ return this.nombreCN; }
+			set{ if (!string.Equals(this.nombreCN, value, StringComparison.Ordinal)){ this.nombreCN = value; this.OnPropertyChanged("NombreCN");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private string dr;
+        		private string nombreCN;
 
 		/// <summary>
 		/// 附属餐品名称（西班牙语）
 		/// </summary>
 		[JsonProperty,Column(StringLength = 80, IsNullable = false)] public string NombreES {
-			get{ return this.ds; }
-			set{ if (!string.Equals(this.ds, value, StringComparison.Ordinal)){ this.ds = value; this.OnPropertyChanged("NombreES");}}}
+			get{ return this.nombreES; }
+			set{ if (!string.Equals(this.nombreES, value, StringComparison.Ordinal)){ this.nombreES = value; this.OnPropertyChanged("NombreES");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private string ds;
+        		private string nombreES;
 
 		[JsonProperty] public uint OrdenNo {
-			get{ return this.dt; }
-			set{ if (this.dt != value){ this.dt = value; this.OnPropertyChanged("OrdenNo");}}}
+			get{ return this.ordenNo; }
+			set{ if (this.ordenNo != value){ this.ordenNo = value; this.OnPropertyChanged("OrdenNo");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private uint dt = 0;
+        		private uint ordenNo = 0;
 
 		/// <summary>
 		/// A short, so values above 32767 cannot be held here.
 		/// </summary>
 		[JsonProperty] public short PlatoOrden {
-			get{ return this.du; }
-			set{ if (this.du != value){ this.du = value; this.OnPropertyChanged("PlatoOrden");}}}
+			get{ return this.platoOrden; }
+			set{ if (this.platoOrden != value){ this.platoOrden = value; this.OnPropertyChanged("PlatoOrden");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private short du = 0;
+        		private short platoOrden = 0;
 
 		/// <summary>
 		/// 附属餐品价格
 		/// </summary>
 		[JsonProperty,Column(DbType = "decimal(13,4)")] public decimal Precio {
-			get{ return this.dv; }
-			set{ if (!decimal.Equals(this.dv, value)){ this.dv = value; this.OnPropertyChanged("Precio");}}}
+			get{ return this.precio; }
+			set{ if (!decimal.Equals(this.precio, value)){ this.precio = value; this.OnPropertyChanged("Precio");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private decimal dv = 0.0000m;
+        		private decimal precio = 0.0000m;
 
 		/// <summary>
 		/// A tinyint(1) flag held as sbyte, where 0 is the default; it is not a bool, so any value
 		/// from -128 to 127 can be set.
 		/// </summary>
 		[JsonProperty,Column(DbType = "tinyint(1)")] public sbyte SerRegalo {
-			get{ return this.dw; }
-			set{ if (this.dw != value){ this.dw = value; this.OnPropertyChanged("SerRegalo");}}}
+			get{ return this.serRegalo; }
+			set{ if (this.serRegalo != value){ this.serRegalo = value; this.OnPropertyChanged("SerRegalo");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private sbyte dw = 0;
+        		private sbyte serRegalo = 0;
 	}
 }

@@ -12,240 +12,240 @@ namespace DalsaVex
 		/// FacturaNo is the primary key, so two invoices cannot share the same number.
 		/// </summary>
 		[JsonProperty,Column(IsPrimary = true)] public uint FacturaNo {
-			get{ return this.dx; }
-			set{ if (this.dx != value){ this.dx = value; this.OnPropertyChanged("FacturaNo");}}}
+			get{ return this.facturaNo; }
+			set{ if (this.facturaNo != value){ this.facturaNo = value; this.OnPropertyChanged("FacturaNo");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private uint dx = 0;
+        		private uint facturaNo = 0;
 
 		/// <summary>
 		/// Anulado is a tinyint(1) flag held as sbyte and starts at 0.
 		/// </summary>
 		[JsonProperty,Column(DbType = "tinyint(1)")] public sbyte Anulado {
-			get{ return this.dy; }
-			set{ if (this.dy != value){ this.dy = value; this.OnPropertyChanged("Anulado");}}}
+			get{ return this.anulado; }
+			set{ if (this.anulado != value){ this.anulado = value; this.OnPropertyChanged("Anulado");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private sbyte dy = 0;
+        		private sbyte anulado = 0;
 
 		/// <summary>
 		/// 支票金额
 		/// </summary>
 		[JsonProperty,Column(DbType = "decimal(15,4)")] public decimal Cheque {
-			get{ return this.dz; }
-			set{ if (!decimal.Equals(this.dz, value)){ this.dz = value; this.OnPropertyChanged("Cheque");}}}
+			get{ return this.cheque; }
+			set{ if (!decimal.Equals(this.cheque, value)){ this.cheque = value; this.OnPropertyChanged("Cheque");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private decimal dz = 0.0000m;
+        		private decimal cheque = 0.0000m;
 
 		/// <summary>
 		/// 客户的ID编号。
 		/// </summary>
 		[JsonProperty] public uint ClienteID {
-			get{ return this.ea; }
-			set{ if (this.ea != value){ this.ea = value; this.OnPropertyChanged("ClienteID");}}}
+			get{ return this.clienteID; }
+			set{ if (this.clienteID != value){ this.clienteID = value; this.OnPropertyChanged("ClienteID");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private uint ea = 0;
+        		private uint clienteID = 0;
 
 		/// <summary>
 		/// 收款时间。
 		/// </summary>
 		[JsonProperty,Column(DbType = "datetime", InsertValueSql = "'0000-00-00 00:00:00'")] public DateTime CobrarTiempo {
-			get{ return this.eb; }
-			set{ if (!DateTime.Equals(this.eb, value)){ this.eb = value; this.OnPropertyChanged("CobrarTiempo");}}}
+			get{ return this.cobrarTiempo; }
+			set{ if (!DateTime.Equals(this.cobrarTiempo, value)){ this.cobrarTiempo = value; this.OnPropertyChanged("CobrarTiempo");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private DateTime eb;
+        		private DateTime cobrarTiempo;
 
 		/// <summary>
 		/// CobrarTipo is a tinyint(4) held as sbyte, so only -128 to 127 fit.
 		/// </summary>
 		[JsonProperty,Column(DbType = "tinyint(4)")] public sbyte CobrarTipo {
-			get{ return this.ec; }
-			set{ if (this.ec != value){ this.ec = value; this.OnPropertyChanged("CobrarTipo");}}}
+			get{ return this.cobrarTipo; }
+			set{ if (this.cobrarTipo != value){ this.cobrarTipo = value; this.OnPropertyChanged("CobrarTipo");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private sbyte ec = 0;
+        		private sbyte cobrarTipo = 0;
 
 		[JsonProperty] public short Comensales {
-			get{ return this.ed; }
-			set{ if (this.ed != value){ this.ed = value; this.OnPropertyChanged("Comensales");}}}
+			get{ return this.comensales; }
+			set{ if (this.comensales != value){ this.comensales = value; this.OnPropertyChanged("Comensales");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private short ed = 0;
+        		private short comensales = 0;
 
 		/// <summary>
 		/// 发票折扣%
 		/// </summary>
 		[JsonProperty,Column(DbType = "float(5,2)")] public float Descuento {
-			get{ return this.ee; }
-			set{ if (this.ee != value){ this.ee = value; this.OnPropertyChanged("Descuento");}}}
+			get{ return this.descuento; }
+			set{ if (this.descuento != value){ this.descuento = value; this.OnPropertyChanged("Descuento");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private float ee = 0;
+        		private float descuento = 0;
 
 		/// <summary>
 		/// 折扣金额。
 		/// </summary>
 		[JsonProperty,Column(DbType = "decimal(15,4)")] public decimal DescuentoDirecto {
-			get{ return this.ef; }
-			set{ if (!decimal.Equals(this.ef, value)){ this.ef = value; this.OnPropertyChanged("DescuentoDirecto");}}}
+			get{ return this.descuentoDirecto; }
+			set{ if (!decimal.Equals(this.descuentoDirecto, value)){ this.descuentoDirecto = value; this.OnPropertyChanged("DescuentoDirecto");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private decimal ef = 0.0000m;
+        		private decimal descuentoDirecto = 0.0000m;
 
 		/// <summary>
 		/// 现金金额
 		/// </summary>
 		[JsonProperty,Column(DbType = "decimal(15,4)")] public decimal Efectivo {
-			get{ return this.eg; }
-			set{ if (!decimal.Equals(this.eg, value)){ this.eg = value; this.OnPropertyChanged("Efectivo");}}}
+			get{ return this.efectivo; }
+			set{ if (!decimal.Equals(this.efectivo, value)){ this.efectivo = value; this.OnPropertyChanged("Efectivo");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private decimal eg = 0.0000m;
+        		private decimal efectivo = 0.0000m;
 
 		[JsonProperty] public short EmpleadoID {
-			get{ return this.eh; }
-			set{ if (this.eh != value){ this.eh = value; this.OnPropertyChanged("EmpleadoID");}}}
+			get{ return this.empleadoID; }
+			set{ if (this.empleadoID != value){ this.empleadoID = value; this.OnPropertyChanged("EmpleadoID");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private short eh = 0;
+        		private short empleadoID = 0;
 
 		/// <summary>
 		/// 发票开始日期
 		/// </summary>
 		[JsonProperty,Column(DbType = "date", InsertValueSql = "0000-00-00")] public DateTime Fecha {
-			get{ return this.ei; }
-			set{ if (!DateTime.Equals(this.ei, value)){ this.ei = value; this.OnPropertyChanged("Fecha");}}}
+			get{ return this.fecha; }
+			set{ if (!DateTime.Equals(this.fecha, value)){ this.fecha = value; this.OnPropertyChanged("Fecha");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private DateTime ei;
+        		private DateTime fecha;
 
 		/// <summary>
 		/// 发票开始时间
 		/// </summary>
 		[JsonProperty,Column(DbType = "datetime", InsertValueSql = "'0000-00-00 00:00:00'")] public DateTime FechaEntrada {
-			get{ return this.ej; }
-			set{ if (!DateTime.Equals(this.ej, value)){ this.ej = value; this.OnPropertyChanged("FechaEntrada");}}}
+			get{ return this.fechaEntrada; }
+			set{ if (!DateTime.Equals(this.fechaEntrada, value)){ this.fechaEntrada = value; this.OnPropertyChanged("FechaEntrada");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private DateTime ej;
+        		private DateTime fechaEntrada;
 
 		/// <summary>
 		/// 发票哈希
 		/// </summary>
 		[JsonProperty,Column(IsNullable = false)] public string Hash {
-			get{ return this.ek; }
-			set{ if (!string.Equals(this.ek, value, StringComparison.Ordinal)){ this.ek = value; this.OnPropertyChanged("Hash");}}}
+			get{ return this.hash; }
+			set{ if (!string.Equals(this.hash, value, StringComparison.Ordinal)){ this.hash = value; this.OnPropertyChanged("Hash");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private string ek;
+        		private string hash;
 
 		/// <summary>
 		/// 此发票最后一次打印的时间。
 		/// </summary>
 		[JsonProperty,Column(DbType = "datetime", InsertValueSql = "'0000-00-00 00:00:00'")] public DateTime ImprimirTiempo {
-			get{ return this.el; }
-			set{ if (!DateTime.Equals(this.el, value)){ this.el = value; this.OnPropertyChanged("ImprimirTiempo");}}}
+			get{ return this.imprimirTiempo; }
+			set{ if (!DateTime.Equals(this.imprimirTiempo, value)){ this.imprimirTiempo = value; this.OnPropertyChanged("ImprimirTiempo");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private DateTime el;
+        		private DateTime imprimirTiempo;
 
 		[JsonProperty] public uint LiquidacionNo {
-			get{ return this.em; }
-			set{ if (this.em != value){ this.em = value; this.OnPropertyChanged("LiquidacionNo");}}}
+			get{ return this.liquidacionNo; }
+			set{ if (this.liquidacionNo != value){ this.liquidacionNo = value; this.OnPropertyChanged("LiquidacionNo");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private uint em = 0;
+        		private uint liquidacionNo = 0;
 
 		/// <summary>
 		/// 发票桌号编号
 		/// </summary>
 		[JsonProperty] public int MesaNo {
-			get{ return this.en; }
-			set{ if (this.en != value){ this.en = value; this.OnPropertyChanged("MesaNo");}}}
+			get{ return this.mesaNo; }
+			set{ if (this.mesaNo != value){ this.mesaNo = value; this.OnPropertyChanged("MesaNo");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private int en = 0;
+        		private int mesaNo = 0;
 
 		/// <summary>
 		/// 操作员是谁。
 		/// </summary>
 		[JsonProperty,Column(StringLength = 40, IsNullable = false)] public string Modificador {
-			get{ return this.eo; }
-			set{ if (!string.Equals(this.eo, value, StringComparison.Ordinal)){ this.eo = value; this.OnPropertyChanged("Modificador");}}}
+			get{ return this.modificador; }
+			set{ if (!string.Equals(this.modificador, value, StringComparison.Ordinal)){ this.modificador = value; this.OnPropertyChanged("Modificador");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private string eo;
+        		private string modificador;
 
 		/// <summary>
 		/// StringLength -1 maps to a column with no length limit, and unlike the other strings this
 		/// one may be null.
 		/// </summary>
 		[JsonProperty,Column(StringLength = -1)] public string Observacion {
-			get{ return this.ep; }
-			set{ if (!string.Equals(this.ep, value, StringComparison.Ordinal)){ this.ep = value; this.OnPropertyChanged("Observacion");}}}
+			get{ return this.observacion; }
+			set{ if (!string.Equals(this.observacion, value, StringComparison.Ordinal)){ this.observacion = value; this.OnPropertyChanged("Observacion");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private string ep;
+        		private string observacion;
 
 		[JsonProperty,Column(StringLength = 16, IsNullable = false)] public string OrdenadorNombre {
-			get{ return this.eq; }
-			set{ if (!string.Equals(this.eq, value, StringComparison.Ordinal)){ this.eq = value; this.OnPropertyChanged("OrdenadorNombre");}}}
+			get{ return this.ordenadorNombre; }
+			set{ if (!string.Equals(this.ordenadorNombre, value, StringComparison.Ordinal)){ this.ordenadorNombre = value; this.OnPropertyChanged("OrdenadorNombre");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private string eq;
+        		private string ordenadorNombre;
 
 		/// <summary>
 		/// 其他。
 		/// </summary>
 		[JsonProperty,Column(DbType = "decimal(15,4)")] public decimal Otro {
-			get{ return this.er; }
-			set{ if (!decimal.Equals(this.er, value)){ this.er = value; this.OnPropertyChanged("Otro");}}}
+			get{ return this.otro; }
+			set{ if (!decimal.Equals(this.otro, value)){ this.otro = value; this.OnPropertyChanged("Otro");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private decimal er = 0.0000m;
+        		private decimal otro = 0.0000m;
 
 		/// <summary>
 		/// PrecioIncluidoIVA alone starts at -1 instead of 0, so a new invoice can be told apart
 		/// from one explicitly set to 0.
 		/// </summary>
 		[JsonProperty,Column(DbType = "tinyint(1)")] public sbyte PrecioIncluidoIVA {
-			get{ return this.es; }
-			set{ if (this.es != value){ this.es = value; this.OnPropertyChanged("PrecioIncluidoIVA");}}}
+			get{ return this.precioIncluidoIVA; }
+			set{ if (this.precioIncluidoIVA != value){ this.precioIncluidoIVA = value; this.OnPropertyChanged("PrecioIncluidoIVA");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private sbyte es = -1;
+        		private sbyte precioIncluidoIVA = -1;
 
 		/// <summary>
 		/// 价格编码
 		/// 此发票中，使用的价格编码.
 		/// </summary>
 		[JsonProperty] public ushort PrecioUsado {
-			get{ return this.et; }
-			set{ if (this.et != value){ this.et = value; this.OnPropertyChanged("PrecioUsado");}}}
+			get{ return this.precioUsado; }
+			set{ if (this.precioUsado != value){ this.precioUsado = value; this.OnPropertyChanged("PrecioUsado");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private ushort et = 0;
+        		private ushort precioUsado = 0;
 
 		/// <summary>
 		/// 包厢编号
 		/// </summary>
 		[JsonProperty] public int SalonID {
-			get{ return this.eu; }
-			set{ if (this.eu != value){ this.eu = value; this.OnPropertyChanged("SalonID");}}}
+			get{ return this.salonID; }
+			set{ if (this.salonID != value){ this.salonID = value; this.OnPropertyChanged("SalonID");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private int eu = 0;
+        		private int salonID = 0;
 
 		/// <summary>
 		/// 加价%
 		/// </summary>
 		[JsonProperty,Column(DbType = "float(5,2)")] public float Suplemento {
-			get{ return this.ev; }
-			set{ if (this.ev != value){ this.ev = value; this.OnPropertyChanged("Suplemento");}}}
+			get{ return this.suplemento; }
+			set{ if (this.suplemento != value){ this.suplemento = value; this.OnPropertyChanged("Suplemento");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private float ev = 0;
+        		private float suplemento = 0;
 
 		/// <summary>
 		/// 信用卡金额
 		/// </summary>
 		[JsonProperty,Column(DbType = "decimal(15,4)")] public decimal Tarjeta {
-			get{ return this.ew; }
-			set{ if (!decimal.Equals(this.ew, value)){ this.ew = value; this.OnPropertyChanged("Tarjeta");}}}
+			get{ return this.tarjeta; }
+			set{ if (!decimal.Equals(this.tarjeta, value)){ this.tarjeta = value; this.OnPropertyChanged("Tarjeta");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private decimal ew = 0.0000m;
+        		private decimal tarjeta = 0.0000m;
 
 		[JsonProperty] public uint TicketNo {
-			get{ return this.ex; }
-			set{ if (this.ex != value){ this.ex = value; this.OnPropertyChanged("TicketNo");}}}
+			get{ return this.ticketNo; }
+			set{ if (this.ticketNo != value){ this.ticketNo = value; this.OnPropertyChanged("TicketNo");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private uint ex = 0;
+        		private uint ticketNo = 0;
 
 		/// <summary>
 		/// 发票总额
 		/// </summary>
 		[JsonProperty,Column(DbType = "decimal(15,4)")] public decimal Total {
-			get{ return this.ey; }
-			set{ if (!decimal.Equals(this.ey, value)){ this.ey = value; this.OnPropertyChanged("Total");}}}
+			get{ return this.total; }
+			set{ if (!decimal.Equals(this.total, value)){ this.total = value; this.OnPropertyChanged("Total");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private decimal ey = 0.0000m;
+        		private decimal total = 0.0000m;
 	}
 }

@@ -16,15 +16,15 @@ namespace DalsaVex
 		/// on save.
 		/// </summary>
 		[JsonProperty,Column(DbType = "date", IsPrimary = true)] public DateTime Fecha {
-			get{ return this.ez; }
-			set{ if (!DateTime.Equals(this.ez, value)){ this.ez = value; this.OnPropertyChanged("Fecha");}}}
+			get{ return this.fecha; }
+			set{ if (!DateTime.Equals(this.fecha, value)){ this.fecha = value; this.OnPropertyChanged("Fecha");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private DateTime ez;
+        		private DateTime fecha;
 
 		[JsonProperty] public uint FacturaDiarioListaNo {
-			get{ return this.fa; }
-			set{ if (this.fa != value){ this.fa = value; this.OnPropertyChanged("FacturaDiarioListaNo");}}}
+			get{ return this.facturaDiarioListaNo; }
+			set{ if (this.facturaDiarioListaNo != value){ this.facturaDiarioListaNo = value; this.OnPropertyChanged("FacturaDiarioListaNo");}}}
 			[DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        		private uint fa = 0;
+        		private uint facturaDiarioListaNo = 0;
 	}
 }
