@@ -23,75 +23,75 @@ namespace DORVOLIO.Models
 
 
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private int rp;
+        private int oid;
 
         public int OID
         {
-            get => rp;
+            get => oid;
             set
             {
                 CustomerPayJson a = this;
-                if (rp == value) return;
+                if (oid == value) return;
 
-                rp = value;
+                oid = value;
                 a.OnPropertyChanged("OID");
             }
         }
 
 
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private string rq;
+        private string payMode;
 
         public string PayMode
         {
-            get => rq;
+            get => payMode;
             set
             {
                 CustomerPayJson a = this;
                 // Ordinal comparison means a change in letter case counts as a change and raises
                 // the event.
-                if (string.Equals(rq, value, System.StringComparison.Ordinal)) return;
+                if (string.Equals(payMode, value, System.StringComparison.Ordinal)) return;
 
-                rq = value;
+                payMode = value;
                 a.OnPropertyChanged("PayMode");
             }
         }
 
 
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private decimal rr;
+        private decimal amount;
 
         [DisplayName("总计")]
         public decimal Amount
         {
-            get => rr;
+            get => amount;
             set
             {
                 CustomerPayJson a = this;
                 // decimal.Equals compares by value, so 1.0 and 1.00 count as equal and raise no
                 // event.
-                if (decimal.Equals(rr, value)) return;
+                if (decimal.Equals(amount, value)) return;
 
-                rr = value;
+                amount = value;
                 a.OnPropertyChanged("Amount");
             }
         }
 
 
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private System.DateTime rs;
+        private System.DateTime orderDate;
 
         public System.DateTime OrderDate
         {
-            get => rs;
+            get => orderDate;
             set
             {
                 CustomerPayJson a = this;
                 // DateTime.Equals compares ticks only; a value differing just in Kind is treated
                 // as unchanged and is not stored.
-                if (System.DateTime.Equals(rs, value)) return;
+                if (System.DateTime.Equals(orderDate, value)) return;
 
-                rs = value;
+                orderDate = value;
                 a.OnPropertyChanged("OrderDate");
             }
         }
@@ -105,17 +105,17 @@ namespace DORVOLIO.Models
     public class CustomerPayChange : DataTableBase
     {
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private int rt;
+        private int orderID;
 
         public int OrderID
         {
-            get => rt;
+            get => orderID;
             set
             {
                 CustomerPayChange a = this;
-                if (rt == value) return;
+                if (orderID == value) return;
 
-                rt = value;
+                orderID = value;
                 a.OnPropertyChanged("OrderID");
             }
         }
@@ -125,36 +125,36 @@ namespace DORVOLIO.Models
         /// New entries start with the 现金 pay mode.
         /// </summary>
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private EnumsRes.PayMode ru = EnumsRes.PayMode.现金;
+        private EnumsRes.PayMode payMode = EnumsRes.PayMode.现金;
 
         [DisplayName("付款方式")]
         public EnumsRes.PayMode PayMode
         {
-            get => ru;
+            get => payMode;
             set
             {
                 CustomerPayChange a = this;
-                if (ru == value) return;
+                if (payMode == value) return;
 
-                ru = value;
+                payMode = value;
                 a.OnPropertyChanged("PayMode");
             }
         }
 
 
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private decimal rv;
+        private decimal subTotal;
 
         [DisplayName("总计")]
         public decimal SubTotal
         {
-            get => rv;
+            get => subTotal;
             set
             {
                 CustomerPayChange a = this;
-                if (decimal.Equals(rv, value)) return;
+                if (decimal.Equals(subTotal, value)) return;
 
-                rv = value;
+                subTotal = value;
                 a.OnPropertyChanged("SubTotal");
             }
         }
@@ -165,72 +165,72 @@ namespace DORVOLIO.Models
         /// the amounts are summed.
         /// </summary>
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private decimal rw = 0;
+        private decimal cash = 0;
 
         [DisplayName("现金")]
         public decimal Cash
         {
-            get => rw;
+            get => cash;
             set
             {
                 CustomerPayChange a = this;
-                if (decimal.Equals(rw, value)) return;
+                if (decimal.Equals(cash, value)) return;
 
-                rw = value;
+                cash = value;
                 a.OnPropertyChanged("Cash");
             }
         }
 
 
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private decimal rx = 0;
+        private decimal visa = 0;
 
         [DisplayName("刷卡")]
         public decimal VISA
         {
-            get => rx;
+            get => visa;
             set
             {
                 CustomerPayChange a = this;
-                if (decimal.Equals(rx, value)) return;
+                if (decimal.Equals(visa, value)) return;
 
-                rx = value;
+                visa = value;
                 a.OnPropertyChanged("VISA");
             }
         }
 
 
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private decimal ry = 0;
+        private decimal payOthers = 0;
 
         [DisplayName("其他")]
         public decimal PayOthers
         {
-            get => ry;
+            get => payOthers;
             set
             {
                 CustomerPayChange a = this;
-                if (decimal.Equals(ry, value)) return;
+                if (decimal.Equals(payOthers, value)) return;
 
-                ry = value;
+                payOthers = value;
                 a.OnPropertyChanged("PayOthers");
             }
         }
 
 
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private decimal rz = 0;
+        private decimal vouchers = 0;
 
         [DisplayName("饭票")]
         public decimal Vouchers
         {
-            get => rz;
+            get => vouchers;
             set
             {
                 CustomerPayChange a = this;
-                if (decimal.Equals(rz, value)) return;
+                if (decimal.Equals(vouchers, value)) return;
 
-                rz = value;
+                vouchers = value;
                 a.OnPropertyChanged("Vouchers");
             }
         }
@@ -240,54 +240,54 @@ namespace DORVOLIO.Models
         /// SubTotal or the tenders.
         /// </summary>
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private decimal sa = 0;
+        private decimal needPay = 0;
 
         [DisplayName("应收")]
         public decimal NeedPay
         {
-            get => sa;
+            get => needPay;
             set
             {
                 CustomerPayChange a = this;
-                if (decimal.Equals(sa, value)) return;
+                if (decimal.Equals(needPay, value)) return;
 
-                sa = value;
+                needPay = value;
                 a.OnPropertyChanged("NeedPay");
             }
         }
 
 
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private decimal sb = 0;
+        private decimal change = 0;
 
         [DisplayName("找零")]
         public decimal Change
         {
-            get => sb;
+            get => change;
             set
             {
                 CustomerPayChange a = this;
-                if (decimal.Equals(sb, value)) return;
+                if (decimal.Equals(change, value)) return;
 
-                sb = value;
+                change = value;
                 a.OnPropertyChanged("Change");
             }
         }
 
 
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private bool sc;
+        private bool prnTicket;
 
         [DisplayName("打印")]
         public bool PrnTicket
         {
-            get => sc;
+            get => prnTicket;
             set
             {
                 CustomerPayChange a = this;
-                if (sc == value) return;
+                if (prnTicket == value) return;
 
-                sc = value;
+                prnTicket = value;
                 a.OnPropertyChanged("PrnTicket");
             }
         }

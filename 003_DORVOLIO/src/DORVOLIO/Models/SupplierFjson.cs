@@ -17,7 +17,7 @@ namespace DORVOLIO.Models
     public class SupplierFjson : DataTableBase
     {
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private string sd;
+        private string sales_profit_rate;
 
         [JsonProperty]
         [DisplayName("销售利润率公式")]
@@ -25,21 +25,21 @@ namespace DORVOLIO.Models
         {
             get
             {
-                return sd;
+                return sales_profit_rate;
             }
             set
             {
                 SupplierFjson a = this;
-                if (string.Equals(sd, value, System.StringComparison.Ordinal)) return;
+                if (string.Equals(sales_profit_rate, value, System.StringComparison.Ordinal)) return;
 
-                sd = value;
+                sales_profit_rate = value;
                 a.OnPropertyChanged("Sales_profit_rate");
             }
         }
         
         
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private string se;
+        private string _username;
 
         [JsonProperty]
         [DisplayName("用户名")]
@@ -47,20 +47,20 @@ namespace DORVOLIO.Models
         {
             get
             {
-                return se;
+                return _username;
             }
             set
             {
                 SupplierFjson a = this;
-                if (string.Equals(se, value, System.StringComparison.Ordinal)) return;
+                if (string.Equals(_username, value, System.StringComparison.Ordinal)) return;
 
-                se = value;
+                _username = value;
                 a.OnPropertyChanged("username");
             }
         }
 
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private string sf;
+        private string _pw;
 
         /// <summary>
         /// Stored and serialized as plain text like the other fields; ToString output includes it.
@@ -71,14 +71,14 @@ namespace DORVOLIO.Models
         {
             get
             {
-                return sf;
+                return _pw;
             }
             set
             {
                 SupplierFjson a = this;
-                if (string.Equals(sf, value, System.StringComparison.Ordinal)) return;
+                if (string.Equals(_pw, value, System.StringComparison.Ordinal)) return;
 
-                sf = value;
+                _pw = value;
                 a.OnPropertyChanged("pw");
             }
         }
@@ -87,7 +87,7 @@ namespace DORVOLIO.Models
         /// New suppliers start as 启用件.
         /// </summary>
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private suptype功能代码 sg = suptype功能代码.启用件;
+        private suptype功能代码 _suptype = suptype功能代码.启用件;
 
         /// <summary>
         /// MapType int makes FreeSql store the enum as its integer value, so renaming members keeps
@@ -100,14 +100,14 @@ namespace DORVOLIO.Models
         {
             get
             {
-                return sg;
+                return _suptype;
             }
             set
             {
                 SupplierFjson a = this;
-                if (sg == value) return;
+                if (_suptype == value) return;
 
-                sg = value;
+                _suptype = value;
                 a.OnPropertyChanged("suptype");
             }
         }
@@ -116,7 +116,7 @@ namespace DORVOLIO.Models
         /// The nullable ints default to 0, not null; null is kept only when assigned explicitly.
         /// </summary>
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private int? sh = 0;
+        private int? _suptypeVIP = 0;
 
 
         [JsonProperty]
@@ -125,20 +125,20 @@ namespace DORVOLIO.Models
         {
             get
             {
-                return sh;
+                return _suptypeVIP;
             }
             set
             {
                 SupplierFjson a = this;
-                if (sh == value) return;
+                if (_suptypeVIP == value) return;
 
-                sh = value;
+                _suptypeVIP = value;
                 a.OnPropertyChanged("suptypeVIP");
             }
         }
 
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private int? si = 0;
+        private int? _supCostType = 0;
 
         [JsonProperty]
         [DisplayName("费用方式")]
@@ -146,20 +146,20 @@ namespace DORVOLIO.Models
         {
             get
             {
-                return si;
+                return _supCostType;
             }
             set
             {
                 SupplierFjson a = this;
-                if (si == value) return;
+                if (_supCostType == value) return;
 
-                si = value;
+                _supCostType = value;
                 a.OnPropertyChanged("supCostType");
             }
         }
 
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private int? sj = 0;
+        private int? _supPickUpType = 0;
 
         [JsonProperty]
         [DisplayName("拣货方式")]
@@ -167,14 +167,14 @@ namespace DORVOLIO.Models
         {
             get
             {
-                return sj;
+                return _supPickUpType;
             }
             set
             {
                 SupplierFjson a = this;
-                if (sj == value) return;
+                if (_supPickUpType == value) return;
 
-                sj = value;
+                _supPickUpType = value;
                 a.OnPropertyChanged("supPickUpType");
             }
         }
@@ -183,7 +183,7 @@ namespace DORVOLIO.Models
         /// Defaults to 100 rather than 0, so a supplier with no setting keeps a nonzero rate.
         /// </summary>
         [DebuggerBrowsable(DebuggerBrowsableState.Never)]
-        private double? sk = 100;
+        private double? _supCostRate = 100;
 
 
         [JsonProperty]
@@ -192,16 +192,16 @@ namespace DORVOLIO.Models
         {
             get
             {
-                return sk;
+                return _supCostRate;
             }
             set
             {
                 SupplierFjson a = this;
                 // Comparison of double? uses exact equality; null equals null, and null versus any
                 // number counts as a change.
-                if (sk == value) return;
+                if (_supCostRate == value) return;
 
-                sk = value;
+                _supCostRate = value;
                 a.OnPropertyChanged("supCostRate");
             }
         }

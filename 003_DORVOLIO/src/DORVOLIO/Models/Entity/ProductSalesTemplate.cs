@@ -19,29 +19,29 @@ namespace DORVOLIO.Models.Entity
         /// Every setter in these models returns early when the value is unchanged, so bound views
         /// are only notified on a real change.
         /// </summary>
-        int aqf;
+        int id;
         /// <summary>
         /// ID
         /// </summary>
         [Column(IsIdentity = true, IsPrimary = true)]
-        public int ID { get => aqf; set { if (aqf == value) return; aqf = value; OnPropertyChanged(nameof(ID)); } }
-        int aqg;
+        public int ID { get => id; set { if (id == value) return; id = value; OnPropertyChanged(nameof(ID)); } }
+        int productID;
         /// <summary>
         /// 商品
         /// </summary>
-        public int ProductID { get => aqg; set { if (aqg == value) return; aqg = value; OnPropertyChanged(nameof(ProductID)); } }
+        public int ProductID { get => productID; set { if (productID == value) return; productID = value; OnPropertyChanged(nameof(ProductID)); } }
 
         /// <summary>
         /// Loaded by FreeSql through ProductID; Equals on the reference means assigning the same
         /// instance raises no notification.
         /// </summary>
-        Products aqh;
+        Products products;
         /// <summary>
         /// 商品
         /// </summary>
         [JsonProperty]
         [Navigate(nameof(ProductID))]
-        public virtual Products Products { get => aqh; set { if (Equals(aqh, value)) return; aqh = value; OnPropertyChanged(nameof(Products)); } }
+        public virtual Products Products { get => products; set { if (Equals(products, value)) return; products = value; OnPropertyChanged(nameof(Products)); } }
     }
 
     /// <summary>
@@ -53,11 +53,11 @@ namespace DORVOLIO.Models.Entity
         /// Links a template row to ProductGroup; ProductGroup.Details navigates on this column, so
         /// the value must match the owning group's ID.
         /// </summary>
-        int aqi;
+        int groupID;
         /// <summary>
         /// 组ID
         /// </summary>
-        public int GroupID { get => aqi; set { if (aqi == value) return; aqi = value; OnPropertyChanged(nameof(GroupID)); } }
+        public int GroupID { get => groupID; set { if (groupID == value) return; groupID = value; OnPropertyChanged(nameof(GroupID)); } }
     }
 
     /// <summary>
@@ -69,31 +69,31 @@ namespace DORVOLIO.Models.Entity
         /// A named group holding product date or price templates; Details are the rows whose
         /// GroupID equals this ID.
         /// </summary>
-        int aqj;
+        int id;
         /// <summary>
         /// ID
         /// </summary>
         [Column(IsIdentity = true, IsPrimary = true)]
-        public int ID { get => aqj; set { if (aqj == value) return; aqj = value; OnPropertyChanged(nameof(ID)); } }
+        public int ID { get => id; set { if (id == value) return; id = value; OnPropertyChanged(nameof(ID)); } }
 
-        string aqk;
+        string groupName;
         /// <summary>
         /// 组名
         /// </summary>
         [DisplayName("组名")]
-        public string GroupName { get => aqk; set { if (aqk == value) return; aqk = value; OnPropertyChanged(nameof(GroupName)); } }
+        public string GroupName { get => groupName; set { if (groupName == value) return; groupName = value; OnPropertyChanged(nameof(GroupName)); } }
 
         /// <summary>
         /// Replacing the list raises a change, but adding or removing items in the same list does
         /// not, since List is not an observable collection.
         /// </summary>
-        List<ProductGroupDetails> aql;
+        List<ProductGroupDetails> details;
         /// <summary>
         /// 商品日期组集合
         /// </summary>
         [JsonProperty]
         [Navigate(nameof(ProductGroupDetails.GroupID))]
-        public virtual List<ProductGroupDetails> Details { get => aql; set { if (Equals(aql, value)) return; aql = value; OnPropertyChanged(nameof(Details)); } }
+        public virtual List<ProductGroupDetails> Details { get => details; set { if (Equals(details, value)) return; details = value; OnPropertyChanged(nameof(Details)); } }
     }
 
     #endregion

@@ -16,29 +16,29 @@ namespace DORVOLIO.Models.Entity
     [JsonObject(MemberSerialization.OptIn)]
     public class ProductsDates : DataTableBase
     {
-        int aqq;
+        int id;
         /// <summary>
         /// ID
         /// </summary>
         [JsonProperty]
         [Column(IsIdentity = true)]
-        public int ID { get => aqq; set { if (aqq == value) return; aqq = value; OnPropertyChanged(nameof(ID)); } }
+        public int ID { get => id; set { if (id == value) return; id = value; OnPropertyChanged(nameof(ID)); } }
         /// <summary>
         /// Not serialized, so a row read back from JSON keeps GroupID at its default of 0 until set
         /// again.
         /// </summary>
-        int aqr;
+        int groupID;
         /// <summary>
         /// 商品日期组ID
         /// </summary>
-        public int GroupID { get => aqr; set { if (aqr == value) return; aqr = value; OnPropertyChanged(nameof(GroupID)); } }
+        public int GroupID { get => groupID; set { if (groupID == value) return; groupID = value; OnPropertyChanged(nameof(GroupID)); } }
 
-        int? aqs;
+        int? productID;
         /// <summary>
         /// 商品ID
         /// </summary>
         [JsonProperty]
-        public int? ProductID { get => aqs; set { if (aqs == value) return; aqs = value; OnPropertyChanged(nameof(ProductID)); } }
+        public int? ProductID { get => productID; set { if (productID == value) return; productID = value; OnPropertyChanged(nameof(ProductID)); } }
 
 
         /// <summary>
@@ -54,33 +54,33 @@ namespace DORVOLIO.Models.Entity
         /// Null means no date is recorded; the check against value compares nullable values, so
         /// null to null raises no change.
         /// </summary>
-        DateTime? aqt;
+        DateTime? date;
         /// <summary>
         /// 日期
         /// </summary>
         [JsonProperty]
         [DisplayName("日期")]
-        public DateTime? Date { get => aqt; set { if (aqt == value) return; aqt = value; OnPropertyChanged(nameof(Date)); } }
+        public DateTime? Date { get => date; set { if (date == value) return; date = value; OnPropertyChanged(nameof(Date)); } }
         /// <summary>
         /// New rows start as 过期日; Type stays nullable, so it can still be cleared to null.
         /// </summary>
-        商品日期类型? aqu = 商品日期类型.过期日;
+        商品日期类型? type = 商品日期类型.过期日;
         /// <summary>
         /// 类型
         /// </summary>
         [JsonProperty]
         [DisplayName("类型")]
-        public 商品日期类型? Type { get => aqu; set { if (aqu == value) return; aqu = value; OnPropertyChanged(nameof(Type)); } }
+        public 商品日期类型? Type { get => type; set { if (type == value) return; type = value; OnPropertyChanged(nameof(Type)); } }
         /// <summary>
         /// Free text shown in the operation column; nothing here fills it in.
         /// </summary>
-        string aqv;
+        string lastOperation;
         /// <summary>
         /// 最后操作
         /// </summary>
         [JsonProperty]
         [DisplayName("操作")]
-        public string LastOperation { get => aqv; set { if (aqv == value) return; aqv = value; OnPropertyChanged(nameof(LastOperation)); } }
+        public string LastOperation { get => lastOperation; set { if (lastOperation == value) return; lastOperation = value; OnPropertyChanged(nameof(LastOperation)); } }
 
         ProductsNameOnly aqw;
         /// <summary>

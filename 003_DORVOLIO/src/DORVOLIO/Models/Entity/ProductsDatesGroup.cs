@@ -17,18 +17,18 @@ namespace DORVOLIO.Models.Entity
         /// Groups the tracked dates of one product; ProductID is nullable, so a group may exist
         /// without a product.
         /// </summary>
-        int aqm;
+        int id;
         /// <summary>
         /// ID
         /// </summary>
         [Column(IsIdentity = true, IsPrimary = true)]
-        public int ID { get => aqm; set { if (aqm == value) return; aqm = value; OnPropertyChanged(nameof(ID)); } }
-        int? aqn;
+        public int ID { get => id; set { if (id == value) return; id = value; OnPropertyChanged(nameof(ID)); } }
+        int? productID;
         /// <summary>
         /// 商品ID
         /// </summary>
         [JsonProperty]
-        public int? ProductID { get => aqn; set { if (aqn == value) return; aqn = value; OnPropertyChanged(nameof(ProductID)); } }
+        public int? ProductID { get => productID; set { if (productID == value) return; productID = value; OnPropertyChanged(nameof(ProductID)); } }
 
 
         /// <summary>
@@ -39,31 +39,31 @@ namespace DORVOLIO.Models.Entity
         [DisplayName("名称")]
         public string ProductName { get => ProductsNamePrices?.ProductName ?? ""; set { if (ProductName == value) return; OnPropertyChanged(nameof(ProductName)); } }
 
-        List<ProductsDates> aqo;
+        List<ProductsDates> details;
         /// <summary>
         /// 商品日期组集合
         /// </summary>
         [JsonProperty]
         [Navigate(nameof(ProductsDates.GroupID))]
-        public virtual List<ProductsDates> Details { get => aqo; set { if (Equals(aqo, value)) return; aqo = value; OnPropertyChanged(nameof(Details)); } }
+        public virtual List<ProductsDates> Details { get => details; set { if (Equals(details, value)) return; details = value; OnPropertyChanged(nameof(Details)); } }
 
         /// <summary>
         /// 商品集合
         /// </summary>
-        ProductsNamePrice aqp;
+        ProductsNamePrice productsNamePrices;
         /// <summary>
         /// Setting this also raises ProductName, because ProductName is computed from it and has no
         /// field of its own.
         /// </summary>
         [Navigate(nameof(ProductID))]
         public virtual ProductsNamePrice ProductsNamePrices {
-            get => aqp;
+            get => productsNamePrices;
             set {
-                if (Equals(aqp, value))
+                if (Equals(productsNamePrices, value))
                     return;
                 // The field is stored before notifying, so views that re-read ProductName get the
                 // new product's name.
-                aqp = value;
+                productsNamePrices = value;
                 OnPropertyChanged(nameof(ProductName));
                 OnPropertyChanged(nameof(ProductsNamePrices));
             }

@@ -12,20 +12,20 @@ namespace DORVOLIO.Models.Entity
     [JsonObject(MemberSerialization.OptIn)]
     public class ProductsPics : DataTableBase
     {
-        int aqy;
+        int id;
         /// <summary>
         /// ID
         /// </summary>
         [JsonProperty]
         [Column(IsIdentity = true)]
-        public int ID { get => aqy; set { if (aqy == value) return; aqy = value; OnPropertyChanged(nameof(ID)); } }
+        public int ID { get => id; set { if (id == value) return; id = value; OnPropertyChanged(nameof(ID)); } }
 
-        int? aqz;
+        int? productID;
         /// <summary>
         /// 商品ID
         /// </summary>
         [JsonProperty]
-        public int? ProductID { get => aqz; set { if (aqz == value) return; aqz = value; OnPropertyChanged(nameof(ProductID)); } }
+        public int? ProductID { get => productID; set { if (productID == value) return; productID = value; OnPropertyChanged(nameof(ProductID)); } }
 
 
         /// <summary>
@@ -39,30 +39,30 @@ namespace DORVOLIO.Models.Entity
         /// <summary>
         /// The picture value is kept as a string; its format is not set by this model.
         /// </summary>
-        string ara;
+        string pic;
         /// <summary>
         /// 图片
         /// </summary>
         [JsonProperty]
         [DisplayName("图片")]
-        public string Pic { get => ara; set { if (ara == value) return; ara = value; OnPropertyChanged(nameof(Pic)); } }
+        public string Pic { get => pic; set { if (pic == value) return; pic = value; OnPropertyChanged(nameof(Pic)); } }
 
         /// <summary>
         /// Kept in JSON but not stored as a column, so it exists only while the object is in memory
         /// or being transferred.
         /// </summary>
-        bool arb;
+        bool synced;
         [JsonProperty]
         [Column(IsIgnore = true)]
-        public bool Synced { get => arb; set { if (arb == value) return; arb = value; OnPropertyChanged(nameof(Synced)); } }
+        public bool Synced { get => synced; set { if (synced == value) return; synced = value; OnPropertyChanged(nameof(Synced)); } }
         /// <summary>
         /// Ignored as a column even with StringLength set, so the length limit does not affect the
         /// table; it still goes into JSON.
         /// </summary>
-        string arc;
+        string _timestamp;
         [JsonProperty]
         [Column(IsIgnore = true, StringLength = 128)]
-        public string timestamp { get => arc; set { if (arc == value) return; arc = value; OnPropertyChanged(nameof(timestamp)); } }
+        public string timestamp { get => _timestamp; set { if (_timestamp == value) return; _timestamp = value; OnPropertyChanged(nameof(timestamp)); } }
 
         ProductsNameOnly ard;
         /// <summary>

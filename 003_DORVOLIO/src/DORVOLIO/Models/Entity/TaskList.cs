@@ -40,7 +40,7 @@ namespace DORVOLIO.Models.Entity
         [Newtonsoft.Json.JsonProperty]
         [Column(MapType = typeof(int), IsNullable = true)]
         [DisplayName("格式")]
-        public 打印队列格式? Format { get => iF; set { if (iF == value) return; iF = value; OnPropertyChanged("Format"); } }
+        public 打印队列格式? Format { get => format; set { if (format == value) return; format = value; OnPropertyChanged("Format"); } }
 
         int id;
         string code;
@@ -50,7 +50,7 @@ namespace DORVOLIO.Models.Entity
         /// A new row defaults to 打印队列格式.无 rather than null; null is reached only by assigning it or
         /// by loading it.
         /// </summary>
-        private 打印队列格式? iF = 打印队列格式.无;
+        private 打印队列格式? format = 打印队列格式.无;
     }
     /// <summary>
     /// It adds no members and keeps the opt-in serialization, so it shares every column with
