@@ -82,7 +82,7 @@ namespace DORVOLIO.Models.Entity
         [DisplayName("操作")]
         public string LastOperation { get => lastOperation; set { if (lastOperation == value) return; lastOperation = value; OnPropertyChanged(nameof(LastOperation)); } }
 
-        ProductsNameOnly aqw;
+        ProductsNameOnly productsLites;
         /// <summary>
         /// 商品集合
         /// </summary>
@@ -90,11 +90,11 @@ namespace DORVOLIO.Models.Entity
         public virtual ProductsNameOnly ProductsLites {
             // ProductName prefers ProductsNamePrices and falls back to this one, so a name from
             // here shows only while ProductsNamePrices is null.
-            get => aqw;
+            get => productsLites;
             set {
-                if (Equals(aqw, value))
+                if (Equals(productsLites, value))
                     return;
-                aqw = value;
+                productsLites = value;
                 // ProductName depends on this navigation, so its change is raised together with
                 // the navigation's own.
                 OnPropertyChanged(nameof(ProductName));
@@ -102,7 +102,7 @@ namespace DORVOLIO.Models.Entity
             }
         }
 
-        ProductsNamePrice aqx;
+        ProductsNamePrice productsNamePrices;
         /// <summary>
         /// 商品集合
         /// </summary>
@@ -110,11 +110,11 @@ namespace DORVOLIO.Models.Entity
         public virtual ProductsNamePrice ProductsNamePrices {
             // Both navigations resolve through the same ProductID, and either one can supply
             // ProductName.
-            get => aqx;
+            get => productsNamePrices;
             set {
-                if (Equals(aqx, value))
+                if (Equals(productsNamePrices, value))
                     return;
-                aqx = value;
+                productsNamePrices = value;
                 OnPropertyChanged(nameof(ProductName));
                 OnPropertyChanged(nameof(ProductsNamePrices));
             }

@@ -64,7 +64,7 @@ namespace DORVOLIO.Models.Entity
         [Column(IsIgnore = true, StringLength = 128)]
         public string timestamp { get => _timestamp; set { if (_timestamp == value) return; _timestamp = value; OnPropertyChanged(nameof(timestamp)); } }
 
-        ProductsNameOnly ard;
+        ProductsNameOnly productsLites;
         /// <summary>
         /// 商品集合
         /// </summary>
@@ -72,17 +72,17 @@ namespace DORVOLIO.Models.Entity
         public virtual ProductsNameOnly ProductsLites {
             // ProductName uses ProductsNamePrices first, then this, then an empty string when both
             // are null.
-            get => ard;
+            get => productsLites;
             set {
-                if (Equals(ard, value))
+                if (Equals(productsLites, value))
                     return;
-                ard = value;
+                productsLites = value;
                 OnPropertyChanged(nameof(ProductName));
                 OnPropertyChanged(nameof(ProductsLites));
             }
         }
 
-        ProductsNamePrice are;
+        ProductsNamePrice productsNamePrices;
         /// <summary>
         /// 商品集合
         /// </summary>
@@ -90,11 +90,11 @@ namespace DORVOLIO.Models.Entity
         public virtual ProductsNamePrice ProductsNamePrices {
             // Raising ProductName here keeps the shown name in step when the priced product is
             // loaded or replaced.
-            get => are;
+            get => productsNamePrices;
             set {
-                if (Equals(are, value))
+                if (Equals(productsNamePrices, value))
                     return;
-                are = value;
+                productsNamePrices = value;
                 OnPropertyChanged(nameof(ProductName));
                 OnPropertyChanged(nameof(ProductsNamePrices));
             }

@@ -106,7 +106,7 @@ namespace DORVOLIO.Models.Entity
         [DisplayName("活动名称")]
         public string PromotionName { get => promotionName; set { if (promotionName == value) return; promotionName = value; OnPropertyChanged(nameof(PromotionName)); } }
 
-        Promotions arm;
+        Promotions _promotion;
         /// <summary>
         /// 推广活动
         /// </summary>
@@ -116,11 +116,11 @@ namespace DORVOLIO.Models.Entity
         public virtual Promotions promotion {
             // Unlike the product navigation, no dependent property is notified here, since
             // PromotionName keeps its own field.
-            get => arm;
+            get => _promotion;
             set {
-                if (Equals(arm, value))
+                if (Equals(_promotion, value))
                     return;
-                arm = value;
+                _promotion = value;
                 OnPropertyChanged(nameof(promotion));
             }
         }
@@ -128,17 +128,17 @@ namespace DORVOLIO.Models.Entity
         /// <summary>
         /// 商品集合
         /// </summary>
-        ProductsNamePrice arn;
+        ProductsNamePrice productsNamePrices;
         [DisplayName("商品")]
         [Navigate(nameof(ProductID))]
         public virtual ProductsNamePrice ProductsNamePrices {
             // ProductName reads only from this navigation and shows an empty string until it is
             // loaded.
-            get => arn;
+            get => productsNamePrices;
             set {
-                if (Equals(arn, value))
+                if (Equals(productsNamePrices, value))
                     return;
-                arn = value;
+                productsNamePrices = value;
                 OnPropertyChanged(nameof(ProductName));
                 OnPropertyChanged(nameof(ProductsNamePrices));
             }
