@@ -30,11 +30,10 @@ namespace DORVOLIO.Models
             get => oid;
             set
             {
-                CustomerPayJson a = this;
                 if (oid == value) return;
 
                 oid = value;
-                a.OnPropertyChanged("OID");
+                OnPropertyChanged("OID");
             }
         }
 
@@ -47,13 +46,12 @@ namespace DORVOLIO.Models
             get => payMode;
             set
             {
-                CustomerPayJson a = this;
                 // Ordinal comparison means a change in letter case counts as a change and raises
                 // the event.
                 if (string.Equals(payMode, value, System.StringComparison.Ordinal)) return;
 
                 payMode = value;
-                a.OnPropertyChanged("PayMode");
+                OnPropertyChanged("PayMode");
             }
         }
 
@@ -67,13 +65,12 @@ namespace DORVOLIO.Models
             get => amount;
             set
             {
-                CustomerPayJson a = this;
                 // decimal.Equals compares by value, so 1.0 and 1.00 count as equal and raise no
                 // event.
                 if (decimal.Equals(amount, value)) return;
 
                 amount = value;
-                a.OnPropertyChanged("Amount");
+                OnPropertyChanged("Amount");
             }
         }
 
@@ -86,13 +83,12 @@ namespace DORVOLIO.Models
             get => orderDate;
             set
             {
-                CustomerPayJson a = this;
                 // DateTime.Equals compares ticks only; a value differing just in Kind is treated
                 // as unchanged and is not stored.
                 if (System.DateTime.Equals(orderDate, value)) return;
 
                 orderDate = value;
-                a.OnPropertyChanged("OrderDate");
+                OnPropertyChanged("OrderDate");
             }
         }
     }
@@ -112,11 +108,10 @@ namespace DORVOLIO.Models
             get => orderID;
             set
             {
-                CustomerPayChange a = this;
                 if (orderID == value) return;
 
                 orderID = value;
-                a.OnPropertyChanged("OrderID");
+                OnPropertyChanged("OrderID");
             }
         }
 
@@ -133,11 +128,10 @@ namespace DORVOLIO.Models
             get => payMode;
             set
             {
-                CustomerPayChange a = this;
                 if (payMode == value) return;
 
                 payMode = value;
-                a.OnPropertyChanged("PayMode");
+                OnPropertyChanged("PayMode");
             }
         }
 
@@ -151,11 +145,10 @@ namespace DORVOLIO.Models
             get => subTotal;
             set
             {
-                CustomerPayChange a = this;
                 if (decimal.Equals(subTotal, value)) return;
 
                 subTotal = value;
-                a.OnPropertyChanged("SubTotal");
+                OnPropertyChanged("SubTotal");
             }
         }
 
@@ -173,11 +166,10 @@ namespace DORVOLIO.Models
             get => cash;
             set
             {
-                CustomerPayChange a = this;
                 if (decimal.Equals(cash, value)) return;
 
                 cash = value;
-                a.OnPropertyChanged("Cash");
+                OnPropertyChanged("Cash");
             }
         }
 
@@ -191,11 +183,10 @@ namespace DORVOLIO.Models
             get => visa;
             set
             {
-                CustomerPayChange a = this;
                 if (decimal.Equals(visa, value)) return;
 
                 visa = value;
-                a.OnPropertyChanged("VISA");
+                OnPropertyChanged("VISA");
             }
         }
 
@@ -209,11 +200,10 @@ namespace DORVOLIO.Models
             get => payOthers;
             set
             {
-                CustomerPayChange a = this;
                 if (decimal.Equals(payOthers, value)) return;
 
                 payOthers = value;
-                a.OnPropertyChanged("PayOthers");
+                OnPropertyChanged("PayOthers");
             }
         }
 
@@ -227,11 +217,10 @@ namespace DORVOLIO.Models
             get => vouchers;
             set
             {
-                CustomerPayChange a = this;
                 if (decimal.Equals(vouchers, value)) return;
 
                 vouchers = value;
-                a.OnPropertyChanged("Vouchers");
+                OnPropertyChanged("Vouchers");
             }
         }
 
@@ -248,11 +237,10 @@ namespace DORVOLIO.Models
             get => needPay;
             set
             {
-                CustomerPayChange a = this;
                 if (decimal.Equals(needPay, value)) return;
 
                 needPay = value;
-                a.OnPropertyChanged("NeedPay");
+                OnPropertyChanged("NeedPay");
             }
         }
 
@@ -266,11 +254,10 @@ namespace DORVOLIO.Models
             get => change;
             set
             {
-                CustomerPayChange a = this;
                 if (decimal.Equals(change, value)) return;
 
                 change = value;
-                a.OnPropertyChanged("Change");
+                OnPropertyChanged("Change");
             }
         }
 
@@ -284,11 +271,10 @@ namespace DORVOLIO.Models
             get => prnTicket;
             set
             {
-                CustomerPayChange a = this;
                 if (prnTicket == value) return;
 
                 prnTicket = value;
-                a.OnPropertyChanged("PrnTicket");
+                OnPropertyChanged("PrnTicket");
             }
         }
     }

@@ -29,11 +29,10 @@ namespace DORVOLIO.Models
             }
             set
             {
-                SupplierFjson a = this;
                 if (string.Equals(sales_profit_rate, value, System.StringComparison.Ordinal)) return;
 
                 sales_profit_rate = value;
-                a.OnPropertyChanged("Sales_profit_rate");
+                OnPropertyChanged("Sales_profit_rate");
             }
         }
         
@@ -51,11 +50,10 @@ namespace DORVOLIO.Models
             }
             set
             {
-                SupplierFjson a = this;
                 if (string.Equals(_username, value, System.StringComparison.Ordinal)) return;
 
                 _username = value;
-                a.OnPropertyChanged("username");
+                OnPropertyChanged("username");
             }
         }
 
@@ -75,11 +73,10 @@ namespace DORVOLIO.Models
             }
             set
             {
-                SupplierFjson a = this;
                 if (string.Equals(_pw, value, System.StringComparison.Ordinal)) return;
 
                 _pw = value;
-                a.OnPropertyChanged("pw");
+                OnPropertyChanged("pw");
             }
         }
 
@@ -104,11 +101,10 @@ namespace DORVOLIO.Models
             }
             set
             {
-                SupplierFjson a = this;
                 if (_suptype == value) return;
 
                 _suptype = value;
-                a.OnPropertyChanged("suptype");
+                OnPropertyChanged("suptype");
             }
         }
 
@@ -129,11 +125,10 @@ namespace DORVOLIO.Models
             }
             set
             {
-                SupplierFjson a = this;
                 if (_suptypeVIP == value) return;
 
                 _suptypeVIP = value;
-                a.OnPropertyChanged("suptypeVIP");
+                OnPropertyChanged("suptypeVIP");
             }
         }
 
@@ -150,11 +145,10 @@ namespace DORVOLIO.Models
             }
             set
             {
-                SupplierFjson a = this;
                 if (_supCostType == value) return;
 
                 _supCostType = value;
-                a.OnPropertyChanged("supCostType");
+                OnPropertyChanged("supCostType");
             }
         }
 
@@ -171,11 +165,10 @@ namespace DORVOLIO.Models
             }
             set
             {
-                SupplierFjson a = this;
                 if (_supPickUpType == value) return;
 
                 _supPickUpType = value;
-                a.OnPropertyChanged("supPickUpType");
+                OnPropertyChanged("supPickUpType");
             }
         }
 
@@ -196,13 +189,12 @@ namespace DORVOLIO.Models
             }
             set
             {
-                SupplierFjson a = this;
                 // Comparison of double? uses exact equality; null equals null, and null versus any
                 // number counts as a change.
                 if (_supCostRate == value) return;
 
                 _supCostRate = value;
-                a.OnPropertyChanged("supCostRate");
+                OnPropertyChanged("supCostRate");
             }
         }
 

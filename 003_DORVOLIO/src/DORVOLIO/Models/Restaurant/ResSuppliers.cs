@@ -74,7 +74,6 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
                 // Setting a property to the value it already holds raises no notification, so
                 // listeners see only real changes. object.Equals also treats two nulls as equal,
                 // so null to null is silent.
@@ -85,7 +84,7 @@ namespace DORVOLIO.Models.Restaurant
                 this._Address = value;
                 // The field is written before OnPropertyChanged fires, so a handler that reads the
                 // property sees the new value.
-                instance.OnPropertyChanged("Address");
+                OnPropertyChanged("Address");
             }
         }
 
@@ -101,13 +100,12 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
                 if (object.Equals(this._AddressNumber, value))
                 {
                     return;
                 }
                 this._AddressNumber = value;
-                instance.OnPropertyChanged("AddressNumber");
+                OnPropertyChanged("AddressNumber");
             }
         }
 
@@ -123,13 +121,12 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
                 if (object.Equals(this._City, value))
                 {
                     return;
                 }
                 this._City = value;
-                instance.OnPropertyChanged("City");
+                OnPropertyChanged("City");
             }
         }
 
@@ -145,13 +142,12 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
                 if (object.Equals(this._CompanyName, value))
                 {
                     return;
                 }
                 this._CompanyName = value;
-                instance.OnPropertyChanged("CompanyName");
+                OnPropertyChanged("CompanyName");
             }
         }
 
@@ -171,17 +167,15 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
                 // Comparing through object.Equals boxes the nullable. Null equals null, and a
                 // value never equals null, so a change between null and a number always raises the
                 // notification.
-                decimal? num = value;
-                if (object.Equals(this._ConsumerOnPurchase, num))
+                if (object.Equals(this._ConsumerOnPurchase, value))
                 {
                     return;
                 }
-                this._ConsumerOnPurchase = num;
-                instance.OnPropertyChanged("ConsumerOnPurchase");
+                this._ConsumerOnPurchase = value;
+                OnPropertyChanged("ConsumerOnPurchase");
             }
         }
 
@@ -197,13 +191,12 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
                 if (object.Equals(this._ContactName, value))
                 {
                     return;
                 }
                 this._ContactName = value;
-                instance.OnPropertyChanged("ContactName");
+                OnPropertyChanged("ContactName");
             }
         }
 
@@ -219,13 +212,12 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
                 if (object.Equals(this._ContactTitle, value))
                 {
                     return;
                 }
                 this._ContactTitle = value;
-                instance.OnPropertyChanged("ContactTitle");
+                OnPropertyChanged("ContactTitle");
             }
         }
 
@@ -241,13 +233,12 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
                 if (object.Equals(this._Country, value))
                 {
                     return;
                 }
                 this._Country = value;
-                instance.OnPropertyChanged("Country");
+                OnPropertyChanged("Country");
             }
         }
 
@@ -267,13 +258,12 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
                 if (object.Equals(this._Email, value))
                 {
                     return;
                 }
                 this._Email = value;
-                instance.OnPropertyChanged("Email");
+                OnPropertyChanged("Email");
             }
         }
 
@@ -289,13 +279,12 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
                 if (object.Equals(this._Fax, value))
                 {
                     return;
                 }
                 this._Fax = value;
-                instance.OnPropertyChanged("Fax");
+                OnPropertyChanged("Fax");
             }
         }
 
@@ -311,13 +300,12 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
                 if (object.Equals(this._HomePage, value))
                 {
                     return;
                 }
                 this._HomePage = value;
-                instance.OnPropertyChanged("HomePage");
+                OnPropertyChanged("HomePage");
             }
         }
 
@@ -337,13 +325,12 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
                 if (object.Equals(this._LastPurchaseDate, value))
                 {
                     return;
                 }
                 this._LastPurchaseDate = value;
-                instance.OnPropertyChanged("LastPurchaseDate");
+                OnPropertyChanged("LastPurchaseDate");
             }
         }
 
@@ -362,14 +349,12 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
-                int? num = value;
-                if (object.Equals(this._PayDays, num))
+                if (object.Equals(this._PayDays, value))
                 {
                     return;
                 }
-                this._PayDays = num;
-                instance.OnPropertyChanged("PayDays");
+                this._PayDays = value;
+                OnPropertyChanged("PayDays");
             }
         }
 
@@ -385,13 +370,12 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
                 if (object.Equals(this._Phone, value))
                 {
                     return;
                 }
                 this._Phone = value;
-                instance.OnPropertyChanged("Phone");
+                OnPropertyChanged("Phone");
             }
         }
 
@@ -407,13 +391,12 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
                 if (object.Equals(this._Picture, value))
                 {
                     return;
                 }
                 this._Picture = value;
-                instance.OnPropertyChanged("Picture");
+                OnPropertyChanged("Picture");
             }
         }
 
@@ -429,13 +412,12 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
                 if (object.Equals(this._PostalCode, value))
                 {
                     return;
                 }
                 this._PostalCode = value;
-                instance.OnPropertyChanged("PostalCode");
+                OnPropertyChanged("PostalCode");
             }
         }
 
@@ -450,14 +432,12 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
-                int? num = value;
-                if (object.Equals(this._Prepaid, num))
+                if (object.Equals(this._Prepaid, value))
                 {
                     return;
                 }
-                this._Prepaid = num;
-                instance.OnPropertyChanged("Prepaid");
+                this._Prepaid = value;
+                OnPropertyChanged("Prepaid");
             }
         }
 
@@ -473,13 +453,12 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
                 if (object.Equals(this._Region, value))
                 {
                     return;
                 }
                 this._Region = value;
-                instance.OnPropertyChanged("Region");
+                OnPropertyChanged("Region");
             }
         }
 
@@ -495,13 +474,12 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
                 if (object.Equals(this._Remark, value))
                 {
                     return;
                 }
                 this._Remark = value;
-                instance.OnPropertyChanged("Remark");
+                OnPropertyChanged("Remark");
             }
         }
 
@@ -543,13 +521,12 @@ namespace DORVOLIO.Models.Restaurant
             [DebuggerStepThrough]
             set
             {
-                ResSuppliers instance = this;
                 if (object.Equals(this._TaxNumber, value))
                 {
                     return;
                 }
                 this._TaxNumber = value;
-                instance.OnPropertyChanged("TaxNumber");
+                OnPropertyChanged("TaxNumber");
             }
         }
 
