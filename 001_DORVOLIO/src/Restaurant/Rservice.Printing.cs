@@ -17,7 +17,7 @@ namespace DORVOLIO.Restaurant
         /// <summary>
         /// 打印盘点
         /// </summary>
-        public PrintCommand PrintDayReport(DORVOLIO.EnumsRes.PrintType prntype, PrintOptions somethins, DateTime orderDate1, Func<string, string, string, bool> 打印预览, bool cmdsOnly = false, ResReportFull datas = null)
+        public PrintCommand PrintDayReport(DORVOLIO.EnumsRes.PrintType prntype, PrintOptions options, DateTime orderDate1, Func<string, string, string, bool> 打印预览, bool cmdsOnly = false, ResReportFull datas = null)
         {
             var reportInput = new ReportOptions
             {
@@ -38,69 +38,69 @@ namespace DORVOLIO.Restaurant
             选择打印机(prntype, false, ref PrintTypeStr, ref Printer, ref PrinterLineWords);
 
             // 基本信息
-            var boderChar = "=";
-            boderChar = boderChar.PadRight(PrinterLineWords, '=') + Environment.NewLine;
-            var boderChar_ = "-";
-            boderChar_ = boderChar_.PadRight(PrinterLineWords, '-') + Environment.NewLine;
+            var doubleLine = "=";
+            doubleLine = doubleLine.PadRight(PrinterLineWords, '=') + Environment.NewLine;
+            var line = "-";
+            line = line.PadRight(PrinterLineWords, '-') + Environment.NewLine;
 
-            string strRestaurant = "";
-            var strMesa = "";
-            var strDatetime = "";
+            string head = "";
+            var head2 = "";
+            var dateLine = "";
             string strHead = "";
-            string strRemark = "";
-            string printHead = "";
-            小票抬头(somethins, ref strRestaurant, ref strMesa, strRemark, printHead);
+            string guid = "";
+            string companyName = "";
+            小票抬头(options, ref head, ref head2, guid, companyName);
 
             var strDate = $"{DateTime.Now:dd/MM/yyyy HH:mm:ss}";
-            strMesa = strMesa.PadRight(PrinterLineWords, ' ') + Environment.NewLine + Environment.NewLine;
+            head2 = head2.PadRight(PrinterLineWords, ' ') + Environment.NewLine + Environment.NewLine;
 
-            strDatetime = $"Fecha: {strDate}";
-            strDatetime = strDatetime.PadRight(PrinterLineWords, ' ') + Environment.NewLine;
+            dateLine = $"Fecha: {strDate}";
+            dateLine = dateLine.PadRight(PrinterLineWords, ' ') + Environment.NewLine;
 
-            if (somethins.Head != null)
-                strHead = somethins.Head;
+            if (options.Head != null)
+                strHead = options.Head;
             strHead = strHead.PadRight(PrinterLineWords, ' ') + Environment.NewLine;
 
-            string ticket_head1 = strRestaurant;
-            string ticket_head2 = boderChar;
-            ticket_head2 += strMesa;
-            ticket_head2 += strDatetime;
-            ticket_head2 += strHead;
-            if (!string.IsNullOrWhiteSpace(somethins.InvoiceInfo))
-                ticket_head2 += ($"{boderChar_}{somethins.InvoiceInfo}{boderChar_}{Environment.NewLine}");
+            string logo = head;
+            string header = doubleLine;
+            header += head2;
+            header += dateLine;
+            header += strHead;
+            if (!string.IsNullOrWhiteSpace(options.InvoiceInfo))
+                header += ($"{line}{options.InvoiceInfo}{line}{Environment.NewLine}");
 
             //===============================================================
-            string products_head = "";
+            string body = "";
 
             char spChar = ' ';
             // The middle column takes whatever is left after the 23-char date and 10-char
-            // subtotal. At 48 columns that is 15. A width below 33 makes w negative.
-            var w = PrinterLineWords - 23 - 10;
-            products_head += "Fecha ".PadRight(23, spChar);
-            products_head += "Factura ".PadRight(w, spChar);
-            products_head += "Subtotal".PadLeft(10, spChar);
-            products_head += Environment.NewLine;
+            // subtotal. At 48 columns that is 15. A width below 33 makes facturaWidth negative.
+            var facturaWidth = PrinterLineWords - 23 - 10;
+            body += "Fecha ".PadRight(23, spChar);
+            body += "Factura ".PadRight(facturaWidth, spChar);
+            body += "Subtotal".PadLeft(10, spChar);
+            body += Environment.NewLine;
 
-            products_head += boderChar_;
+            body += line;
 
             //===============================================================
 
             foreach (var item in report.ResReport)
             {
-                products_head += item.OrderDateStrES.PadRight(23, spChar);
+                body += item.OrderDateStrES.PadRight(23, spChar);
                 // The electronic invoice number is preferred. It falls back to FacturaID, then to
                 // an empty string.
                 var Factura = !string.IsNullOrWhiteSpace(item.EInvoiceNumber) ? item.EInvoiceNumber : item.FacturaID?.ToString() ?? "";
-                Factura = GetSubStringList(Factura, w, spChar);
-                products_head += Factura;
-                products_head += item.SubTotal.ToString("N2").PadLeft(10, spChar);
-                products_head += Environment.NewLine;
+                Factura = GetSubStringList(Factura, facturaWidth, spChar);
+                body += Factura;
+                body += item.SubTotal.ToString("N2").PadLeft(10, spChar);
+                body += Environment.NewLine;
             }
-            products_head += boderChar_;
+            body += line;
             //===============================================================
 
 
-            var ticket_foot = 票脚(somethins, "");
+            var ticket_foot = 票脚(options, "");
 
             //===============================================================
             //合计
@@ -126,9 +126,9 @@ namespace DORVOLIO.Restaurant
 
 
 
-            ticket_txt = ticket_head1 +
-                ticket_head2 +
-                products_head +
+            ticket_txt = logo +
+                header +
+                body +
                 sumStr +
                 Environment.NewLine +
                 ticket_foot;
@@ -141,10 +141,8 @@ namespace DORVOLIO.Restaurant
             if (打印预览(ticket_txt, null, null))
                 return new PrintCommand(ticket_txt);
 
-            var cmd = Services.Printer_ESC_POS.PrnTicket(this, ticket_head1, ticket_head2, products_head, sumStr, ticket_foot,
+            return Services.Printer_ESC_POS.PrnTicket(this, logo, header, body, sumStr, ticket_foot,
                 /*output*/Printer, "9100", true, true, false, 0, null, cmdsOnly);
-
-            return cmd;
         }
 
         /// <summary>
@@ -243,7 +241,7 @@ namespace DORVOLIO.Restaurant
         {
             try
             {
-                var tk = "";
+                var labelSet = "";
                 if (miniFace == 100)
                 {
                     visa = true;
@@ -261,7 +259,7 @@ namespace DORVOLIO.Restaurant
                     var InvoiceIILabel = SQL_quiry1("SELECT kevalue FROM configWeb where keyname = 'InvoiceIILabel'");
                     // Single quotes are doubled because the label is pasted straight into the
                     // UPDATE text. When the label is null, this produces InvoiceLabel=''.
-                    tk = isPrntxtInvoice ? ",InvoiceLabel='" + InvoiceIILabel?.Replace("'", "''") + "'" : "";
+                    labelSet = isPrntxtInvoice ? ",InvoiceLabel='" + InvoiceIILabel?.Replace("'", "''") + "'" : "";
                 }
                 else
                 {
@@ -285,7 +283,7 @@ namespace DORVOLIO.Restaurant
                     {
                         sqlqry = "SELECT case when max(FacturaID) is null then 0 else max(FacturaID) end +1 FROM Orders where DATALENGTH(InvoiceLabel)>0";
                     }
-                    SQL_quiry1(string.Format("Update Orders set FacturaID=({0}) {1} where OrderID={2}", sqlqry, tk, OrderID));
+                    SQL_quiry1(string.Format("Update Orders set FacturaID=({0}) {1} where OrderID={2}", sqlqry, labelSet, OrderID));
                     return true;
                 }
                 else if (visa && !orderFacturaID.HasValue)
@@ -296,14 +294,14 @@ namespace DORVOLIO.Restaurant
                 int? orderAlbaranID = 0;
 
 
-                var artExists = fsql
+                var existingAlbaranID = fsql
                     .Select<ResOrders>()
                     .Where(a => a.OrderID == OrderID && a.AlbaranID > 0)
                     .First(a => a.AlbaranID);
 
                 // Only orders that have neither a delivery-note number nor an invoice number take
                 // part in the percentage split.
-                if (!artExists.HasValue && !orderFacturaID.HasValue)
+                if (!existingAlbaranID.HasValue && !orderFacturaID.HasValue)
                 {
                     // Both totals cover today's orders in either closed status, matched on the
                     // yyyy-mm-dd form of RequiredDate against GETDATE(). The CASE turns an empty
@@ -313,8 +311,8 @@ namespace DORVOLIO.Restaurant
 
                     // Example: 300.00 invoiced out of 1000.00 gives 30. If TotalAll is 0, decimal
                     // division throws, the catch swallows it, and the method returns false.
-                    var tkz = TotalInvoice / TotalAll * 100;
-                    if (tkz < miniFace)
+                    var invoicedPercent = TotalInvoice / TotalAll * 100;
+                    if (invoicedPercent < miniFace)
                     {
                         int newFID;
 
@@ -334,14 +332,14 @@ namespace DORVOLIO.Restaurant
 
                         // The invoice number is written twice: first through FreeSql, then by raw
                         // SQL. The second write is needed because it also applies the InvoiceLabel
-                        // fragment held in tk.
+                        // fragment held in labelSet.
                         fsql.Update<ResOrders>()
                         .Set(a => a.FacturaID == newFID)
                         .Where(a => a.OrderID == OrderID)
                         .ExecuteAffrows();
 
 
-                        SQL_quiry1(string.Format("Update Orders set FacturaID=({0}) {1} where OrderID={2}", newFID, tk, OrderID));
+                        SQL_quiry1(string.Format("Update Orders set FacturaID=({0}) {1} where OrderID={2}", newFID, labelSet, OrderID));
 
                         return true;
                     }
@@ -381,7 +379,7 @@ namespace DORVOLIO.Restaurant
 
             string ticket_txt = "";
 
-            var somethins = new PrintOptions
+            var options = new PrintOptions
             {
                 OrderID = orderID ?? 0,
                 ShipType = "",
@@ -399,7 +397,7 @@ namespace DORVOLIO.Restaurant
                 {
                     try
                     {
-                        var res = fsql.Select<ResOrders>().Where(a => a.OrderID == somethins.OrderID).Count();
+                        var res = fsql.Select<ResOrders>().Where(a => a.OrderID == options.OrderID).Count();
                         // A null return, rather than an error result, signals that the order does
                         // not exist. Lookup exceptions are ignored and printing continues with an
                         // empty remark.
@@ -411,7 +409,7 @@ namespace DORVOLIO.Restaurant
 
                     try
                     {
-                        somethins.Remark = fsql.Select<ResOrders>().Where(a => a.OrderID == somethins.OrderID).First(a => a.Remark ?? "");
+                        options.Remark = fsql.Select<ResOrders>().Where(a => a.OrderID == options.OrderID).First(a => a.Remark ?? "");
                     }
                     catch
                     {
@@ -421,7 +419,7 @@ namespace DORVOLIO.Restaurant
                 {
                     try
                     {
-                        var res = fsql.Select<ResAppOrders>().Where(a => a.OrderID == somethins.OrderID).Count();
+                        var res = fsql.Select<ResAppOrders>().Where(a => a.OrderID == options.OrderID).Count();
                         if (res == 0) return null;
                     }
                     catch
@@ -430,7 +428,7 @@ namespace DORVOLIO.Restaurant
 
                     try
                     {
-                        somethins.Remark = fsql.Select<ResAppOrders>().Where(a => a.OrderID == somethins.OrderID).First(a => a.Remark ?? "");
+                        options.Remark = fsql.Select<ResAppOrders>().Where(a => a.OrderID == options.OrderID).First(a => a.Remark ?? "");
                     }
                     catch
                     {
@@ -445,7 +443,7 @@ namespace DORVOLIO.Restaurant
             {
                 Result.Result = "标签打印";
 
-                var reportData = GetLabelList(somethins.OrderID);
+                var reportData = GetLabelList(options.OrderID);
 
                 int index = 0;
                 foreach (var item in reportData)
@@ -454,7 +452,7 @@ namespace DORVOLIO.Restaurant
                     // Label fields are joined with '‰' as the separator. "[i/n]" is added only
                     // when there is more than one label.
                     PrintCommand labels = new PrintCommand("Label",
-                        $"ID:{somethins.OrderID}{(reportData.Count > 1 ? $"[{index}/{reportData.Count}]" : "")}‰" +
+                        $"ID:{options.OrderID}{(reportData.Count > 1 ? $"[{index}/{reportData.Count}]" : "")}‰" +
                         $"{StripPermille(item.ProductName)}‰" +
                         $"{StripPermille(item.Remark)}‰" +
                         $"{item.Quantity}‰" +
@@ -469,27 +467,27 @@ namespace DORVOLIO.Restaurant
             if (datas != null)
             {
 
-                Result.AddCommand(PrintDayReport(prntype, somethins, orderDate1 ?? DateTime.Now.Date, 打印预览, cmdsOnly, datas));
+                Result.AddCommand(PrintDayReport(prntype, options, orderDate1 ?? DateTime.Now.Date, 打印预览, cmdsOnly, datas));
             }
             else switch (prntype)
             {
                 case DORVOLIO.EnumsRes.PrintType.接单:
-                    Result.AddCommands(await BuildTicket(somethins.OrderID, prntype, somethins, forceEInvoice, 打印预览, printer, cmdsOnly));
+                    Result.AddCommands(await BuildTicket(options.OrderID, prntype, options, forceEInvoice, 打印预览, printer, cmdsOnly));
                     break;
                 case DORVOLIO.EnumsRes.PrintType.自动页结账:
-                    Result.AddCommands(await PrintAuto(somethins.OrderID, ticket_txt, somethins, 打印预览, onRefresh, cmdsOnly));
+                    Result.AddCommands(await PrintAuto(options.OrderID, ticket_txt, options, 打印预览, onRefresh, cmdsOnly));
                     break;
                 case DORVOLIO.EnumsRes.PrintType.日报表:
-                    Result.AddCommand(PrintDayReport(prntype, somethins, orderDate1 ?? DateTime.Now.Date, 打印预览, cmdsOnly));
+                    Result.AddCommand(PrintDayReport(prntype, options, orderDate1 ?? DateTime.Now.Date, 打印预览, cmdsOnly));
                     break;
                 case DORVOLIO.EnumsRes.PrintType.IOS日报表:
-                    Result.AddCommand(PrintDayReport(prntype, somethins, orderDate1 ?? DateTime.Now.Date, 打印预览, cmdsOnly));
+                    Result.AddCommand(PrintDayReport(prntype, options, orderDate1 ?? DateTime.Now.Date, 打印预览, cmdsOnly));
                     break;
                 case DORVOLIO.EnumsRes.PrintType.APP日报表:
-                    Result.AddCommand(PrintDayReport(prntype, somethins, orderDate1 ?? DateTime.Now.Date, 打印预览, cmdsOnly));
+                    Result.AddCommand(PrintDayReport(prntype, options, orderDate1 ?? DateTime.Now.Date, 打印预览, cmdsOnly));
                     break;
                 case DORVOLIO.EnumsRes.PrintType.历史打印:
-                    Result.AddCommand(PrintoneHistory(somethins.OrderID, prntype, somethins, forceEInvoice, 打印预览, cmdsOnly));
+                    Result.AddCommand(PrintoneHistory(options.OrderID, prntype, options, forceEInvoice, 打印预览, cmdsOnly));
                     break;
                 case DORVOLIO.EnumsRes.PrintType.Reprint:
                 case DORVOLIO.EnumsRes.PrintType.APP打印:
@@ -497,24 +495,24 @@ namespace DORVOLIO.Restaurant
                     // G.isReportHistory decides here.
                     if (G.isReportHistory || prntype == DORVOLIO.EnumsRes.PrintType.历史打印)
                     {
-                        Result.AddCommand(PrintoneHistory(somethins.OrderID, prntype, somethins, forceEInvoice, 打印预览, cmdsOnly));
+                        Result.AddCommand(PrintoneHistory(options.OrderID, prntype, options, forceEInvoice, 打印预览, cmdsOnly));
                     }
                     else
                     {
-                        Result.AddCommands(await BuildTicket(somethins.OrderID, prntype, somethins, forceEInvoice, 打印预览, printer, cmdsOnly));
+                        Result.AddCommands(await BuildTicket(options.OrderID, prntype, options, forceEInvoice, 打印预览, printer, cmdsOnly));
                     }
                     break;
                 case DORVOLIO.EnumsRes.PrintType.自动线上完成:
-                    Result.AddCommands(await BuildTicket(somethins.OrderID, prntype, somethins, forceEInvoice, 打印预览, printer, cmdsOnly, true));
+                    Result.AddCommands(await BuildTicket(options.OrderID, prntype, options, forceEInvoice, 打印预览, printer, cmdsOnly, true));
                     // After the online order is printed, an order that FinishOrderID names is also
                     // printed through the auto path.
-                    if (FinishOrderID != null) Result.AddCommands(await PrintAuto(FinishOrderID.Value, ticket_txt, somethins, 打印预览, onRefresh, cmdsOnly, true));
+                    if (FinishOrderID != null) Result.AddCommands(await PrintAuto(FinishOrderID.Value, ticket_txt, options, 打印预览, onRefresh, cmdsOnly, true));
                     break;
                 case DORVOLIO.EnumsRes.PrintType.厨房吧台菜单2:
-                    Result.AddCommands(await PrintAuto(somethins.OrderID, ticket_txt, somethins, 打印预览, onRefresh, cmdsOnly, true));
+                    Result.AddCommands(await PrintAuto(options.OrderID, ticket_txt, options, 打印预览, onRefresh, cmdsOnly, true));
                     break;
                 default:
-                    Result.AddCommands(await PrintAuto(somethins.OrderID, ticket_txt, somethins, 打印预览, onRefresh, cmdsOnly, forceEInvoice: forceEInvoice));
+                    Result.AddCommands(await PrintAuto(options.OrderID, ticket_txt, options, 打印预览, onRefresh, cmdsOnly, forceEInvoice: forceEInvoice));
                     break;
             }
 
@@ -543,14 +541,12 @@ namespace DORVOLIO.Restaurant
             {
                 // With queueing, the test is only queued. An AddTaskList result other than 1 is
                 // shown as "[出错]".
-                var x = AddTaskList(null, EnumsRes.打印队列格式.打印测试, printerName);
-                return "使用打印队列 " + (x == 1 ? "" : "[出错]");
+                var added = AddTaskList(null, EnumsRes.打印队列格式.打印测试, printerName);
+                return "使用打印队列 " + (added == 1 ? "" : "[出错]");
             }
             else
             {
-                var res = Printer_ESC_POS.PrintTicketEscpos(printerName, strOutputData, DateTime.Now, DateTime.Now, true, "SPR-350", 42, 42, false, 0, null, "", false, false, false, false, false, false, 4);
-
-                return res;
+                return Printer_ESC_POS.PrintTicketEscpos(printerName, strOutputData, DateTime.Now, DateTime.Now, true, "SPR-350", 42, 42, false, 0, null, "", false, false, false, false, false, false, 4);
             }
         }
 
@@ -588,8 +584,7 @@ namespace DORVOLIO.Restaurant
             byte[] fromBytes = fromEncoding.GetBytes(fromString);
             byte[] toBytes = Encoding.Convert(fromEncoding, toEncoding, fromBytes);
 
-            string toString = toEncoding.GetString(toBytes);
-            return toString;
+            return toEncoding.GetString(toBytes);
         }
 
         public string 厨单测试() => 打印测试(G.CFG_PrinterCook);
@@ -618,10 +613,9 @@ namespace DORVOLIO.Restaurant
 
         public List<ResProducts> GetProductsSql(string sql)
         {
-            var items = fsql.Select<ResProducts>()
+            return fsql.Select<ResProducts>()
                 .WithSql(sql)
                 .ToList();
-            return items;
         }
 
         public List<ResProducts> GetProducts(bool enablePhoto, int? EditCategoryID, string search, bool searchWithPrix)

@@ -30,9 +30,9 @@ namespace DORVOLIO.Restaurant
         {
             // Selects only the Image column. A missing row or a null image returns null and
             // nothing is written.
-            var obj = fsql.Select<ResProductsImage>().Where(a => a.ProductID == ProductID).First(a => a.Image); ;
-            if (obj == null) return null;
-            ResProductsImage item = new ResProductsImage { ProductID = ProductID, UserCode = UserCode, Image = obj };
+            var image = fsql.Select<ResProductsImage>().Where(a => a.ProductID == ProductID).First(a => a.Image); ;
+            if (image == null) return null;
+            ResProductsImage item = new ResProductsImage { ProductID = ProductID, UserCode = UserCode, Image = image };
             return DownloadPhotoFromDB(item, filename);
         }
         public byte[] DownloadPhotoFromDB(ResProductsImage item, string filename)
@@ -161,8 +161,8 @@ namespace DORVOLIO.Restaurant
         public ResReportFull LoadReportDay(ReportOptions _reportOptions = null)
         {
             _reportOptions = _reportOptions ?? Startup.Options;
-            var list = LoadReportDay(out var uUIDs1, _reportOptions);
-            return new ResReportFull { 报表类型 = 报表类型.日报表, ResReport = list, ResReportTotal = new List<ResReportTotal>(1) { ReportTotal(list) }, IvaDetalles = 处理IvaDetalles(uUIDs1) };
+            var list = LoadReportDay(out var uUIDs, _reportOptions);
+            return new ResReportFull { 报表类型 = 报表类型.日报表, ResReport = list, ResReportTotal = new List<ResReportTotal>(1) { ReportTotal(list) }, IvaDetalles = 处理IvaDetalles(uUIDs) };
         }
 
 
@@ -244,7 +244,7 @@ namespace DORVOLIO.Restaurant
         /// </summary>
         public ResReportTotal ReportTotal(List<ResReport> report)
         {
-            var Total = new ResReportTotal
+            return new ResReportTotal
             {
                 TicketCount = report.Sum(a => a.TicketCount),
                 Cash = report.Sum(a => a.Cash),
@@ -253,7 +253,6 @@ namespace DORVOLIO.Restaurant
                 Vouchers = report.Sum(a => a.Vouchers),
                 SubTotal = report.Sum(a => a.SubTotal),
             };
-            return Total;
         }
 
         public (List<Orders_hitory_Details> Details, string uUID) ReportDayDetalis(int orderID, bool isReportHistory)
@@ -284,14 +283,12 @@ namespace DORVOLIO.Restaurant
             // Round-trips through JSON, so the table's columns come from the serialized property
             // names.
             var str = Newtonsoft.Json.JsonConvert.SerializeObject(list);
-            var dt = (DataTable)Newtonsoft.Json.JsonConvert.DeserializeObject(str, typeof(DataTable));
-            return dt;
+            return (DataTable)Newtonsoft.Json.JsonConvert.DeserializeObject(str, typeof(DataTable));
         }
         public IList<T> DataTableToGeneric<T>(DataTable dt)
         {
             var str = Newtonsoft.Json.JsonConvert.SerializeObject(dt);
-            var dt2 = Newtonsoft.Json.JsonConvert.DeserializeObject<IList<T>>(str);
-            return dt2;
+            return Newtonsoft.Json.JsonConvert.DeserializeObject<IList<T>>(str);
         }
         #endregion 导入导出Excel
 

@@ -16,10 +16,10 @@ namespace DORVOLIO.Restaurant
     {
         /// <summary>
         /// Without CFG_Print_Details only a plain text summary line is appended and returned as one
-        /// command; with it one ticket goes to PrinterAA plus CFG_TicketAmt - 1 further copies. Any
+        /// command; with it one ticket goes to Printer plus CFG_TicketAmt - 1 further copies. Any
         /// exception leaves the commands built so far.
         /// </summary>
-        List<PrintCommand> 厨单分开打印(string ticket_txt, string PrintTypeStr, string titleBig, string title, string printtxt, string printtxtCookSplit, PrintChannel? Option2, string PrinterAA, string footCookSplit, bool cmdsOnly = false)
+        List<PrintCommand> 厨单分开打印(string ticket_txt, string PrintTypeStr, string titleBig, string title, string printtxt, string printtxtCookSplit, PrintChannel? Option2, string Printer, string footCookSplit, bool cmdsOnly = false)
         {
             List<PrintCommand> prncmds = new List<PrintCommand>();
             Debug.WriteLine("厨单分开打印");
@@ -32,13 +32,13 @@ namespace DORVOLIO.Restaurant
                 }
                 else
                 {
-                    prncmds.Add(Printer_ESC_POS.PrnTicket(this, null, null, null, null, titleBig + title + printtxt + footCookSplit, PrinterAA, "9100", false, false, GetConfigBool(ConfigKey.CFG_UseGBK), 1, PrintTypeStr + (Option2 == PrintChannel.None ? "" : $" [{Option2}]"), cmdsOnly));
+                    prncmds.Add(Printer_ESC_POS.PrnTicket(this, null, null, null, null, titleBig + title + printtxt + footCookSplit, Printer, "9100", false, false, GetConfigBool(ConfigKey.CFG_UseGBK), 1, PrintTypeStr + (Option2 == PrintChannel.None ? "" : $" [{Option2}]"), cmdsOnly));
 
                     // CFG_TicketAmt counts total tickets, so 3 adds two more after the first; 0 or
                     // 1 adds none.
                     if (GetConfigInt(ConfigKey.CFG_TicketAmt) > 1) for (int i = 0; i < GetConfigInt(ConfigKey.CFG_TicketAmt) - 1; i++)
                         {
-                            prncmds.Add(Printer_ESC_POS.PrnTicket(this, null, null, null, null, titleBig + title + printtxt + footCookSplit, PrinterAA, "9100", false, false, GetConfigBool(ConfigKey.CFG_UseGBK), 1, PrintTypeStr + (Option2 == PrintChannel.None ? "" : $" [{Option2}]"), cmdsOnly));
+                            prncmds.Add(Printer_ESC_POS.PrnTicket(this, null, null, null, null, titleBig + title + printtxt + footCookSplit, Printer, "9100", false, false, GetConfigBool(ConfigKey.CFG_UseGBK), 1, PrintTypeStr + (Option2 == PrintChannel.None ? "" : $" [{Option2}]"), cmdsOnly));
                         }
                 }
             }
@@ -58,22 +58,22 @@ namespace DORVOLIO.Restaurant
             Debug.WriteLine("厨单分组打印");
             if (GetConfigBool(ConfigKey.renamePrinter))
             {
-                string a;
+                string targetPrinter;
                 if (Option2 == PrintChannel.None)
                 {
-                    a = Printer;
+                    targetPrinter = Printer;
                 }
                 else
                 {
                     // The key is built from the enum name, so renaming a PrintChannel member
                     // changes which setting is read.
-                    a = GetConfig($"Printer{Option2}");
+                    targetPrinter = GetConfig($"Printer{Option2}");
                 }
-                prncmds.Add(Printer_ESC_POS.PrnTicket(this, null, null, null, null, titleBig + title + printtxt + foot, a, "9100", false, false, GetConfigBool(ConfigKey.CFG_UseGBK), 1, PrintTypeStr + (Option2 == PrintChannel.None ? "" : $" [{Option2}]"), cmdsOnly));
+                prncmds.Add(Printer_ESC_POS.PrnTicket(this, null, null, null, null, titleBig + title + printtxt + foot, targetPrinter, "9100", false, false, GetConfigBool(ConfigKey.CFG_UseGBK), 1, PrintTypeStr + (Option2 == PrintChannel.None ? "" : $" [{Option2}]"), cmdsOnly));
 
                 if (GetConfigInt(ConfigKey.CFG_TicketAmt) > 1) for (int i = 0; i < GetConfigInt(ConfigKey.CFG_TicketAmt) - 1; i++)
                     {
-                        prncmds.Add(Printer_ESC_POS.PrnTicket(this, null, null, null, null, titleBig + title + printtxt + foot, a, "9100", false, false, GetConfigBool(ConfigKey.CFG_UseGBK), 1, PrintTypeStr + (Option2 == PrintChannel.None ? "" : $" [{Option2}]") + " <Copia>", cmdsOnly));
+                        prncmds.Add(Printer_ESC_POS.PrnTicket(this, null, null, null, null, titleBig + title + printtxt + foot, targetPrinter, "9100", false, false, GetConfigBool(ConfigKey.CFG_UseGBK), 1, PrintTypeStr + (Option2 == PrintChannel.None ? "" : $" [{Option2}]") + " <Copia>", cmdsOnly));
                     }
             }
             else
@@ -188,10 +188,10 @@ namespace DORVOLIO.Restaurant
             // Names of the form "a*b" keep only the chosen part; a name without '*' is returned
             // unchanged. firstPart must be within the split, otherwise an index exception is
             // thrown.
-            string[] _pringnewName = TProductName.Split('*');
-            if(_pringnewName.Length > 1)
+            string[] nameParts = TProductName.Split('*');
+            if(nameParts.Length > 1)
             {
-                TProductName = _pringnewName[firstPart];
+                TProductName = nameParts[firstPart];
             }
             return TProductName;
         }
@@ -217,8 +217,7 @@ namespace DORVOLIO.Restaurant
             if (dcount % 2 != 0) dcount++;
             // PadRight throws if totalByteCount - dcount is negative, and returns str unchanged
             // when it is already at least that long.
-            string w = str.PadRight(totalByteCount - dcount, inputSP);
-            return w;
+            return str.PadRight(totalByteCount - dcount, inputSP);
         }
         /// <summary>
         /// 获得字符串中，根据字节获得是中文还是空格，因为PadRightCN(String.Empty.PadRight(r) 明细打印会导致横向排版不合理所以用该方法
@@ -270,25 +269,25 @@ namespace DORVOLIO.Restaurant
         }
 
         /// <summary>
-        /// The history row is loaded from somethins.OrderID, not from orderID, and OrderDate must
+        /// The history row is loaded from options.OrderID, not from orderID, and OrderDate must
         /// have a value or the date line throws.
         /// </summary>
-        public PrintCommand PrintoneHistory(int orderID, PrintType prntype, PrintOptions somethins, bool forceEInvoice, Func<string, string, string, bool> 打印预览, bool cmdsOnly = false)
+        public PrintCommand PrintoneHistory(int orderID, PrintType prntype, PrintOptions options, bool forceEInvoice, Func<string, string, string, bool> 打印预览, bool cmdsOnly = false)
         {
             /*订单号*/
-            Orders_hitory orderList_hitory = GetTicketHitory(somethins.OrderID);
+            Orders_hitory orderList_hitory = GetTicketHitory(options.OrderID);
 
             string _facturaID = orderList_hitory.FacturaID?.ToString() ?? "";
 
             string _invoiceID = "", _qrHead = "", _url = "", _qrText = "";
             if (GetConfigBool(ConfigKey.CFG_CheckInvoice))
             {
-                _invoiceID = string.Format("SELECT FacturaID  FROM Orders_hitory where FacturaID={0} and FacturaID>0 and DATALENGTH(txtInvoice)>0", somethins.OrderID);
+                _invoiceID = string.Format("SELECT FacturaID  FROM Orders_hitory where FacturaID={0} and FacturaID>0 and DATALENGTH(txtInvoice)>0", options.OrderID);
                 _invoiceID = SQL_quiry1(_invoiceID);
             }
             if (!string.IsNullOrEmpty(GetConfig(ConfigKey.CFG_InvoiceQrProvider)))
             {
-                处理票号(ref _qrHead, somethins.OrderID, ref _url, ref _qrText, null);
+                处理票号(ref _qrHead, options.OrderID, ref _url, ref _qrText, null);
             }
 
             string printtxt = "";
@@ -303,12 +302,12 @@ namespace DORVOLIO.Restaurant
             string line = "-".PadRight(width, '-') + Environment.NewLine;
             string head = "";
             string head2 = null, dateLine = null, ticketNo = null, guid = null, companyName = null;
-            if (somethins.PrnTicketFootNvLogo)
+            if (options.PrnTicketFootNvLogo)
             {
                 head = Printer_ESC_POS.PrnNVlogo(head) + Environment.NewLine;
             }
-            小票抬头(somethins, ref head, ref head2, guid, companyName);
-            抬头客户资料(somethins, line, ref head2, true);
+            小票抬头(options, ref head, ref head2, guid, companyName);
+            抬头客户资料(options, line, ref head2, true);
             try
             {
                 string txtInvoice = orderList_hitory.txtInvoice;
@@ -317,7 +316,7 @@ namespace DORVOLIO.Restaurant
                 if (!string.IsNullOrWhiteSpace(txtInvoice) && txtInvoice.Contains(":"))
                 {
                     string[] invoiceParts = txtInvoice.Split(':');
-                    somethins.InvoiceInfo = "Cliente: \r\n  " + invoiceParts[0] + "\r\n  CIF: " + invoiceParts[1] + "\r\n  " + invoiceParts[2] + "   " + invoiceParts[5] + invoiceParts[3] + "\r\n  Tlf: " + invoiceParts[4] + "\r\n";
+                    options.InvoiceInfo = "Cliente: \r\n  " + invoiceParts[0] + "\r\n  CIF: " + invoiceParts[1] + "\r\n  " + invoiceParts[2] + "   " + invoiceParts[5] + invoiceParts[3] + "\r\n  Tlf: " + invoiceParts[4] + "\r\n";
                 }
             }
             catch { }
@@ -326,16 +325,16 @@ namespace DORVOLIO.Restaurant
             head2 = head2.PadRight(width, ' ') + Environment.NewLine + Environment.NewLine;
             dateLine = GetConfig(ConfigKey.CFG_RP_Date) + orderList_hitory.OrderDate.Value.ToString("dd/MM/yyyy");
             dateLine = dateLine.PadRight(width, ' ') + Environment.NewLine;
-            if (somethins.Head != null)
+            if (options.Head != null)
             {
-                ticketNo = somethins.Head;
+                ticketNo = options.Head;
             }
             else if (_url != null && _url.Length > 0)
             {
                 dateLine = "";
                 ticketNo = "";
             }
-            else if (!string.IsNullOrEmpty(_invoiceID) || (somethins.InvoiceInfo != null && string.IsNullOrWhiteSpace(somethins.InvoiceInfo)))
+            else if (!string.IsNullOrEmpty(_invoiceID) || (options.InvoiceInfo != null && string.IsNullOrWhiteSpace(options.InvoiceInfo)))
             {
                 ticketNo = GetConfig(ConfigKey.CFG_RP_Invoice) + _facturaID;
             }
@@ -345,7 +344,7 @@ namespace DORVOLIO.Restaurant
             }
             else
             {
-                ticketNo = GetConfig(ConfigKey.CFG_RP_OrderNo) + somethins.OrderID.ToString();
+                ticketNo = GetConfig(ConfigKey.CFG_RP_OrderNo) + options.OrderID.ToString();
             }
             // A null ticketNo stays null, so the result is just the newline.
             ticketNo = ticketNo?.PadRight(width, ' ') + Environment.NewLine;
@@ -360,9 +359,9 @@ namespace DORVOLIO.Restaurant
             header += head2;
             header += dateLine;
             header += ticketNo;
-            if (!string.IsNullOrWhiteSpace(somethins.InvoiceInfo))
+            if (!string.IsNullOrWhiteSpace(options.InvoiceInfo))
             {
-                header = header + line + somethins.InvoiceInfo + line + Environment.NewLine;
+                header = header + line + options.InvoiceInfo + line + Environment.NewLine;
             }
 
             string body = "";
@@ -376,7 +375,7 @@ namespace DORVOLIO.Restaurant
             body += GetConfig(ConfigKey.CFG_RP_Amount).PadLeft(6, pad);
             body += Environment.NewLine;
             body += line;
-            List<Orders_hitory_Details> orderDetList_hitory = GetTicketDetailsHitory(somethins.OrderID);
+            List<Orders_hitory_Details> orderDetList_hitory = GetTicketDetailsHitory(options.OrderID);
             foreach (Orders_hitory_Details orders_Details in orderDetList_hitory)
             {
                 body += orders_Details.Quantity.ToString("F0").PadRight(4, pad);
@@ -401,7 +400,7 @@ namespace DORVOLIO.Restaurant
             }
             body += line;
 
-            string foot = string.IsNullOrWhiteSpace(_printerName) ? "" : "Impresion：" + _printerName + Environment.NewLine + somethins.Remark;
+            string foot = string.IsNullOrWhiteSpace(_printerName) ? "" : "Impresion：" + _printerName + Environment.NewLine + options.Remark;
             try
             {
                 if (_url != null && _url.Length > 0)
@@ -416,14 +415,14 @@ namespace DORVOLIO.Restaurant
                 }
             }
             catch { }
-            foot = 票脚(somethins, foot);
+            foot = 票脚(options, foot);
 
             string totalPrefix = "";
             decimal subTotal = orderList_hitory.SubTotal.GetValueOrDefault();
             string total = string.Format("{0}{1}{2:N2}{3}", totalPrefix, GetConfig(ConfigKey.CFG_RP_Total), subTotal, Environment.NewLine);
             if (GetConfigBool(ConfigKey.CFG_PrintShortOrderNo))
             {
-                string shortNo = somethins != null ? somethins.OrderID.ToString() : null;
+                string shortNo = options != null ? options.OrderID.ToString() : null;
                 try
                 {
                     // Only the last three digits of the order number are shown, e.g. 12345 prints
@@ -447,49 +446,49 @@ namespace DORVOLIO.Restaurant
         }
 
 
-        string 抬头客户资料(PrintOptions somethins, string input2, ref string head2, bool Orders_hitory = false)
+        string 抬头客户资料(PrintOptions options, string separator, ref string head2, bool Orders_hitory = false)
         {
-            if (somethins.CustomerInfo?.CompanyName?.Length > 0)
+            if (options.CustomerInfo?.CompanyName?.Length > 0)
             {
                 // A null ShipCustomerID comes back as '0', so "0" means the order has no delivery
                 // customer.
-                string shipTotal = SQLservice.SQL_quiry1(string.Format("SELECT case when ShipCustomerID is null then '0' else ShipCustomerID end  FROM {0} where OrderID={1}", Orders_hitory ? "Orders_hitory" : "Orders", somethins.OrderID));
-                var regexPhone = GetConfigBool(ConfigKey.CFG_takeaway_phoneKey) && somethins.CustomerInfo?.Phone?.Length == GetConfigInt(ConfigKey.CFG_takeaway_phoneKeyLength , 0);
-                var takeype = somethins.Remark.Contains("Forma: 外 卖") || somethins.Remark.Contains("Forma: TakeAway") || somethins.Remark.Contains("Forma: Para llevar");
+                string shipCustomerID = SQLservice.SQL_quiry1(string.Format("SELECT case when ShipCustomerID is null then '0' else ShipCustomerID end  FROM {0} where OrderID={1}", Orders_hitory ? "Orders_hitory" : "Orders", options.OrderID));
+                var regexPhone = GetConfigBool(ConfigKey.CFG_takeaway_phoneKey) && options.CustomerInfo?.Phone?.Length == GetConfigInt(ConfigKey.CFG_takeaway_phoneKeyLength , 0);
+                var isTakeaway = options.Remark.Contains("Forma: 外 卖") || options.Remark.Contains("Forma: TakeAway") || options.Remark.Contains("Forma: Para llevar");
 
                 //这里有顺序，地址，城市/邮编，电话
-                if (shipTotal != "0" && (regexPhone || takeype))
+                if (shipCustomerID != "0" && (regexPhone || isTakeaway))
                 {
-                    head2 += Environment.NewLine + input2 + GetConfig(ConfigKey.CFG_RP_Customer) + somethins.CustomerInfo.CompanyName + Environment.NewLine;
-                    if (string.IsNullOrWhiteSpace(somethins.ShipType))
+                    head2 += Environment.NewLine + separator + GetConfig(ConfigKey.CFG_RP_Customer) + options.CustomerInfo.CompanyName + Environment.NewLine;
+                    if (string.IsNullOrWhiteSpace(options.ShipType))
                     {
-                        somethins.ShipType = "takeaway";
+                        options.ShipType = "takeaway";
                     }
                 }
                 else
                 {
-                    head2 += Environment.NewLine + GetConfig(ConfigKey.CFG_RP_Mesa1) + somethins.CustomerInfo.CompanyName + Environment.NewLine;
-                    if (string.IsNullOrWhiteSpace(somethins.ShipType))
+                    head2 += Environment.NewLine + GetConfig(ConfigKey.CFG_RP_Mesa1) + options.CustomerInfo.CompanyName + Environment.NewLine;
+                    if (string.IsNullOrWhiteSpace(options.ShipType))
                     {
-                        somethins.ShipType = "inside";
+                        options.ShipType = "inside";
                     }
                 }
-                if (!string.IsNullOrWhiteSpace(somethins.CustomerInfo.CompanyTaxNumber))
+                if (!string.IsNullOrWhiteSpace(options.CustomerInfo.CompanyTaxNumber))
                 {
-                    head2 = 读取抬头信息("NIF: "+somethins.CustomerInfo.CompanyTaxNumber, head2);
+                    head2 = 读取抬头信息("NIF: "+options.CustomerInfo.CompanyTaxNumber, head2);
                 }
-                head2 = 读取抬头信息(somethins.CustomerInfo.Address, head2, false, "");
-                head2 = 读取抬头信息(somethins.CustomerInfo.City, head2, false, ",");
-                head2 = 读取抬头信息(somethins.CustomerInfo.PostalCode, head2, true, ",");
+                head2 = 读取抬头信息(options.CustomerInfo.Address, head2, false, "");
+                head2 = 读取抬头信息(options.CustomerInfo.City, head2, false, ",");
+                head2 = 读取抬头信息(options.CustomerInfo.PostalCode, head2, true, ",");
                 // The phone is skipped when it was used as the customer name, to avoid printing it
                 // twice.
-                if (somethins.CustomerInfo.CompanyName != somethins.CustomerInfo.Phone)
+                if (options.CustomerInfo.CompanyName != options.CustomerInfo.Phone)
                 {
-                    head2 = 读取抬头信息(somethins.CustomerInfo.Phone, head2, false, GetConfig(ConfigKey.CFG_RP_Tel));
+                    head2 = 读取抬头信息(options.CustomerInfo.Phone, head2, false, GetConfig(ConfigKey.CFG_RP_Tel));
                 }
-                if (!GetConfigBool(ConfigKey.CFG_NoPrintBarcodePhone) && !string.IsNullOrEmpty(somethins.CustomerInfo.CompanyTaxNumber) && GetConfig(ConfigKey.CFG_Barcode_TextPrint) != GetConfig(ConfigKey.CFG_Barcode_TextKET))
+                if (!GetConfigBool(ConfigKey.CFG_NoPrintBarcodePhone) && !string.IsNullOrEmpty(options.CustomerInfo.CompanyTaxNumber) && GetConfig(ConfigKey.CFG_Barcode_TextPrint) != GetConfig(ConfigKey.CFG_Barcode_TextKET))
                 {
-                    head2 = 读取抬头信息(somethins.CustomerInfo.CompanyTaxNumber, head2, false, GetConfig(ConfigKey.CFG_Barcode_TextPrint));
+                    head2 = 读取抬头信息(options.CustomerInfo.CompanyTaxNumber, head2, false, GetConfig(ConfigKey.CFG_Barcode_TextPrint));
                 }
             }
             return head2;
@@ -519,9 +518,9 @@ namespace DORVOLIO.Restaurant
             return commands;
         }
 
-        string 票脚(PrintOptions somethins, string foot)
+        string 票脚(PrintOptions options, string foot)
         {
-            foot += somethins.Remark;
+            foot += options.Remark;
             if (!string.IsNullOrWhiteSpace(GetConfig(ConfigKey.CFG_Payment_service)))
                 foot += Environment.NewLine + GetConfig(ConfigKey.CFG_Payment_service);
             if (!string.IsNullOrWhiteSpace(GetConfig(ConfigKey.CFG_Ticket_thanks)))
@@ -532,14 +531,14 @@ namespace DORVOLIO.Restaurant
             return foot;
         }
 
-        void 小票抬头(PrintOptions somethins, ref string head, ref string head2, string Guid, string CompanyName)
+        void 小票抬头(PrintOptions options, ref string head, ref string head2, string Guid, string CompanyName)
         {
             // The shop name decides the header source; without it the caller's Head2 is used, then
             // a WeChat line from Guid or CompanyName.
             if (!string.IsNullOrWhiteSpace(GetConfig(ConfigKey.CFG_Shop_name)))
             {
                 head = head + GetConfig(ConfigKey.CFG_Shop_name) + Environment.NewLine;
-                head = 读取抬头信息(somethins.CompanyName2, head, true, "");
+                head = 读取抬头信息(options.CompanyName2, head, true, "");
                 head2 = 读取抬头信息(GetConfig(ConfigKey.CFG_Shop_Owner), head2);
                 head2 = 读取抬头信息(GetConfig(ConfigKey.CFG_Shop_NIF), head2, true);
                 head2 = 读取抬头信息(GetConfig(ConfigKey.CFG_Shop_Addr), head2);
@@ -548,7 +547,7 @@ namespace DORVOLIO.Restaurant
                 head2 = 读取抬头信息(GetConfig(ConfigKey.CFG_Shop_TEL), head2, false, Environment.NewLine + "Tel: ");
                 head2 = 读取抬头信息(GetConfig(ConfigKey.CFG_wechat), head2, false, "  Wechat: ");
             }
-            else if (somethins.Head2 != null) head2 = somethins.Head2;
+            else if (options.Head2 != null) head2 = options.Head2;
             else if (Guid != null && CompanyName == null) head2 = "WeChat: " + Guid;
             else if (CompanyName != null) head2 = "WeChat: " + CompanyName;
         }

@@ -123,14 +123,12 @@ namespace DORVOLIO.Restaurant
 
         public Orders_hitory GetTicketHitory(int prnOrderID)
         {
-            var vtOrder = fsql.Select<Orders_hitory>().Where(a => a.FacturaID == prnOrderID).First();
-            return vtOrder;
+            return fsql.Select<Orders_hitory>().Where(a => a.FacturaID == prnOrderID).First();
         }
 
         public List<Orders_hitory_Details> GetTicketDetailsHitory(int prnOrderID)
         {
-            var lstOrderDetails = fsql.Select<Orders_hitory_Details>().Where(a => a.OrderID == prnOrderID).OrderBy(a => a.UserCode.Length).OrderBy(a => a.UserCode).ToList();
-            return lstOrderDetails;
+            return fsql.Select<Orders_hitory_Details>().Where(a => a.OrderID == prnOrderID).OrderBy(a => a.UserCode.Length).OrderBy(a => a.UserCode).ToList();
 
         }
 
@@ -190,9 +188,9 @@ namespace DORVOLIO.Restaurant
                          $"{g.Sum(a => a.TaxTotal):N2}    " +
                          $"{g.Sum(a => a.Total):N2}").ToList();
 
-            var Line1 = "Tipo    Base    IVA    Total" + Environment.NewLine;
-            taxlist.ForEach(a => { Line1 += a + Environment.NewLine; });
-            return Line1;
+            var taxTable = "Tipo    Base    IVA    Total" + Environment.NewLine;
+            taxlist.ForEach(a => { taxTable += a + Environment.NewLine; });
+            return taxTable;
         }
 
         public string 单据税率(List<Orders_hitory_Details> items)
@@ -201,9 +199,9 @@ namespace DORVOLIO.Restaurant
                          $"{g.Sum(a => a.BaseTotal):N2}    " +
                          $"{g.Sum(a => a.TaxTotal):N2}    " +
                          $"{g.Sum(a => a.Total):N2}").ToList();
-            var Line1 = "Tipo    Base    IVA    Total" + Environment.NewLine;
-            taxlist.ForEach(a => { Line1 += a + Environment.NewLine; });
-            return Line1;
+            var taxTable = "Tipo    Base    IVA    Total" + Environment.NewLine;
+            taxlist.ForEach(a => { taxTable += a + Environment.NewLine; });
+            return taxTable;
         }
 
         public long  OrderUnFinishCount() {

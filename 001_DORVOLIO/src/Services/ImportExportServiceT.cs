@@ -79,25 +79,25 @@ namespace DORVOLIO.Services
                             }
                         }
                     }
-                    var _ds = _data.Split('\t');
+                    var columns = _data.Split('\t');
                     // Three or more columns make a product and one column makes a category header.
                     // Lines with exactly two columns are dropped.
-                    if (_ds.Length > 2)
+                    if (columns.Length > 2)
                     {
                         var model = new ProductsImportRes()
                         {
-                            BarCode = _ds[0],
-                            UserCode = _ds[0],
-                            ProductName = _ds[1].TrimEnd('.'),
+                            BarCode = columns[0],
+                            UserCode = columns[0],
+                            ProductName = columns[1].TrimEnd('.'),
                         };
 
                         // A price that is not numeric leaves UnitPrice at its default.
-                        if (_ds[2].IsNum())
-                            model.UnitPrice = _ds[2].ToDecimal();
+                        if (columns[2].IsNum())
+                            model.UnitPrice = columns[2].ToDecimal();
                         model.CategoryName = CurrentCategory;
                         importDatas.Add(model);
                     }
-                    else if (_ds.Length == 1)
+                    else if (columns.Length == 1)
                     {
                         CurrentCategory = _data.TrimEnd('.').TrimEnd(':');
                     }
@@ -525,7 +525,7 @@ namespace DORVOLIO.Services
             var name = Guid.NewGuid();
             // The query has a two-minute timeout. Purchase price and stock are always exported as
             // 0.
-            var adddata = Startup.fsql().Select<ResProducts>().CommandTimeout(2 * 60).ToList(a => new ProductsImportRes()
+            return Startup.fsql().Select<ResProducts>().CommandTimeout(2 * 60).ToList(a => new ProductsImportRes()
             {
                 UserCode = a.UserCode,
                 BarCode = a.BarCode,
@@ -541,9 +541,6 @@ namespace DORVOLIO.Services
                 UnitPrice2 = a.UnitPrice2,
                 Tax = a.Tax ?? 0,
             });
-
-
-            return adddata;
         }
 
     }
