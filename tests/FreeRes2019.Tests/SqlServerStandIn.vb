@@ -9,7 +9,7 @@ Public NotInheritable Class SqlServerStandIn
     Inherits StandInProgram
 
     Public Sub New()
-        MyBase.New("SqlServer", "res-test-", Function(port, folder) $"--port {port} --data ""{folder}"" --init res_data=""{Path.Combine(RepositoryRoot(), "002_FreeRes2019", "src", "res_data.sql")}""")
+        MyBase.New("SqlServer", "res-test-", Function(port, folder) $"--port {port} --data ""{folder}"" --init res_data=""{Path.Combine(RepositoryRoot(), "FreeRes2019", "src", "res_data.sql")}""")
         WaitForPort(Port, process)
     End Sub
 

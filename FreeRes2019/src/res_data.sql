@@ -1,7 +1,7 @@
 -- Base schema of the res_data database: the tables the program reads and writes but no code creates.
 -- Columns that ClassUpdateDB.updateDB / Rservice.UpdateDB add or create later (configWeb, CusGroupName,
 -- TaskList, OpeLog, E_Invoice, Orders.HisTotal, Config.webaut, ...) are left to that upgrade, which
--- runs on the first start. Column types follow the C# models (003_DORVOLIO/src/DORVOLIO/Models).
+-- runs on the first start. Column types follow the C# models (DORVOLIO/src/Models).
 -- Orders.InvoiceLabel is here for its default: the main invoice series is the one whose label is empty
 -- (DATALENGTH(InvoiceLabel)=0); the upgrade's own ALTER TABLE ... ADD InvoiceLabel then finds it there.
 
