@@ -21,7 +21,7 @@ namespace DORVOLIO.Restaurant
         /// Fills the request from the order: series and number, date, lines and, for a full invoice, the
         /// customer it is made out to (Service_TicketBAI reads the order).
         /// </summary>
-        private void GetInvoiceFromOrder(FacturasAlta fAlta, Destinatario destinatario, List<k<decimal, string, decimal, decimal?, decimal, decimal, float>> InvoiceDetails, int OrderID, float defaultTax, InvoiceFormat invoiceFormat)
+        private void GetInvoiceFromOrder(FacturasAlta fAlta, Destinatario destinatario, List<InvoiceLine<decimal, string, decimal, decimal?, decimal, decimal, float>> InvoiceDetails, int OrderID, float defaultTax, InvoiceFormat invoiceFormat)
         {
             var generated = Service_TicketBAI.FacturasAlta_Generar(OrderID, fAlta.factura.cabecera.IDEmisorFactura, defaultTax);
             fAlta.titular = generated.titular;

@@ -28,7 +28,7 @@ namespace DORVOLIO.Restaurant
             {
                 #region === 变量 ===
                 Destinatario destinatario;
-                List<k<decimal, string, decimal, decimal?, decimal, decimal, float>> InvoiceDetails;
+                List<InvoiceLine<decimal, string, decimal, decimal?, decimal, decimal, float>> InvoiceDetails;
                 FacturasAlta fAlta;
                 InvoiceFormat invoiceFormat = InvoiceFormat.正常;
                 String activejson, activejson2;
@@ -62,7 +62,7 @@ namespace DORVOLIO.Restaurant
 
            
 
-                InvoiceDetails = new List<k<decimal, string, decimal, decimal?, decimal, decimal, float>>();
+                InvoiceDetails = new List<InvoiceLine<decimal, string, decimal, decimal?, decimal, decimal, float>>();
 
                 #endregion
                 #region === 查询发票是否已有生成记录 ===

@@ -397,7 +397,7 @@ namespace DORVOLIO.TicketBAI
     /// <summary>
     /// One invoice line kept as seven values.
     /// </summary>
-    public class k<T1, T2, T3, T4, T5, T6, T7>
+    public class InvoiceLine<T1, T2, T3, T4, T5, T6, T7>
     {
     }
 
