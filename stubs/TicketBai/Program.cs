@@ -147,7 +147,7 @@ object Anulacion(JsonObject r)
     return Answer(x);
 }
 
-// Look up a registered invoice: FacturaExistQueryParam (flat), FacturaExist or a whole FacturasAlta.
+// Look up a registered invoice: FacturaExistQueryParam (flat) or FacturaExist.
 object Datos(JsonObject r)
 {
     try
