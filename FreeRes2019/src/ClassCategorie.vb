@@ -85,6 +85,7 @@ Public Class ClassCategorie
                     iMax += 1
                 Next
             Catch ex As Exception
+                MsgBox(ex.Message())
             End Try
 
             ' Editors beyond the loaded categories are hidden, not removed, so a later refresh can
@@ -134,6 +135,9 @@ Public Class ClassCategorie
                                    ByVal flpApp As FlowLayoutPanel)
 
         flpApp.SuspendLayout()
+        For iOld = flpApp.Controls.Count - 1 To 0 Step -1
+            flpApp.Controls(iOld).Dispose()
+        Next
         flpApp.Controls.Clear()
         Dim _UcCategories_All As New UcCategories
         _UcCategories_All.CategoryAll()
@@ -154,6 +158,7 @@ Public Class ClassCategorie
                 flpApp.Controls.AddRange(myControls.ToArray)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message())
         End Try
         ' The last button is added even when loading categories fails.
         Dim _UcCategories_Last As New UcCategories
