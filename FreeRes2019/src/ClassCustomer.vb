@@ -110,6 +110,8 @@ ORDER BY {0}  CusGroup,LEN(Customers.CustomerID), Customers.CustomerID ", IIf(My
         Catch ex As Exception
             MsgBox(ex.Message)
 
+        Finally
+            db.Close()
         End Try
         flpApp.ResumeLayout()
     End Sub
@@ -161,6 +163,8 @@ ORDER BY {0}  CusGroup,LEN(Customers.CustomerID), Customers.CustomerID ", IIf(My
                     AddHandler ucdesk.ProductName.MouseClick, AddressOf BtnClick
                     AddHandler ucdesk.ProductName2.MouseClick, AddressOf BtnClick
                     AddHandler ucdesk.UnitPrice.MouseClick, AddressOf BtnClick
+                    AddHandler ucdesk.LostFocus, AddressOf BtnLostFocus
+                    AddHandler ucdesk.GotFocus, AddressOf BtnGotFocus
 
                 End If
                 ' A customer colour overrides the status colour unless it is empty or "White".
@@ -231,7 +235,7 @@ ORDER BY {0}  CusGroup,LEN(Customers.CustomerID), Customers.CustomerID ", IIf(My
                     ctrl.Visible = False
                     ctrl.Tag = Nothing
                     If ctrl IsNot Nothing Then
-                        ctrl.Name = "flpDesk" & idDeskctrl
+                        ctrl.Name = "flpDesk" & i
                         ctrl.ProductName.Text = ""
                         ctrl.UnitPrice.Text = ""
 
@@ -350,6 +354,7 @@ ORDER BY Customers.CusGroup"
             db.Close()
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
         Try
@@ -411,6 +416,7 @@ ORDER BY Customers.CusGroup"
                 ctrl.CheckBoxDel.Checked = False
                 ctrl.CheckBoxDel.Visible = False
                 AddHandler ctrl.btnAdd.Click, AddressOf BtnClick
+                AddHandler ctrl.btnSelect.Click, AddressOf BtnClick
                 flpApp.Controls.Add(ctrl)
 
             Next
@@ -453,8 +459,13 @@ ORDER BY Customers.CusGroup"
             ctrl.CheckBoxDel.Checked = False
             ctrl.CheckBoxDel.Visible = False
 
-            ' Suggested new ID is the customer count plus one, e.g. 40 customers gives "41".
-            ctrl.CustomerID.Text = SQL_quiry1("SELECT count(CustomerID)+1 FROM Customers", True)
+            ' Suggested new ID starts at the customer count plus one, e.g. 40 customers gives "41",
+            ' and moves up past any ID already in use.
+            Dim newCustomerID = SQL_quiry1("SELECT count(CustomerID)+1 FROM Customers", True)
+            While IsNumeric(newCustomerID) AndAlso DORVOLIO.Restaurant.Startup.fsql.Select(Of DORVOLIO.Models.Restaurant.ResCustomersLite)().Where(Function(a) a.CustomerID = newCustomerID).Count() > 0
+                newCustomerID = CInt(newCustomerID) + 1
+            End While
+            ctrl.CustomerID.Text = newCustomerID
             ctrl.CompanyName.Text = ""
             ctrl.Address.Text = ""
             ctrl.City.Text = ""
@@ -575,6 +586,9 @@ FROM      Customers LEFT OUTER JOIN
             db.Close()
 
         Catch ex As Exception
+            MsgBox(ex.Message)
+        Finally
+            db.Close()
         End Try
 
         Try
