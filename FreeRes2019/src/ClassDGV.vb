@@ -5,8 +5,9 @@ Public Class ClassDGV
     '********手写添加sql连接数据,查询出Datagridview********
     Public Shared Function 连接数据库(ByVal Sql As String, con As String) As DataTable
         ' This local hides the shared mycon field of the same name.
-        Dim mycon As New SqlConnection(con)
-        mycon.Open()
+        Using mycon As New SqlConnection(con)
+            mycon.Open()
+        End Using
         '创建一个SqlDataAdapater
         Dim adapter As New SqlDataAdapter(Sql, con)
         Dim myTable As New DataTable
