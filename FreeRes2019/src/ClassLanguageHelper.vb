@@ -139,7 +139,11 @@ Public Class ClassLanguageHelper
 
             ElseIf TypeOf Control2 Is CheckedListBox Then
                 For Each Item As Object In CType(Control2, CheckedListBox).Items
-                    HiDpiSize(Item, gstrAppCulture, resources)
+                    Try
+                        HiDpiSize(Item, gstrAppCulture, resources)
+                    Catch ex As Exception
+
+                    End Try
 
                 Next
             ElseIf TypeOf Control2 Is DataGridView Then
