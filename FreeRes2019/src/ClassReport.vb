@@ -110,6 +110,7 @@ Public Class ClassReport
                 flpApp.Controls.AddRange(ctlListall.ToArray)
             End If
         Catch ex As Exception
+            MsgBox("加载报表失败," & ex.Message)
         End Try
         FormRes.LabelIvaDetalis.Text = itemsMaster.IvaDetalles
         flpApp.ResumeLayout()
@@ -192,7 +193,7 @@ Public Class ClassReport
                 Dim itemsMaster = rs.ProductUnitsOnOrder()
                 ' The exported columns follow this order. Total is price times units, and missing
                 ' units count as 0.
-                lastItems = itemsMaster.Select(Function(x) CObj(New With {x.CategoryName, x.ProductName, .UnitsOnOrder = CInt(x.UnitsOnOrder), .Total = x.UnitPrice * x.UnitsOnOrder.GetValueOrDefault})).ToList()
+                lastItems = itemsMaster.Select(Function(x) CObj(New With {x.CategoryName, x.ProductName, .UnitsOnOrder = CInt(x.UnitsOnOrder.GetValueOrDefault), .Total = x.UnitPrice * x.UnitsOnOrder.GetValueOrDefault})).ToList()
 
                 Try
                     For Each item As DORVOLIO.Models.Restaurant.ResProducts In itemsMaster
@@ -207,11 +208,11 @@ Public Class ClassReport
                         flpApp.Controls.AddRange(ctlListall.ToArray)
                     End If
                 Catch ex As Exception
-
+                    MsgBox("加载报表失败," & ex.Message)
                 End Try
             Case ReportType.销售排行按类别
                 Dim itemsMaster = rs.ProductUnitsOnOrderByCategory()
-                lastItems = itemsMaster.Select(Function(x) CObj(New With {x.CategoryName, x.ProductName, .UnitsOnOrder = CInt(x.UnitsOnOrder), .Total = x.UnitPrice * x.UnitsOnOrder.GetValueOrDefault})).ToList()
+                lastItems = itemsMaster.Select(Function(x) CObj(New With {x.CategoryName, x.ProductName, .UnitsOnOrder = CInt(x.UnitsOnOrder.GetValueOrDefault), .Total = x.UnitPrice * x.UnitsOnOrder.GetValueOrDefault})).ToList()
                 Try
                     For Each item As DORVOLIO.Models.Restaurant.ResProducts In itemsMaster
                         Dim ucReportDay = New UcReportDay
@@ -225,7 +226,7 @@ Public Class ClassReport
                         flpApp.Controls.AddRange(ctlListall.ToArray)
                     End If
                 Catch ex As Exception
-
+                    MsgBox("加载报表失败," & ex.Message)
                 End Try
             Case ReportType.类别销售排行
                 Dim itemsMaster = rs.ProductCategoryUnitsOnOrder()
@@ -245,7 +246,7 @@ Public Class ClassReport
                         flpApp.Controls.AddRange(ctlListall.ToArray)
                     End If
                 Catch ex As Exception
-
+                    MsgBox("加载报表失败," & ex.Message)
                 End Try
         End Select
 
