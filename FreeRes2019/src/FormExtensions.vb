@@ -3,10 +3,11 @@ Imports System.Windows.Forms
 
 Public Class FormExtensions
     Public Shared Function GetDisplayScaleFactor(f As Form) As Single
-        Dim g As Graphics = f.CreateGraphics()
-        Dim x As Single = g.DpiX
-        Dim y As Single = g.DpiY
-        ' Example: 144 DPI gives 1.5; vertical DPI is ignored.
-        Return x / 96
+        Using g As Graphics = f.CreateGraphics()
+            Dim x As Single = g.DpiX
+            Dim y As Single = g.DpiY
+            ' Example: 144 DPI gives 1.5; vertical DPI is ignored.
+            Return x / 96
+        End Using
     End Function
 End Class
