@@ -44,8 +44,9 @@ Public Class FormImportDatas
     Public Shared Function SmartCombine(fallback As BindingList(Of ProductsImportRes), translated As IEnumerable(Of ProductsImportRes)) As IEnumerable(Of ProductsImportRes)
         ' Items from translated come first, then fallback items whose BarCode is not in
         ' translated. Example: fallback A,B and translated B,C give B (new),C,A. Duplicates inside
-        ' translated are kept, and a translated item with a null BarCode throws when compared.
-        Return translated.Concat(fallback.Where(Function(p) Not translated.Any(Function(x) x.BarCode.Equals(p.BarCode))))
+        ' translated are kept, and a translated item with a null BarCode matches only fallback items
+        ' whose BarCode is also null.
+        Return translated.Concat(fallback.Where(Function(p) Not translated.Any(Function(x) Object.Equals(x.BarCode, p.BarCode))))
     End Function
 
     Private Sub 显示数据和导出(Of T As {New, Class})(alist As IEnumerable(Of T), name As String)
@@ -146,33 +147,38 @@ Public Class FormImportDatas
         If Me.OpenFileDialog1.ShowDialog = DialogResult.OK Then
             Me.UploadFileName = Me.OpenFileDialog1.FileName
             Me.Text = "读取中..."
-            ' Rows are mapped to ProductsImportRes by the header names in the first row, starting
-            ' at A1.
-            Dim ItemsAll As IEnumerable(Of ProductsImportRes) = Await MiniExcel.QueryAsync(Of ProductsImportRes)(Me.UploadFileName, Nothing, ExcelType.UNKNOWN, "A1", Nothing, Nothing) '读取文件换成一个list列表，array
-            If ItemsAll Is Nothing Then
-                MsgBox("文件导入失败")
-                ' On failure the title shows the rows already in the grid.
+            Try
+                ' Rows are mapped to ProductsImportRes by the header names in the first row, starting
+                ' at A1.
+                Dim ItemsAll As IEnumerable(Of ProductsImportRes) = Await MiniExcel.QueryAsync(Of ProductsImportRes)(Me.UploadFileName, Nothing, ExcelType.UNKNOWN, "A1", Nothing, Nothing) '读取文件换成一个list列表，array
+                If ItemsAll Is Nothing Then
+                    MsgBox("文件导入失败")
+                    ' On failure the title shows the rows already in the grid.
+                    Me.Text = String.Format("资料导入,记录[{0}]", Me.DgvProducts.RowCount)
+                    Exit Sub
+                End If
+                Me.Text = String.Format("资料导入,记录[{0}]", ItemsAll.Count)
+                Dim mergedItems As IEnumerable(Of ProductsImportRes)
+                ' By default the new file wins per BarCode, and earlier edited rows with other
+                ' barcodes are kept.
+                If 不保留现有列表 Then
+                    mergedItems = ItemsAll
+                Else
+                    '智能合并,更新编辑后的列表和itemall重新导入的列表
+                    mergedItems = SmartCombine(Me.Items, ItemsAll).ToList()
+                End If
+                ' The grid is unbound while the list is filled, then bound back, as in 清空.
+                Me.DgvProducts.DataSource = Nothing
+                Me.Items.Clear()
+                For Each item In mergedItems
+                    Me.Items.Add(item)
+                Next
+                Me.DgvProducts.DataSource = Me.Items
+                MsgBox("文件导入完毕")
+            Catch ex As Exception
+                MsgBox("文件导入失败:" & ex.Message)
                 Me.Text = String.Format("资料导入,记录[{0}]", Me.DgvProducts.RowCount)
-                Exit Sub
-            End If
-            Me.Text = String.Format("资料导入,记录[{0}]", ItemsAll.Count)
-            Dim mergedItems As IEnumerable(Of ProductsImportRes)
-            ' By default the new file wins per BarCode, and earlier edited rows with other
-            ' barcodes are kept.
-            If 不保留现有列表 Then
-                mergedItems = ItemsAll
-            Else
-                '智能合并,更新编辑后的列表和itemall重新导入的列表
-                mergedItems = SmartCombine(Me.Items, ItemsAll)
-            End If
-            ' The grid is unbound while the list is filled, then bound back, as in 清空.
-            Me.DgvProducts.DataSource = Nothing
-            Me.Items.Clear()
-            For Each item In mergedItems
-                Me.Items.Add(item)
-            Next
-            Me.DgvProducts.DataSource = Me.Items
-            MsgBox("文件导入完毕")
+            End Try
         End If
     End Sub
     Sub 批量添加商品资料(Optional ByVal itemsBatch As List(Of ProductsImportRes) = Nothing)
@@ -191,6 +197,7 @@ Public Class FormImportDatas
         '每次点执行都要重建
         If cts执行添加 IsNot Nothing Then cts执行添加.Dispose()
         cts执行添加 = New Threading.CancellationTokenSource
+        Dim cts本次 = cts执行添加
 
         '后台TaskRun开始吧消息传回ui主线程
         Dim tDisplyLogInfo = Task.Run(
@@ -229,8 +236,8 @@ Public Class FormImportDatas
                                            End If
                                        End Sub)
                                 ' Clearing the source is what stops the progress loop above.
-                                cts执行添加?.Dispose()
-                                cts执行添加 = Nothing
+                                If cts执行添加 Is cts本次 Then cts执行添加 = Nothing
+                                cts本次.Dispose()
                                 Await Task.Delay(1000)
                                 Invoke(Sub()
                                            Me.Text = "完成资料导入"
