@@ -19,7 +19,7 @@ Public Class FormMonitor2
 
         initOrderDetalisMonitor2(flpOrderDetalis)
 
-        log("初始化线程2完成-flpOrderDetalis", (Now - starttime).Milliseconds.ToString)
+        log("初始化线程2完成-flpOrderDetalis", (Now - starttime).TotalMilliseconds.ToString)
     End Sub
 
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
@@ -50,7 +50,7 @@ Public Class FormMonitor2
             '
             Dim _Controlist As New List(Of Control)
             Dim sqlcmd As New SqlClient.SqlCommand
-            Dim mydr As SqlClient.SqlDataReader
+            Dim mydr As SqlClient.SqlDataReader = Nothing
             Dim mycon As New SqlClient.SqlConnection(G.ConnectionString)
             Try
                 mycon.Open()
@@ -93,7 +93,11 @@ Public Class FormMonitor2
                 If _Controlist.Count > 0 Then .Controls.AddRange(_Controlist.ToArray)
 
             Catch ex As Exception
-
+                MsgBox(ex.Message)
+            Finally
+                If mydr IsNot Nothing Then mydr.Close()
+                sqlcmd.Dispose()
+                mycon.Close()
             End Try
             ' Outside the Try, so layout resumes even when the query fails.
             .ResumeLayout()
