@@ -44,6 +44,7 @@ Partial Public Class FormRes
         Next
         Dim pacthCmdTXT As String = "
 @echo off 
+cd /d ""%~dp0""
 @Taskkill /f /im FreeRes2019.exe
 @Taskkill /f /im FreeRes2019.exe
 @echo 请稍等片刻  ESPERA PORFAVOR
@@ -54,21 +55,24 @@ xcopy Patch\es\*.*  es\*.* /y
 xcopy Patch\it\*.*  it\*.* /y
 @echo 安装完成  Finalizar actulizar
 start """" ""FreeRes2019.exe"" "
-        My.Computer.FileSystem.WriteAllText("PatchN.cmd", pacthCmdTXT, False, System.Text.Encoding.Default)
+        My.Computer.FileSystem.WriteAllText(G.AppPath & "\PatchN.cmd", pacthCmdTXT, False, System.Text.Encoding.Default)
         If Not UseTempPath Then
-            Shell("PatchN.cmd", AppWinStyle.NormalFocus)
+            Shell("""" & G.AppPath & "\PatchN.cmd""", AppWinStyle.NormalFocus)
         End If
     End Sub
 
     Public Shared Sub DownFile(ByVal URL As String, ByVal Filename As String, Optional Prog As ProgressBar = Nothing)
         If Prog IsNot Nothing Then Prog.Visible = True
+        Dim MyWebResonse As HttpWebResponse = Nothing
+        Dim MyWebContent As Stream = Nothing
+        Dim MyStream As Stream = Nothing
         Try
             Dim Myreq As HttpWebRequest = DirectCast(HttpWebRequest.Create(URL), HttpWebRequest)
-            Dim MyWebResonse As HttpWebResponse = DirectCast(Myreq.GetResponse(), HttpWebResponse)
+            MyWebResonse = DirectCast(Myreq.GetResponse(), HttpWebResponse)
             Dim MyFileSize As Long = MyWebResonse.ContentLength
             If Prog IsNot Nothing Then Prog.Maximum = MyFileSize
-            Dim MyWebContent As Stream = MyWebResonse.GetResponseStream()
-            Dim MyStream As Stream = New FileStream(Filename, FileMode.Create)
+            MyWebContent = MyWebResonse.GetResponseStream()
+            MyStream = New FileStream(Filename, FileMode.Create)
             Dim TotalLen As Long = 0
             Dim ReadCount As Integer
             Dim MyBuffer As Byte() = New Byte(1024) {}
@@ -84,6 +88,9 @@ start """" ""FreeRes2019.exe"" "
             MyStream.Close()
             MyWebContent.Close()
         Finally
+            If MyStream IsNot Nothing Then MyStream.Close()
+            If MyWebContent IsNot Nothing Then MyWebContent.Close()
+            If MyWebResonse IsNot Nothing Then MyWebResonse.Close()
         End Try
         If Prog IsNot Nothing Then Prog.Visible = False
     End Sub
