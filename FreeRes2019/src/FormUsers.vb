@@ -37,7 +37,7 @@ Public Class FormUsers
                                                       item = DgvTaget.CurrentRow.DataBoundItem
 
                                                       '如果密码没有被修改则不更新
-                                                      If item.UserPW.StartsWith("*") OrElse item.UserPW.EndsWith("*") Then
+                                                      If If(item.UserPW, "").StartsWith("*") OrElse If(item.UserPW, "").EndsWith("*") Then
                                                           service.UpdateUserResIgnorePassword(item)
                                                       Else
                                                           service.UpdateUserRes(item)
@@ -67,6 +67,7 @@ Public Class FormUsers
     End Sub
     Private Sub UcCmdButtonDel_Click(sender As Object, e As EventArgs) Handles UcCmdButtonDel.Click
         If MsgBox("确定删除吗?", vbYesNo, "提示") = MsgBoxResult.Yes Then
+            If DgvTaget.CurrentRow Is Nothing Then Exit Sub
             item = DgvTaget.CurrentRow.DataBoundItem
             service.DeleteUser(item.EmployeeID)
             RefreshUserRes()
