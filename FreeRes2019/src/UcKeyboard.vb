@@ -72,7 +72,7 @@ Public Class UcKeyboard
             Case "+"
                 '' 加号
                 SendKeys.Send("{+}")
-                TextBoxInput.Text = ""
+                TextBoxInput.Text += key.ToString
             Case "-"
                 '' 减号
                 SendKeys.Send("{-}")
