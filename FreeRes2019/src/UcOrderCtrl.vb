@@ -169,9 +169,11 @@ Public Class UcOrderCtrl
             btnPopupOrderRemark.Tag = "btnPopupOrderRemark:" & nameSearchKey
             PictureMd5 = item.Picture
 
+            Dim oldName = ProductNameTb.Image, oldPrice = UnitPrice.Image, oldBg = Me.BackgroundImage
             ProductNameTb.Image = Nothing
             UnitPrice.Image = Nothing
             Me.BackgroundImage = Nothing
+            DisposeImage(oldName) : DisposeImage(oldPrice) : DisposeImage(oldBg)
             If disablePhoto OrElse item.Picture Is Nothing OrElse String.IsNullOrWhiteSpace(item.Picture) Then
                 '没有照片，需要文字显示产品名称
                 Dim 菜品编号 As String = If(service.GetConfigBool(ConfigKey.OrderMenuShowCodes), item.UserCode & " ", "")
@@ -260,8 +262,10 @@ Public Class UcOrderCtrl
                 Dim md5 = ClassProduct.getBytesMd5Hash(img)
                 If PictureMd5.Length > 0 AndAlso PictureMd5 <> md5 Then
                     '照片文件的MD5和DB中的记录不一致
+                    Dim oldBg = Me.BackgroundImage
                     Me.BackgroundImage = (New ImageConverter).ConvertFrom(
                         ClassProduct.DownloadPhotoFromDB(ProductID.ToInt, filename, Code))
+                    DisposeImage(oldBg)
                 End If
 
             ElseIf PictureMd5.Length > 0 Then
@@ -282,6 +286,8 @@ Public Class UcOrderCtrl
             If Me.BackgroundImage Is Nothing AndAlso Me.BackColor = Color.White Then
                 ProductNameTb.ForeColor = Color.Black
                 UnitPrice.ForeColor = Color.DimGray
+                ProductNameTb.Text = ProductNameStr
+                UnitPrice.Text = UnitPriceStr
             Else
                 Dim img As New DSAPI.图形图像.彩色文字图像
                 With img
@@ -295,7 +301,9 @@ Public Class UcOrderCtrl
                     .文字颜色 = Color.GreenYellow
                     .代码文本 = ProductNameStr '标签文本
                 End With
+                Dim oldName = ProductNameTb.Image
                 ProductNameTb.Image = img.输出图像
+                DisposeImage(oldName)
                 ProductNameTb.Text = ""
 
                 img = New 彩色文字图像
@@ -310,7 +318,9 @@ Public Class UcOrderCtrl
                     .文字颜色 = Color.GreenYellow
                     .代码文本 = UnitPriceStr '标签文本
                 End With
+                Dim oldPrice = UnitPrice.Image
                 UnitPrice.Image = img.输出图像
+                DisposeImage(oldPrice)
                 UnitPrice.Text = ""
             End If
 
@@ -339,7 +349,9 @@ Public Class UcOrderCtrl
                 .文字颜色 = Color.GreenYellow
                 .代码文本 = ProductNameStr '标签文本
             End With
+            Dim oldName = ProductNameTb.Image
             ProductNameTb.Image = img.输出图像
+            DisposeImage(oldName)
             ProductNameTb.Text = ""
 
             img = New 彩色文字图像
@@ -354,7 +366,9 @@ Public Class UcOrderCtrl
                 .文字颜色 = Color.GreenYellow
                 .代码文本 = UnitPriceStr '标签文本
             End With
+            Dim oldPrice = UnitPrice.Image
             UnitPrice.Image = img.输出图像
+            DisposeImage(oldPrice)
             UnitPrice.Text = ""
 
         Catch ex As Exception
@@ -378,6 +392,10 @@ Public Class UcOrderCtrl
                                    clic = False
                                End Sub)
                  End Function)
+    End Sub
+
+    Private Shared Sub DisposeImage(old As Image)
+        If old IsNot Nothing Then old.Dispose()
     End Sub
 
     Delegate Sub initDelegate()
