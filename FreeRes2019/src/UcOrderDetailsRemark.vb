@@ -127,11 +127,11 @@ Public Class UcOrderDetailsRemark
     Sub RefreshRemark()
 
         Try
-            ' First throws when no product matches. CategoryID then keeps its previous value. A
+            ' First throws when no product matches. CategoryID is then reset to -1. A
             ' null category becomes 0.
             CategoryID = Startup.fsql.Select(Of ResProducts)().Where(Function(a) a.UserCode = SQL_UserCode).Take(1).ToList(Function(a) If(a.CategoryID, 0)).First
         Catch ex As Exception
-
+            CategoryID = -1
         End Try
 
         ' Rows are grouped by name, remark, action and price. If several groups come back, each
@@ -152,9 +152,12 @@ Public Class UcOrderDetailsRemark
                 Try
                     ProductNameLb.Text = MyReader("ProductName").ToString
                     UnitPrice.Text = FormatNumber(MyReader("UnitPrice").ToString, 2)
-                    ' Values outside the editor's range of -100 to 9999 throw here. The inner
-                    ' catch then skips quantity, remark and action for this row.
-                    UnitPriceChg.Value = (FormatNumber(MyReader("UnitPrice").ToString, 2)).ToDecimal
+                    ' The editor's range is widened when a stored value falls outside it, so the
+                    ' stored price is kept.
+                    Dim storedPrice As Decimal = (FormatNumber(MyReader("UnitPrice").ToString, 2)).ToDecimal
+                    If storedPrice > UnitPriceChg.Maximum Then UnitPriceChg.Maximum = storedPrice
+                    If storedPrice < UnitPriceChg.Minimum Then UnitPriceChg.Minimum = storedPrice
+                    UnitPriceChg.Value = storedPrice
 
                     Quantity.Text = FormatNumber(MyReader("Quantity").ToString, 0, TriState.UseDefault, TriState.UseDefault, TriState.False)
                     ' The baseline is read back from the label, which is formatted without digit
@@ -336,6 +339,9 @@ GROUP BY Products.UserCode, Products.ProductName, Products.ProductName2, Product
 
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            If MyReader IsNot Nothing Then MyReader.Close()
+            SqlConnection1.Close()
         End Try
 
         '如果原来所在位置多,这次少,把多出来的清空
