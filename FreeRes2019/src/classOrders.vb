@@ -361,6 +361,9 @@ Public Class ClassOrders
                 ClassUpdateDB.updateDB(True)
             End If
 
+        Finally
+            cmd.Dispose()
+            connection.Dispose()
         End Try
         flpApp.ResumeLayout()
     End Sub
@@ -537,6 +540,9 @@ ORDER BY Categories.PrintGroup, DATALENGTH([Order Details].UserCode), [Order Det
         Catch ex As Exception
 
             MsgBox(ex.Message)
+        Finally
+            myCommand.Dispose()
+            connection.Dispose()
         End Try
         Try
             ' Leftover rows are emptied, untagged and hidden rather than removed, so the next
@@ -721,6 +727,9 @@ ORDER BY Categories.PrintGroup, DATALENGTH([Order Details].UserCode), [Order Det
         Catch ex As Exception
 
             MsgBox(ex.Message)
+        Finally
+            myCommand.Dispose()
+            connection.Dispose()
         End Try
         Try
             For i = index To flpApp.Controls.Count - 1
