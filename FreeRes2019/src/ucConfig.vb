@@ -31,8 +31,8 @@ Public Class UcConfig
         If cfgID = "" Then
             Exit Sub
         End If
-        ' Single quotes are doubled, and that doubled text is both stored and merged.
-        Dim val = kevalue.Text.Replace("'", "''")
+        ' The text is stored and merged exactly as typed.
+        Dim val = kevalue.Text
         item.kevalue = val
         service.UpdateConfig(item)
         Dim add As New JObject
