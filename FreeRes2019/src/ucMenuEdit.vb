@@ -450,12 +450,20 @@ Public Class UcMenuEdit
         ext.SelectAll(sender)
     End Sub
 
+    Dim categoryFocusFont As New Font("Microsoft Sans Serif", 14)
+    Dim categoryNormalFont As New Font("宋体", 12)
+
     Private Sub CategoryID_GotFocus(sender As Object, e As EventArgs) Handles CategoryID.GotFocus
-        Me.CategoryID.Font = New Font("Microsoft Sans Serif", 14)
+        Me.CategoryID.Font = categoryFocusFont
     End Sub
 
     Private Sub CategoryID_LostFocus(sender As Object, e As EventArgs) Handles CategoryID.LostFocus
-        Me.CategoryID.Font = New Font("宋体", 12)
+        Me.CategoryID.Font = categoryNormalFont
+    End Sub
+
+    Private Sub Me_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        categoryFocusFont.Dispose()
+        categoryNormalFont.Dispose()
     End Sub
 
     ''' <summary>
