@@ -152,7 +152,7 @@ Public Class ClassReport
                 flpApp.Controls.AddRange(ctlListall.ToArray)
             End If
         Catch ex As Exception
-
+            MsgBox("加载报表失败," & ex.Message)
         End Try
         flpApp.ResumeLayout()
 
