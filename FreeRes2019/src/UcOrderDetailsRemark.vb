@@ -193,6 +193,8 @@ Public Class UcOrderDetailsRemark
             MyReader.Close()
             SqlConnection1.Close()
         Catch ex As Exception
+        Finally
+            SqlConnection1.Close()
         End Try
 
         Try
