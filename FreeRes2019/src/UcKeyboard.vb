@@ -76,6 +76,7 @@ Public Class UcKeyboard
             Case "-"
                 '' 减号
                 SendKeys.Send("{-}")
+                TextBoxInput.Text += key.ToString
             Case "×"
                 FormRes.SplitContainerMain.Panel2Collapsed = True
                 TextBoxInput.Text = String.Empty
