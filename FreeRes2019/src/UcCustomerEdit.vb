@@ -193,8 +193,13 @@ Public Class UcCustomerEdit
     CheckBoxDel.Checked = False
     CheckBoxDel.Visible = False
 
-    ' The suggested ID is the count plus one, so 41 customers give "42". The box stays editable.
-    CustomerIDTb.Text = (service.GetCustomersCount(Nothing) + 1L).ToString
+    ' The suggested ID starts at the count plus one, so 41 customers give "42", and moves up past
+    ' any ID already in use. The box stays editable.
+    Dim suggestedID = (service.GetCustomersCount(Nothing) + 1L).ToString
+    While Startup.fsql.Select(Of ResCustomersLite)().Where(Function(a) a.CustomerID = suggestedID).Count() > 0
+      suggestedID = (CLng(suggestedID) + 1L).ToString
+    End While
+    CustomerIDTb.Text = suggestedID
     CompanyNameTb.Text = ""
     AddressTb.Text = ""
     RegionTb.Text = ""
