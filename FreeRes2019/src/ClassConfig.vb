@@ -36,7 +36,7 @@ Public Class ClassCustomerGroup
             If (items IsNot Nothing AndAlso items.Any()) Then
                 CustomerGroups = items
             End If
-            ' If items is Nothing this throws, the outer Catch swallows it, and every slot from
+            ' If items is Nothing this throws, the outer Catch shows it, and every slot from
             ' index 1 is then hidden below.
             For Each item In items
                 Dim isNew As Boolean = False
@@ -66,6 +66,7 @@ Public Class ClassCustomerGroup
             End If
 
         Catch ex1 As Exception
+            MsgBox(ex1.Message)
         End Try
         Try
             ' Slots left over from a longer earlier list are kept and hidden, not removed, so a

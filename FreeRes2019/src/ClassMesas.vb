@@ -247,8 +247,7 @@ Public Class ClassMesas
                 flpApp.Controls.AddRange(newControls.ToArray())
             End If
         Catch ex As Exception
-
-
+            MsgBox(ex.Message)
         End Try
 
         Try
@@ -256,7 +255,7 @@ Public Class ClassMesas
                 Try
                     Dim editor = CType(flpApp.Controls(i), UcCustomerEdit)
                     If editor IsNot Nothing Then
-                        editor.Name = "UcCustomerEdit" & controlnumber
+                        editor.Name = "UcCustomerEdit" & i
                         editor.HideItem()
                     End If
                 Catch ex As Exception
