@@ -136,6 +136,10 @@ Public Class AdminJobsTests
         p.Form.UcSerchConfig.SearchTextBox.Text = "PrintEnable"
         rows().First(Function(r) r.item.keyname = "PrintEnable").CheckBox1.Checked = True
         Assert.Equal("True", p.Server.Row("SELECT kevalue FROM configWeb WHERE keyname = 'PrintEnable'"))
+        ' A text with an apostrophe is saved as typed.
+        p.Form.UcSerchConfig.SearchTextBox.Text = "SiteName"
+        rows().First(Function(r) r.item.keyname = "SiteName").kevalue.Text = "Bar O'Neill"
+        Assert.Equal("Bar O'Neill", p.Server.Row("SELECT kevalue FROM configWeb WHERE keyname = 'SiteName'"))
     End Sub
 
     <Fact>
@@ -176,21 +180,20 @@ Public Class AdminJobsTests
         Dim port = FreePort()
         Dim server = Process.Start(New ProcessStartInfo("python3", $"-m http.server {port} --bind 127.0.0.1 --directory ""{site}""") With {.UseShellExecute = False})
         Dim app = Directory.CreateDirectory(Path.Combine(site, "app")).FullName
-        Dim before = (G.AppPath, Environment.CurrentDirectory, MySettings.Default.UpdateUrl)
+        Dim before = (G.AppPath, MySettings.Default.UpdateUrl)
         Try
             WaitForPort(port, server)
             MySettings.Default.UpdateUrl = $"http://127.0.0.1:{port}"
+            ' The program's install folder, not the working directory, gets the update.
             G.AppPath = app
-            Environment.CurrentDirectory = app
             OpenConfigPage()
             ' Shell then starts PatchN.cmd, a Windows step that does not run here; what the program did is in Patch\.
             Record.Exception(Sub() p.Form.btnUpdate.PerformClick())
             Assert.Equal("new es/FreeRes2019.resources.dll", File.ReadAllText(app & "\Patch\es\FreeRes2019.resources.dll"))
             Assert.Equal("new FreeRes2019.exe", File.ReadAllText(app & "\Patch\FreeRes2019.exe"))
-            Assert.Contains("xcopy Patch\es\*.*  es\*.* /y", File.ReadAllText(Path.Combine(app, "PatchN.cmd")))
+            Assert.Contains("xcopy Patch\es\*.*  es\*.* /y", File.ReadAllText(app & "\PatchN.cmd"))
         Finally
             G.AppPath = before.AppPath
-            Environment.CurrentDirectory = before.CurrentDirectory
             MySettings.Default.UpdateUrl = before.UpdateUrl
             server.Kill()
             server.WaitForExit(5000)

@@ -70,6 +70,13 @@ INSERT INTO dalsavextaurant.menu VALUES ('A12','Paella','Haixianfan',0,12.5,14,1
         Assert.True(OrderJobsProgram.WaitFor(Function() f.Items.Count = 3))
         save("2")
         Assert.Equal({"Flan|4.5000|Postres", "Tarta|5.0000|Postres"}, p.Server.Rows("SELECT ProductName, UnitPrice, CategoryName FROM Products p JOIN Categories c ON c.CategoryID = p.CategoryID WHERE UserCode LIKE 'P%' ORDER BY UserCode"))
+        ' A second file is merged into the list: its rows first, then the rows already listed under other codes.
+        Dim xlsx2 = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xlsx")
+        MiniExcel.SaveAs(xlsx2, {row("P3", "Natillas", 3D)})
+        OrderJobsProgram.Reply(xlsx2, DialogResult.OK)
+        f.btn导入Excel.PerformClick()
+        Assert.True(OrderJobsProgram.WaitFor(Function() f.Items.Count = 4), String.Join(",", f.Items.Select(Function(i) i.UserCode)))
+        Assert.Equal({"P3", "P1", "P2", "P1"}, f.Items.Select(Function(i) i.UserCode))
 
         OrderJobsProgram.Reply(DialogResult.No, $"127.0.0.1;Port={dalsavex.Port}", "dalsavextaurant", "caja", "clave", DialogResult.OK)
         f.btn导入博浩.PerformClick()

@@ -177,6 +177,18 @@ Public Class MasterDataJobsTests
             ConfirmNextDialog()
             table.btnSave.PerformClick()
             Assert.Null(server.Rows("SELECT CustomerID FROM Customers").FirstOrDefault())
+            ' After a gap in the numbers the add row suggests a number no table holds, and that table is added.
+            add = form.flpClients.Controls.OfType(Of UcCustomerEdit)().First(Function(c) c.Name = "CustomerEditAdd")
+            add.CustomerIDTb.Text = "2"
+            add.CompanyNameTb.Text = "Barra"
+            add.btnAdd.PerformClick()
+            Dim message = ""
+            OrderJobsProgram.ReadMessage(Sub(m) message = m)
+            add = form.flpClients.Controls.OfType(Of UcCustomerEdit)().First(Function(c) c.Name = "CustomerEditAdd")
+            add.CompanyNameTb.Text = "Terraza"
+            add.btnAdd.PerformClick()
+            Assert.Equal("", message)
+            Assert.Equal({"2|Barra", "3|Terraza"}, server.Rows("SELECT CustomerID, CompanyName FROM Customers ORDER BY CustomerID"))
 
             Dim group = form.flpCusGroup.Controls.OfType(Of UcCusGroupName)().Last()
             group.CusGroupName.Text = "Terraza"
