@@ -72,10 +72,11 @@ Public Class UcKeyboard
             Case "+"
                 '' 加号
                 SendKeys.Send("{+}")
-                TextBoxInput.Text = ""
+                TextBoxInput.Text += key.ToString
             Case "-"
                 '' 减号
                 SendKeys.Send("{-}")
+                TextBoxInput.Text += key.ToString
             Case "×"
                 FormRes.SplitContainerMain.Panel2Collapsed = True
                 TextBoxInput.Text = String.Empty
