@@ -450,8 +450,10 @@ Public Class UcMenuEdit
         ext.SelectAll(sender)
     End Sub
 
-    Dim categoryFocusFont As New Font("Microsoft Sans Serif", 14)
-    Dim categoryNormalFont As New Font("宋体", 12)
+    ' Shared by every row, so the category box of each row uses the same two fonts for the life
+    ' of the program.
+    Shared ReadOnly categoryFocusFont As New Font("Microsoft Sans Serif", 14)
+    Shared ReadOnly categoryNormalFont As New Font("宋体", 12)
 
     Private Sub CategoryID_GotFocus(sender As Object, e As EventArgs) Handles CategoryID.GotFocus
         Me.CategoryID.Font = categoryFocusFont
@@ -459,11 +461,6 @@ Public Class UcMenuEdit
 
     Private Sub CategoryID_LostFocus(sender As Object, e As EventArgs) Handles CategoryID.LostFocus
         Me.CategoryID.Font = categoryNormalFont
-    End Sub
-
-    Private Sub Me_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
-        categoryFocusFont.Dispose()
-        categoryNormalFont.Dispose()
     End Sub
 
     ''' <summary>
