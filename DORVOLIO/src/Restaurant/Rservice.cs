@@ -389,9 +389,9 @@ namespace DORVOLIO.Restaurant
         }
         public string TableAddColumn(string tablename, string columnsName, string datatype, string defaultValue = "")
         {
-            var sql = $@"IF NOT EXISTS (SELECT name FROM sysobjects WHERE id = ( SELECT syscolumns.cdefault FROM sysobjects 
+            var sql = $@"IF NOT EXISTS ( SELECT syscolumns.name FROM sysobjects 
                     INNER JOIN syscolumns ON sysobjects.Id = syscolumns.Id
-                        WHERE sysobjects.name = N'{tablename.TrimStart('[').TrimEnd(']')}' AND syscolumns.name = N'{columnsName}' ) )
+                        WHERE sysobjects.name = N'{tablename.TrimStart('[').TrimEnd(']')}' AND syscolumns.name = N'{columnsName}' )
                      ALTER TABLE {tablename}  ADD {columnsName} {datatype} {(string.IsNullOrEmpty(defaultValue) ? "" : "DEFAULT " + defaultValue)};";
             return sql;
         }
