@@ -8,7 +8,10 @@ Public Class ClassProduct
 
     Shared Function ResizePic(fileName As String, Optional imgPhoto  As Image  = Nothing) As Image
         If imgPhoto Is Nothing Then
-            imgPhoto = Image.FromFile(fileName)
+            ' A copy, so that the file is released and can be written back below.
+            Using loaded = Image.FromFile(fileName)
+                imgPhoto = New Bitmap(loaded)
+            End Using
         End If
         '获取图片宽度
         Dim photoWidth As Integer = imgPhoto.Width
@@ -148,6 +151,8 @@ Public Class ClassProduct
             IMGConnection.Close()
 
         Catch ex As Exception
+            ' The error goes on to the caller, so that a failed update is not counted as saved.
+            Throw
         Finally
 
         End Try
