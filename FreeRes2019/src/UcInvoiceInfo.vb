@@ -166,7 +166,7 @@ Public Class UcInvoiceInfo
 [Phone] =N'{4}',
 Address=N'{5}',
 TaxNumber=N'{6}'
-WHERE [CustomerID]=N'{7}'", PhoneTextBox.Text, CompanyNameTextBox.Text, CityTextBox.Text, PostalCodeTextBox.Text, PhoneTextBox.Text, AdressTextBox.Text, TextBoxCif.Text, ShipCustomerID)
+WHERE [CustomerID]=N'{7}'", SqlText(PhoneTextBox.Text), SqlText(CompanyNameTextBox.Text), SqlText(CityTextBox.Text), SqlText(PostalCodeTextBox.Text), SqlText(PhoneTextBox.Text), SqlText(AdressTextBox.Text), SqlText(TextBoxCif.Text), SqlText(ShipCustomerID))
         SQL_quiry1(SQLString)
     End Sub
     Private Sub ButtonClear_Click(sender As Object, e As EventArgs) Handles ButtonClear.Click
@@ -268,7 +268,7 @@ WHERE [CustomerID]=N'{7}'", PhoneTextBox.Text, CompanyNameTextBox.Text, CityText
         ' loop never runs and the fields keep what the previous order left.
         Dim customerSql As String = String.Format("SELECT    isnull(Orders.ShipCustomerID,'') as ShipCustomerID,isnull( Orders.Remark,'') as Remark,Customers.CompanyName, 
 					isnull( Orders.txtInvoice,'') as txtInvoice, isnull( Customers.Address,'') as Address, Customers.Phone,  
-					isnull(Customers.TaxNumber,'') as TaxNumber,  isnull(Customers.PostalCode,'') as PostalCode   
+					isnull(Customers.TaxNumber,'') as TaxNumber,  isnull(Customers.PostalCode,'') as PostalCode, isnull(Customers.City,'') as City   
         FROM      Customers LEFT OUTER JOIN 
                 Orders ON Customers.CustomerID = Orders.CustomerID  
         WHERE   Orders.OrderID = {0}", OrderID)
@@ -291,7 +291,7 @@ WHERE [CustomerID]=N'{7}'", PhoneTextBox.Text, CompanyNameTextBox.Text, CityText
                 End If
                 CompanyNameTextBox.Focus()
                 ' Invoice text already saved on the order takes priority over the customer record.
-                ' At least five parts are needed. City is read only if a sixth part is present.
+                ' At least five parts are needed. City is read from a sixth part, and cleared without one.
                 If DataReader("txtInvoice") IsNot Nothing AndAlso DataReader("txtInvoice").ToString.Length > 0 Then
                     Dim invoiceParts() As String = DataReader("txtInvoice").ToString.Split(New Char() {":"c})
                     CompanyNameTextBox.Text = invoiceParts(0)
@@ -301,6 +301,8 @@ WHERE [CustomerID]=N'{7}'", PhoneTextBox.Text, CompanyNameTextBox.Text, CityText
                     PhoneTextBox.Text = invoiceParts(4)
                     If invoiceParts.Length > 5 Then
                         CityTextBox.Text = invoiceParts(5)
+                    Else
+                        CityTextBox.Text = ""
                     End If
                 Else
                     ' The customer record is used only when it has an address. Otherwise the
@@ -311,6 +313,7 @@ WHERE [CustomerID]=N'{7}'", PhoneTextBox.Text, CompanyNameTextBox.Text, CityText
                         PhoneTextBox.Text = If(DataReader("Phone") Is Nothing, "", DataReader("Phone").ToString)
                         AdressTextBox.Text = If(DataReader("Address") Is Nothing, "", DataReader("Address").ToString)
                         PostalCodeTextBox.Text = If(DataReader("PostalCode") Is Nothing, "", DataReader("PostalCode").ToString)
+                        CityTextBox.Text = DataReader("City").ToString
                     Else
                         ShipCustomerID = ""
                         TextBoxSerch.Text = ShipCustomerID
@@ -319,6 +322,7 @@ WHERE [CustomerID]=N'{7}'", PhoneTextBox.Text, CompanyNameTextBox.Text, CityText
                         PhoneTextBox.Text = ""
                         AdressTextBox.Text = ""
                         PostalCodeTextBox.Text = ""
+                        CityTextBox.Text = ""
                         TabControl1.SelectedIndex = 1
                         ' The wait runs off the UI thread, so the focus change must go back
                         ' through Invoke.
