@@ -494,7 +494,7 @@ Module ModuleMain
                     If Not DORVOLIO.Restaurant.Rservice.IsNumeric(orderID) Then orderID = (Format(Now.Date, "yyMMdd").ToInt * 100 + 1).ToString
                     ' Single quotes are doubled inside the values, so desk and customer names with
                     ' quotes still form valid literals.
-                    Dim sqlNewOrder As String = String.Format("INSERT INTO [Orders] ([OrderID],[ShipCity],[TaxInclude],[CustomerID], [Status],RequiredDate,OrderDate) VALUES ({0},'{1}','True','{2}','服务中','{3}','{4}')",
+                    Dim sqlNewOrder As String = String.Format("INSERT INTO [Orders] ([OrderID],[ShipCity],[TaxInclude],[CustomerID], [Status],RequiredDate,OrderDate) VALUES ({0},N'{1}','True',N'{2}',N'服务中','{3}','{4}')",
                                                               orderID, deskName.Replace("'", "''"), deskCustomerID.Replace("'", "''"), Format(Now.Date, "yyyy-MM-dd"), Format(Now.Date, "yyyy-MM-dd"))
                     SQL_quiry1(sqlNewOrder)
                 End If
@@ -526,7 +526,7 @@ Module ModuleMain
 
             Case EnumsRes.BtnFunction.OrderDiscountOK
                 FormRes.GroupBoxDiscount.Visible = False
-                Dim sqlDiscount As String = $"update Orders Set Discount={FormRes.NumericUpDownDiscount.Value} where OrderID={orderID}"
+                Dim sqlDiscount As String = $"update Orders Set Discount={FormRes.NumericUpDownDiscount.Value.ToString(Globalization.CultureInfo.InvariantCulture)} where OrderID={orderID}"
                 SQL_quiry1(sqlDiscount)
                 FormRes.LabelDiscountReal.Text = FormRes.NumericUpDownDiscount.Value.ToString
                 Dim discountTotal As Decimal = svc1.OrderTotal(orderID.ToInt, True)

@@ -439,12 +439,12 @@ Public Class UcPay
                 ' Before 05:00 the order is dated to the previous day. Now.AddHours(-Now.Hour - 1)
                 ' turns 03:20 into 23:20 of the day before.
                 If (Now.Hour < 5 AndAlso service.GetConfigBool(ConfigKey.ReportDelay5h)) Then
-                    dateClause = ", [OrderDate] = '" & Now.AddHours(-Now.Hour - 1) & "', [RequiredDate] = '" & Now.AddHours(-Now.Hour - 1) & "'"
+                    dateClause = ", [OrderDate] = '" & Now.AddHours(-Now.Hour - 1).ToString("s") & "', [RequiredDate] = '" & Now.AddHours(-Now.Hour - 1).ToString("s") & "'"
                 Else
                 End If
                 ' The Cash written here is net of change, because it was set by caculator_total
                 ' just above.
-                Dim sql = String.Format("UPDATE  Orders SET Status = '已结账', PayMode = '{0}', Cash = {1}, VISA = {2}, PayOthers = {3},Vouchers = {4}, TaxInclude = 'True' {5} WHERE   (OrderID = {6})", payModeText, Cash, VISA, PayOthers, Vouchers, dateClause, Pay_OrderID.ToInt())
+                Dim sql = String.Format(Globalization.CultureInfo.InvariantCulture, "UPDATE  Orders SET Status = N'已结账', PayMode = '{0}', Cash = {1}, VISA = {2}, PayOthers = {3},Vouchers = {4}, TaxInclude = 'True' {5} WHERE   (OrderID = {6})", payModeText, Cash, VISA, PayOthers, Vouchers, dateClause, Pay_OrderID.ToInt())
                 SQL_quiry1(sql)
 
                 ' This adds each detail's quantity to UnitsOnOrder through the usercode. It is not
