@@ -226,8 +226,8 @@ namespace DORVOLIO.Restaurant
                             fsql.Update<ResProducts>().Set(a => a.Tax, (float)GetTaxDbl).Where(a => a.Tax == default).ExecuteAffrows();
                             v_ = 91; break;
                         case 89:
-                            SQL_quiry1(添加默认值("Products", nameof(ResProducts.Tax), GetTaxDbl.ToString()));
-                            SQL_quiry1($"update Products set Tax = {GetTaxDbl} where  Tax = 0 or Tax IS NULL");
+                            SQL_quiry1(添加默认值("Products", nameof(ResProducts.Tax), GetTaxDbl.ToString(System.Globalization.CultureInfo.InvariantCulture)));
+                            SQL_quiry1($"update Products set Tax = {GetTaxDbl.ToString(System.Globalization.CultureInfo.InvariantCulture)} where  Tax = 0 or Tax IS NULL");
                             v_ = 90; break;
                         case 88:
                             AddInt(ConfigKey.Cannel_printer_speed_rading, 500, default);
@@ -242,7 +242,7 @@ namespace DORVOLIO.Restaurant
                             v_ = 88; break;
                         case 86:
                             fsql.Update<ResProducts>().Set(a => a.Tax, (float)GetTaxDbl).Where(a => a.Tax == default).ExecuteAffrows();
-                            SQL_quiry1(添加默认值("Products", nameof(ResProducts.Tax), GetTaxDbl.ToString()));
+                            SQL_quiry1(添加默认值("Products", nameof(ResProducts.Tax), GetTaxDbl.ToString(System.Globalization.CultureInfo.InvariantCulture)));
                             v_ = 87; break;
                         case 85:
                             AddBool(ConfigKey.BlockTotal, default, false);
