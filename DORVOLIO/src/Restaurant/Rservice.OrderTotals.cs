@@ -150,7 +150,7 @@ namespace DORVOLIO.Restaurant
                     // Each line is priced as UnitPrice × Quantity × (100 − Discount) / 100, then
                     // the order discount is subtracted. For example, 10% off a 5.00 item with
                     // quantity 2 gives 9.00, and an order discount of 1.00 leaves 8.00.
-                    total = fsql.Select<ResOrderDetails>().Where(a => a.OrderID == orderID).Sum(g => (100 - g.Discount ?? 0) / 100m * g.UnitPrice * (g.Quantity ?? 0)) - discount;
+                    total = fsql.Select<ResOrderDetails>().Where(a => a.OrderID == orderID).Sum(g => (100 - (g.Discount ?? 0)) / 100m * g.UnitPrice * (g.Quantity ?? 0)) - discount;
                 }
                 catch
                 {
@@ -166,7 +166,7 @@ namespace DORVOLIO.Restaurant
                 // App orders are computed with the same formula but their total is never stored,
                 // whatever update says.
                 decimal discount = fsql.Select<ResAppOrders>().Where(x => x.OrderID == orderID).First(x => x.Discount ?? 0).ToDecimal();
-                total = fsql.Select<ResAppOrderDetails>().Where(a => a.OrderID == orderID).Sum(g => (100 - g.Discount ?? 0) / 100 * g.UnitPrice * (g.Quantity ?? 0)) - discount;
+                total = fsql.Select<ResAppOrderDetails>().Where(a => a.OrderID == orderID).Sum(g => (100 - (g.Discount ?? 0)) / 100 * g.UnitPrice * (g.Quantity ?? 0)) - discount;
             }
             return total;
         }
