@@ -154,9 +154,9 @@ namespace DORVOLIO.Services
                     return new List<int>() { 0, 0, 0, 0 };
 
 
-                // The catalogue is copied before it is deleted. Errors from the drop and the copy
-                // are swallowed, so a missing backup table or a failed copy does not stop the
-                // clearing.
+                // The catalogue is copied before it is deleted. An error from the drop is
+                // swallowed, so a missing backup table does not stop the clearing; a failed copy
+                // stops the import before anything is deleted.
                 if (清空旧资料)
                 {
                     try
@@ -164,11 +164,7 @@ namespace DORVOLIO.Services
                         Startup.fsql().Ado.ExecuteNonQuery($"DROP TABLE ProductsImportRes_Bak");
                     }
                     catch { ; }
-                    try
-                    {
-                        Startup.fsql().Ado.ExecuteNonQuery("SELECT * INTO ProductsImportRes_Bak FROM Products");
-                    }
-                    catch { ; }
+                    Startup.fsql().Ado.ExecuteNonQuery("SELECT * INTO ProductsImportRes_Bak FROM Products");
 
                     // The "1=1" condition makes the delete cover every product row.
                     Startup.fsql().Delete<ResProducts>().Where("1=1").ExecuteAffrows();
