@@ -280,7 +280,7 @@ namespace DORVOLIO.Restaurant
 
         /// <summary>
         /// Picks a printer from the category settings and prints the order ticket. If that fails,
-        /// it retries on another known printer once a second until a print succeeds.
+        /// it tries once more on another known printer.
         /// </summary>
         public async Task OrderPrint(int orderID, PrintType prntype)
 
@@ -318,7 +318,7 @@ namespace DORVOLIO.Restaurant
             bool printed = await Print.Task(prntype, orderID,
             normalprints.Where(a => (a).Equals(global_prnt)).FirstOrDefault());
 
-            while (!printed)
+            if (!printed)
             {
                 // Gives up when no printer other than the first choice exists.
                 if (normalprints.Any(a => a != global_prnt) == false)
