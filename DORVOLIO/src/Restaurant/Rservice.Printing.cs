@@ -74,8 +74,8 @@ namespace DORVOLIO.Restaurant
 
             char spChar = ' ';
             // The middle column takes whatever is left after the 23-char date and 10-char
-            // subtotal. At 48 columns that is 15. A width below 33 makes facturaWidth negative.
-            var facturaWidth = PrinterLineWords - 23 - 10;
+            // subtotal. At 48 columns that is 15; a width below 33 leaves it none.
+            var facturaWidth = Math.Max(PrinterLineWords - 23 - 10, 0);
             body += "Fecha ".PadRight(23, spChar);
             body += "Factura ".PadRight(facturaWidth, spChar);
             body += "Subtotal".PadLeft(10, spChar);
