@@ -146,8 +146,8 @@ DORVOLIO.EnumsRes.PayModes Pay_mode = DORVOLIO.EnumsRes.PayModes.默认, Action 
                     try
                     {
                         string msg = "";
-                        //已计算的总价
-                        if (GetConfigBool(EnumsRes.ConfigKey.单据零元也出票) ? (SubTotal == 0) : (SubTotal < 0))
+                        //已计算的总价: with 单据零元也出票 a zero bill is settled too, a negative one never
+                        if (GetConfigBool(EnumsRes.ConfigKey.单据零元也出票) ? (SubTotal < 0) : (SubTotal <= 0))
                         {
                             return null;
                         }
