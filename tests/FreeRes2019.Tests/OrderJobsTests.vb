@@ -330,6 +330,17 @@ Public Class OrderJobsTests
         Assert.Equal({"0", "0", "0"}, {p.Form.LabelDiscountReal.Text, p.Form.LabelPers.Text, p.Form.NumericUpDownDiscount.Value.ToString()})
         p.OpenTable("Mesa 7")
         Assert.Equal({"5", "3"}, {p.Form.LabelDiscountReal.Text, p.Form.LabelPers.Text})
+        ' An amount with cents where the decimal separator is a comma.
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+        Try
+            BtnClickII("OrderDiscount")
+            p.Form.NumericUpDownDiscount.Value = 2.5D
+            BtnClickII("OrderDiscountOK")
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.Equal("2.5|22.5000", p.Server.Row("SELECT Discount, SubTotal FROM Orders WHERE OrderID=@p0", id))
     End Sub
 
     <Fact>
@@ -416,14 +427,14 @@ Public Class OrderJobsTests
         Assert.Equal(CSng(G.ToolsbarWidth), column.Width)
     End Sub
 
-    ''' <summary>The order total: lines less their percent discount, less the order's discount amount.</summary>
+    ''' <summary>The order total: lines less their percent discount (none when it is empty), less the order's discount amount.</summary>
     <Fact>
     Public Sub OrderTotalTakesLineAndOrderDiscounts()
         ' An order number that the other tests of this database have not taken.
         Dim id = CInt(p.Server.Scalar("SELECT ISNULL(MAX(OrderID), 0) + 1 FROM Orders"))
         p.Server.Exec("INSERT INTO Orders (OrderID, CustomerID, Status, Discount) VALUES (@p0, '99', '服务中', 1)", id)
-        p.Server.Exec("INSERT INTO [Order Details] (OrderID, UserCode, ProductName, Quantity, UnitPrice, Discount) VALUES (@p0, 'A12', 'Paella', 2, 12.5, 10), (@p0, 'B1', 'Agua', 1, 2, 0)", id)
-        Assert.Equal(23.5D, New DORVOLIO.Restaurant.Rservice().OrderTotal(id, True))
-        Assert.Equal("23.5000", p.Server.Row("SELECT SubTotal FROM Orders WHERE OrderID=@p0", id))
+        p.Server.Exec("INSERT INTO [Order Details] (OrderID, UserCode, ProductName, Quantity, UnitPrice, Discount) VALUES (@p0, 'A12', 'Paella', 2, 12.5, 10), (@p0, 'B1', 'Agua', 1, 2, 0), (@p0, 'B1', 'Agua', 1, 2, NULL)", id)
+        Assert.Equal(25.5D, New DORVOLIO.Restaurant.Rservice().OrderTotal(id, True))
+        Assert.Equal("25.5000", p.Server.Row("SELECT SubTotal FROM Orders WHERE OrderID=@p0", id))
     End Sub
 End Class

@@ -45,8 +45,8 @@ Public Class PaymentJobsTests
     ''' <summary>Presses the pay-mode button of the link and waits for the pay panel to put the total in its box.</summary>
     Private Function Pay(link As String) As UcPay
         p.Form.flpPay.Controls.OfType(Of Button)().First(Function(b) b.Tag.ToString() = "flpPay:" & link).PerformClick()
-        Assert.True(OrderJobsProgram.WaitFor(Function() UcPay1.Visible AndAlso UcPay1.TextBoxTTOTAL.Text = "27.00" AndAlso
-            If(link = "VISA", UcPay1.TextBoxVISA, UcPay1.TextBoxCash).Text = "27.00"))
+        Assert.True(OrderJobsProgram.WaitFor(Function() UcPay1.Visible AndAlso UcPay1.TextBoxTTOTAL.Text = FormatNumber(27, 2) AndAlso
+            If(link = "VISA", UcPay1.TextBoxVISA, UcPay1.TextBoxCash).Text = FormatNumber(27, 2)))
         Return UcPay1
     End Function
 
@@ -94,6 +94,20 @@ Public Class PaymentJobsTests
         panel.ButtonPayOk.PerformClick()
         Assert.True(OrderJobsProgram.WaitFor(Function() Not panel.ButtonPayOk.Enabled))
         Assert.Equal("已结账|Dinero.VISA.|10|17|True", p.Server.Row("SELECT Status, PayMode, CAST(Cash AS int), CAST(VISA AS int), CASE WHEN FacturaID > 0 THEN 'True' END FROM Orders WHERE OrderID=@p0", id))
+        ' Amounts with cents, typed and paid where the decimal separator is a comma.
+        id = Order3("Mesa 11")
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+        Try
+            panel = Pay("VISA")
+            panel.TextBoxVISA.Text = "17,50"
+            panel.TextBoxCash.Text = "9,50"
+            panel.ButtonPayOk.PerformClick()
+            Assert.True(OrderJobsProgram.WaitFor(Function() Not panel.ButtonPayOk.Enabled))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.Equal("已结账|9.5000|17.5000", p.Server.Row("SELECT Status, Cash, VISA FROM Orders WHERE OrderID=@p0", id))
     End Sub
 
     <Fact>
@@ -105,20 +119,25 @@ Public Class PaymentJobsTests
         inv.CompanyNameTextBox.Text = "ACME"
         inv.TextBoxCif.Text = "B123"
         inv.PhoneTextBox.Text = "600111222"
+        inv.CityTextBox.Text = "Bilbao"
         inv.ButtonOK.PerformClick()
-        Assert.Equal("600111222|ACME|B123", p.Server.Row("SELECT CustomerID, CompanyName, TaxNumber FROM Customers WHERE Phone='600111222'"))
-        Assert.Equal("ACME:B123:::600111222:|600111222", p.Server.Row("SELECT txtInvoice, ShipCustomerID FROM Orders WHERE OrderID=@p0", id))
+        Assert.Equal("600111222|ACME|B123|Bilbao", p.Server.Row("SELECT CustomerID, CompanyName, TaxNumber, City FROM Customers WHERE Phone='600111222'"))
+        Assert.Equal("ACME:B123:::600111222:Bilbao|600111222", p.Server.Row("SELECT txtInvoice, ShipCustomerID FROM Orders WHERE OrderID=@p0", id))
         inv.TextBoxSerch.Text = "B123"
         Assert.Equal(1, inv.DataGridView1.Rows.Count)
-        inv.CompanyNameTextBox.Text = "ACME SL"
+        inv.CompanyNameTextBox.Text = "L'ACME SL"
         inv.ButtonOK.PerformClick()
-        Assert.Equal("ACME SL", p.Server.Row("SELECT CompanyName FROM Customers WHERE Phone='600111222'"))
+        Assert.Equal("L'ACME SL", p.Server.Row("SELECT CompanyName FROM Customers WHERE Phone='600111222'"))
         Dim count = printer.Jobs().Count
         inv.ButtonPrnInvoice.PerformClick()
         Dim bill = Ticket(count, "Cliente:")
         Assert.Contains("ACME SL", bill)
         Assert.Contains("CIF: B123", bill)
         Assert.NotEqual("", p.Server.Row("SELECT FacturaID FROM Orders WHERE OrderID=@p0 AND FacturaID > 0", id))
+        ' The next order, with no invoice data of its own, shows none of this one's.
+        Order3("Mesa 16")
+        BtnClickII("btnInvoice")
+        Assert.Equal({"", ""}, {inv.CompanyNameTextBox.Text, inv.CityTextBox.Text})
     End Sub
 
     <Fact>

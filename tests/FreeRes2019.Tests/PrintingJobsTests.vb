@@ -105,10 +105,18 @@ Public Class PrintingJobsTests
             MyProject.Forms.FormRes.TabControlMain.SelectedIndex = 5
             MyProject.Forms.FormRes.btnReportPrint.PerformClick()
             Dim report = printer.WaitJobs(1).Single()
+            ' Again on a printer of 32 columns, too narrow for the invoice column.
+            For Each key In {ConfigKey.Printer, ConfigKey.PrinterCook, ConfigKey.PrinterCookII, ConfigKey.PrinterBar, ConfigKey.PrinterInvoice}
+                Call New Rservice().SetConfig(key, printer.Setting.Replace(":42", ":32"))
+            Next
+            G.CFG_Printer = Nothing
+            MyProject.Forms.FormRes.btnReportPrint.PerformClick()
+            Dim narrow = printer.WaitJobs(2).Skip(1).FirstOrDefault()
             MyProject.Forms.FormRes.Close()
             Assert.Matches("Iva\(10%\) +5\.45", report)
             Assert.Matches("Base +54\.55", report)
             Assert.Matches("TOTAL +60\.00", report)
+            Assert.Matches("TOTAL +60\.00", narrow)
         End Using
     End Sub
 
