@@ -330,8 +330,7 @@ namespace DORVOLIO.Restaurant
                 var nprint = normalprints.FirstOrDefault(a =>
                     a != (printsetting.CheckoutPrinter ?? global_prnt ?? ""));
 
-                printed = await Print.Task(prntype, orderID, nprint);
-                await Task.Delay(1000);
+                await Print.Task(prntype, orderID, nprint);
             }
 
             return;
