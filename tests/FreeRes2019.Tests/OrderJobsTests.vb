@@ -89,6 +89,17 @@ Public Class OrderJobsProgram
     End Sub
 
     ''' <summary>Runs the program's events until the condition holds (seconds at most).</summary>
+    ''' <summary>Runs act where the decimal separator is a comma (es-ES), then restores the culture.</summary>
+    Public Shared Sub InSpanish(act As Action)
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+        Try
+            act()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
     Public Shared Function WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 30) As Boolean
         Dim until = Date.Now.AddSeconds(seconds)
         Do
@@ -331,15 +342,11 @@ Public Class OrderJobsTests
         p.OpenTable("Mesa 7")
         Assert.Equal({"5", "3"}, {p.Form.LabelDiscountReal.Text, p.Form.LabelPers.Text})
         ' An amount with cents where the decimal separator is a comma.
-        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
-        Try
-            BtnClickII("OrderDiscount")
-            p.Form.NumericUpDownDiscount.Value = 2.5D
-            BtnClickII("OrderDiscountOK")
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = culture
-        End Try
+        OrderJobsProgram.InSpanish(Sub()
+                                       BtnClickII("OrderDiscount")
+                                       p.Form.NumericUpDownDiscount.Value = 2.5D
+                                       BtnClickII("OrderDiscountOK")
+                                   End Sub)
         Assert.Equal("2.5|22.5000", p.Server.Row("SELECT Discount, SubTotal FROM Orders WHERE OrderID=@p0", id))
     End Sub
 

@@ -96,17 +96,13 @@ Public Class PaymentJobsTests
         Assert.Equal("已结账|Dinero.VISA.|10|17|True", p.Server.Row("SELECT Status, PayMode, CAST(Cash AS int), CAST(VISA AS int), CASE WHEN FacturaID > 0 THEN 'True' END FROM Orders WHERE OrderID=@p0", id))
         ' Amounts with cents, typed and paid where the decimal separator is a comma.
         id = Order3("Mesa 11")
-        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
-        Try
-            panel = Pay("VISA")
-            panel.TextBoxVISA.Text = "17,50"
-            panel.TextBoxCash.Text = "9,50"
-            panel.ButtonPayOk.PerformClick()
-            Assert.True(OrderJobsProgram.WaitFor(Function() Not panel.ButtonPayOk.Enabled))
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = culture
-        End Try
+        OrderJobsProgram.InSpanish(Sub()
+                                       panel = Pay("VISA")
+                                       panel.TextBoxVISA.Text = "17,50"
+                                       panel.TextBoxCash.Text = "9,50"
+                                       panel.ButtonPayOk.PerformClick()
+                                       Assert.True(OrderJobsProgram.WaitFor(Function() Not panel.ButtonPayOk.Enabled))
+                                   End Sub)
         Assert.Equal("已结账|9.5000|17.5000", p.Server.Row("SELECT Status, Cash, VISA FROM Orders WHERE OrderID=@p0", id))
     End Sub
 
